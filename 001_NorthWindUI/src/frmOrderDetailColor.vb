@@ -1,0 +1,16 @@
+Public Class frmOrderDetailColor
+
+  ''' <summary>
+  ''' The base constructor runs before this class's empty InitializeComponent.
+  ''' </summary>
+  Public Sub New()
+    MyBase.New()
+
+    'This call is required by the Windows Form Designer.
+    InitializeComponent()
+
+    'Add any initialization after the InitializeComponent() call
+
+  End Sub
+
+End Class

@@ -1,0 +1,16 @@
+Public Class frmOrderDetailSN
+
+  ''' <summary>
+  ''' The base constructor runs first and builds the serial-number controls.
+  ''' </summary>
+  Public Sub New()
+    MyBase.New()
+
+    'This call is required by the Windows Form Designer.
+    InitializeComponent()
+
+    'Add any initialization after the InitializeComponent() call
+
+  End Sub
+
+End Class

@@ -1,0 +1,2 @@
+Public Partial Class rptEmployeeses
+End Class

@@ -1,0 +1,379 @@
+Imports DevExpress.XtraReports.UI
+Imports System.ComponentModel
+
+Public Class rptOrderDetailColors
+    Inherits XtraReportDerived
+
+
+    Public Sub New(ByVal Container As IContainer)
+        Me.New()
+        Container.Add(Me)
+    End Sub
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Designer.
+        InitializeComponent()
+
+    End Sub
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso (Not components Is Nothing) Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    Private WithEvents XrReportHeader As DevExpress.XtraReports.UI.ReportHeaderBand
+    Private WithEvents XrLinReportHeader1 As DevExpress.XtraReports.UI.XRLine
+    Private WithEvents XrlblReportHeader As DevExpress.XtraReports.UI.XRLabel
+    Private WithEvents XrLinReportHeader2 As DevExpress.XtraReports.UI.XRLine
+    Private WithEvents XrLinReportHeader3 As DevExpress.XtraReports.UI.XRLine
+    Private WithEvents XrPageHeader As DevExpress.XtraReports.UI.PageHeaderBand
+    Private WithEvents XrlblColor As DevExpress.XtraReports.UI.XRLabel
+    Private WithEvents XrlblOrderID As DevExpress.XtraReports.UI.XRLabel
+    Private WithEvents XrlblProductID As DevExpress.XtraReports.UI.XRLabel
+    Private WithEvents XrlblQty As DevExpress.XtraReports.UI.XRLabel
+    Private WithEvents XrlblLineID As DevExpress.XtraReports.UI.XRLabel
+    Private WithEvents XrDetail As DevExpress.XtraReports.UI.DetailBand
+    Private WithEvents XrtxtColor As DevExpress.XtraReports.UI.XRLabel
+    Private WithEvents XrlinColor As DevExpress.XtraReports.UI.XRLine
+    Private WithEvents XrtxtOrderID As DevExpress.XtraReports.UI.XRLabel
+    Private WithEvents XrlinOrderID As DevExpress.XtraReports.UI.XRLine
+    Private WithEvents XrtxtProductID As DevExpress.XtraReports.UI.XRLabel
+    Private WithEvents XrlinProductID As DevExpress.XtraReports.UI.XRLine
+    Private WithEvents XrtxtQty As DevExpress.XtraReports.UI.XRLabel
+    Private WithEvents XrlinQty As DevExpress.XtraReports.UI.XRLine
+    Private WithEvents XrtxtLineID As DevExpress.XtraReports.UI.XRLabel
+    Private WithEvents XrlinLineID As DevExpress.XtraReports.UI.XRLine
+    Private WithEvents XrPageFooter As DevExpress.XtraReports.UI.PageFooterBand
+    Private WithEvents XrlblPrintDate_ As DevExpress.XtraReports.UI.XRLabel
+    Private WithEvents XrLine4 As DevExpress.XtraReports.UI.XRLine
+    Private WithEvents XrtxtPage_ As DevExpress.XtraReports.UI.XRLabel
+    Private WithEvents XrtxtPageCount_ As DevExpress.XtraReports.UI.XRLabel
+    Private WithEvents XrlblOf_ As DevExpress.XtraReports.UI.XRLabel
+    Private WithEvents XrlblPage_ As DevExpress.XtraReports.UI.XRLabel
+    Private WithEvents XrReportFooter As DevExpress.XtraReports.UI.ReportFooterBand
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim XrControlStyle6 As DevExpress.XtraReports.UI.XRControlStyle = New DevExpress.XtraReports.UI.XRControlStyle(System.Drawing.SystemColors.Window, System.Drawing.SystemColors.ControlText, DevExpress.XtraReports.UI.XRBorderSide.None, 1, New System.Drawing.Font("Arial", 9.75!, System.Drawing.FontStyle.Regular), System.Drawing.SystemColors.ControlText)
+        Dim XrControlStyle5 As DevExpress.XtraReports.UI.XRControlStyle = New DevExpress.XtraReports.UI.XRControlStyle(System.Drawing.SystemColors.Window, System.Drawing.SystemColors.ControlText, DevExpress.XtraReports.UI.XRBorderSide.None, 1, New System.Drawing.Font("Arial", 16.0!, System.Drawing.FontStyle.Bold), System.Drawing.SystemColors.ControlText)
+        Dim XrControlStyle4 As DevExpress.XtraReports.UI.XRControlStyle = New DevExpress.XtraReports.UI.XRControlStyle(System.Drawing.SystemColors.Window, System.Drawing.SystemColors.ControlText, DevExpress.XtraReports.UI.XRBorderSide.None, 1, New System.Drawing.Font("Arial", 14.0!, System.Drawing.FontStyle.Bold), System.Drawing.SystemColors.ControlText)
+        Dim XrControlStyle3 As DevExpress.XtraReports.UI.XRControlStyle = New DevExpress.XtraReports.UI.XRControlStyle(System.Drawing.SystemColors.Window, System.Drawing.SystemColors.ControlText, DevExpress.XtraReports.UI.XRBorderSide.None, 1, New System.Drawing.Font("Arial", 13.0!, System.Drawing.FontStyle.Bold), System.Drawing.SystemColors.ControlText)
+        Me.XrReportHeader = New DevExpress.XtraReports.UI.ReportHeaderBand
+        Me.XrLinReportHeader1 = New DevExpress.XtraReports.UI.XRLine
+        Me.XrlblReportHeader = New DevExpress.XtraReports.UI.XRLabel
+        Me.XrLinReportHeader2 = New DevExpress.XtraReports.UI.XRLine
+        Me.XrLinReportHeader3 = New DevExpress.XtraReports.UI.XRLine
+        Me.XrPageHeader = New DevExpress.XtraReports.UI.PageHeaderBand
+        Me.XrlblColor = New DevExpress.XtraReports.UI.XRLabel
+        Me.XrlblOrderID = New DevExpress.XtraReports.UI.XRLabel
+        Me.XrlblProductID = New DevExpress.XtraReports.UI.XRLabel
+        Me.XrlblQty = New DevExpress.XtraReports.UI.XRLabel
+        Me.XrlblLineID = New DevExpress.XtraReports.UI.XRLabel
+        Me.XrDetail = New DevExpress.XtraReports.UI.DetailBand
+        Me.XrtxtColor = New DevExpress.XtraReports.UI.XRLabel
+        Me.XrlinColor = New DevExpress.XtraReports.UI.XRLine
+        Me.XrtxtOrderID = New DevExpress.XtraReports.UI.XRLabel
+        Me.XrlinOrderID = New DevExpress.XtraReports.UI.XRLine
+        Me.XrtxtProductID = New DevExpress.XtraReports.UI.XRLabel
+        Me.XrlinProductID = New DevExpress.XtraReports.UI.XRLine
+        Me.XrtxtQty = New DevExpress.XtraReports.UI.XRLabel
+        Me.XrlinQty = New DevExpress.XtraReports.UI.XRLine
+        Me.XrtxtLineID = New DevExpress.XtraReports.UI.XRLabel
+        Me.XrlinLineID = New DevExpress.XtraReports.UI.XRLine
+        Me.XrPageFooter = New DevExpress.XtraReports.UI.PageFooterBand
+        Me.XrlblPrintDate_ = New DevExpress.XtraReports.UI.XRLabel
+        Me.XrLine4 = New DevExpress.XtraReports.UI.XRLine
+        Me.XrtxtPage_ = New DevExpress.XtraReports.UI.XRLabel
+        Me.XrtxtPageCount_ = New DevExpress.XtraReports.UI.XRLabel
+        Me.XrlblOf_ = New DevExpress.XtraReports.UI.XRLabel
+        Me.XrlblPage_ = New DevExpress.XtraReports.UI.XRLabel
+        Me.XrReportFooter = New DevExpress.XtraReports.UI.ReportFooterBand
+        CType(Me, System.ComponentModel.ISupportInitialize).BeginInit()
+        '
+        'XrReportHeader
+        '
+        Me.XrReportHeader.Controls.AddRange(New DevExpress.XtraReports.UI.XRControl() {Me.XrLinReportHeader1, Me.XrlblReportHeader, Me.XrLinReportHeader2, Me.XrLinReportHeader3})
+        Me.XrReportHeader.Height = 53
+        Me.XrReportHeader.Name = "XrReportHeader"
+        '
+        'XrLinReportHeader1
+        '
+        Me.XrLinReportHeader1.Location = New System.Drawing.Point(3, 0)
+        Me.XrLinReportHeader1.Name = "XrLinReportHeader1"
+        Me.XrLinReportHeader1.Size = New System.Drawing.Size(400, 2)
+        Me.XrLinReportHeader1.LineWidth = 2
+        '
+        'XrlblReportHeader
+        '
+        Me.XrlblReportHeader.Location = New System.Drawing.Point(3, 3)
+        Me.XrlblReportHeader.Name = "XrlblReportHeader"
+        Me.XrlblReportHeader.Size = New System.Drawing.Size(400, 38)
+        Me.XrlblReportHeader.Text = "Order Detail Colors"
+        Me.XrlblReportHeader.Tag = "ID_cap_OrderDetailColors"
+        Me.XrlblReportHeader.StyleName = "Heading1"
+        '
+        'XrLinReportHeader2
+        '
+        Me.XrLinReportHeader2.Location = New System.Drawing.Point(3, 41)
+        Me.XrLinReportHeader2.Name = "XrLinReportHeader2"
+        Me.XrLinReportHeader2.Size = New System.Drawing.Size(400, 2)
+        Me.XrLinReportHeader2.LineWidth = 2
+        '
+        'XrLinReportHeader3
+        '
+        Me.XrLinReportHeader3.Location = New System.Drawing.Point(3, 45)
+        Me.XrLinReportHeader3.Name = "XrLinReportHeader3"
+        Me.XrLinReportHeader3.Size = New System.Drawing.Size(400, 2)
+        Me.XrLinReportHeader3.LineWidth = 2
+        '
+        'XrPageHeader
+        '
+        Me.XrPageHeader.Controls.AddRange(New DevExpress.XtraReports.UI.XRControl() {Me.XrlblColor, Me.XrlblOrderID, Me.XrlblProductID, Me.XrlblQty, Me.XrlblLineID})
+        Me.XrPageHeader.Height = 27
+        Me.XrPageHeader.Name = "XrPageHeader"
+        Me.XrPageHeader.BackColor = System.Drawing.Color.FromArgb(CType(CType(105, Byte), Integer), CType(CType(105, Byte), Integer), CType(CType(105, Byte), Integer))
+        Me.XrPageHeader.ParentStyleUsing.UseBackColor = False
+        '
+        'XrlblColor
+        '
+        Me.XrlblColor.Location = New System.Drawing.Point(9, 3)
+        Me.XrlblColor.Name = "XrlblColor"
+        Me.XrlblColor.Size = New System.Drawing.Size(67, 19)
+        Me.XrlblColor.Text = "Color"
+        Me.XrlblColor.Tag = "ID_cap_OrderDetailColor_Color"
+        Me.XrlblColor.ParentStyleUsing.UseFont = False
+        Me.XrlblColor.Font = New System.Drawing.Font("Arial", 9.75!, System.Drawing.FontStyle.Bold)
+        Me.XrlblColor.ParentStyleUsing.UseForeColor = False
+        Me.XrlblColor.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.XrlblColor.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'XrlblOrderID
+        '
+        Me.XrlblOrderID.Location = New System.Drawing.Point(83, 3)
+        Me.XrlblOrderID.Name = "XrlblOrderID"
+        Me.XrlblOrderID.Size = New System.Drawing.Size(67, 19)
+        Me.XrlblOrderID.Text = "OrderID"
+        Me.XrlblOrderID.Tag = "ID_cap_OrderDetailColor_OrderID"
+        Me.XrlblOrderID.ParentStyleUsing.UseFont = False
+        Me.XrlblOrderID.Font = New System.Drawing.Font("Arial", 9.75!, System.Drawing.FontStyle.Bold)
+        Me.XrlblOrderID.ParentStyleUsing.UseForeColor = False
+        Me.XrlblOrderID.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.XrlblOrderID.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'XrlblProductID
+        '
+        Me.XrlblProductID.Location = New System.Drawing.Point(156, 3)
+        Me.XrlblProductID.Name = "XrlblProductID"
+        Me.XrlblProductID.Size = New System.Drawing.Size(67, 19)
+        Me.XrlblProductID.Text = "ProductID"
+        Me.XrlblProductID.Tag = "ID_cap_OrderDetailColor_ProductID"
+        Me.XrlblProductID.ParentStyleUsing.UseFont = False
+        Me.XrlblProductID.Font = New System.Drawing.Font("Arial", 9.75!, System.Drawing.FontStyle.Bold)
+        Me.XrlblProductID.ParentStyleUsing.UseForeColor = False
+        Me.XrlblProductID.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.XrlblProductID.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'XrlblQty
+        '
+        Me.XrlblQty.Location = New System.Drawing.Point(229, 3)
+        Me.XrlblQty.Name = "XrlblQty"
+        Me.XrlblQty.Size = New System.Drawing.Size(67, 19)
+        Me.XrlblQty.Text = "Qty"
+        Me.XrlblQty.Tag = "ID_cap_OrderDetailColor_Qty"
+        Me.XrlblQty.ParentStyleUsing.UseFont = False
+        Me.XrlblQty.Font = New System.Drawing.Font("Arial", 9.75!, System.Drawing.FontStyle.Bold)
+        Me.XrlblQty.ParentStyleUsing.UseForeColor = False
+        Me.XrlblQty.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.XrlblQty.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'XrlblLineID
+        '
+        Me.XrlblLineID.Location = New System.Drawing.Point(303, 3)
+        Me.XrlblLineID.Name = "XrlblLineID"
+        Me.XrlblLineID.Size = New System.Drawing.Size(67, 19)
+        Me.XrlblLineID.Text = "Line ID"
+        Me.XrlblLineID.Tag = "ID_cap_OrderDetailColor_LineID"
+        Me.XrlblLineID.ParentStyleUsing.UseFont = False
+        Me.XrlblLineID.Font = New System.Drawing.Font("Arial", 9.75!, System.Drawing.FontStyle.Bold)
+        Me.XrlblLineID.ParentStyleUsing.UseForeColor = False
+        Me.XrlblLineID.ForeColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+        Me.XrlblLineID.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'XrDetail
+        '
+        Me.XrDetail.Controls.AddRange(New DevExpress.XtraReports.UI.XRControl() {Me.XrtxtColor, Me.XrlinColor, Me.XrtxtOrderID, Me.XrlinOrderID, Me.XrtxtProductID, Me.XrlinProductID, Me.XrtxtQty, Me.XrlinQty, Me.XrtxtLineID, Me.XrlinLineID})
+        Me.XrDetail.Height = 24
+        Me.XrDetail.Name = "XrDetail"
+        '
+        'XrtxtColor
+        '
+        Me.XrtxtColor.Location = New System.Drawing.Point(9, 0)
+        Me.XrtxtColor.Name = "XrtxtColor"
+        Me.XrtxtColor.Size = New System.Drawing.Size(67, 19)
+        Me.XrtxtColor.Text = ""
+        Me.XrtxtColor.Tag = "_Color"
+        Me.XrtxtColor.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'XrlinColor
+        '
+        Me.XrlinColor.Location = New System.Drawing.Point(9, 19)
+        Me.XrlinColor.Name = "XrlinColor"
+        Me.XrlinColor.Size = New System.Drawing.Size(67, 1)
+        Me.XrlinColor.LineWidth = 1
+        '
+        'XrtxtOrderID
+        '
+        Me.XrtxtOrderID.Location = New System.Drawing.Point(83, 0)
+        Me.XrtxtOrderID.Name = "XrtxtOrderID"
+        Me.XrtxtOrderID.Size = New System.Drawing.Size(67, 19)
+        Me.XrtxtOrderID.Text = ""
+        Me.XrtxtOrderID.Tag = "_OrderID"
+        Me.XrtxtOrderID.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'XrlinOrderID
+        '
+        Me.XrlinOrderID.Location = New System.Drawing.Point(83, 19)
+        Me.XrlinOrderID.Name = "XrlinOrderID"
+        Me.XrlinOrderID.Size = New System.Drawing.Size(66, 1)
+        Me.XrlinOrderID.LineWidth = 1
+        '
+        'XrtxtProductID
+        '
+        Me.XrtxtProductID.Location = New System.Drawing.Point(156, 0)
+        Me.XrtxtProductID.Name = "XrtxtProductID"
+        Me.XrtxtProductID.Size = New System.Drawing.Size(67, 19)
+        Me.XrtxtProductID.Text = ""
+        Me.XrtxtProductID.Tag = "_ProductID"
+        Me.XrtxtProductID.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'XrlinProductID
+        '
+        Me.XrlinProductID.Location = New System.Drawing.Point(156, 19)
+        Me.XrlinProductID.Name = "XrlinProductID"
+        Me.XrlinProductID.Size = New System.Drawing.Size(67, 1)
+        Me.XrlinProductID.LineWidth = 1
+        '
+        'XrtxtQty
+        '
+        Me.XrtxtQty.Location = New System.Drawing.Point(229, 0)
+        Me.XrtxtQty.Name = "XrtxtQty"
+        Me.XrtxtQty.Size = New System.Drawing.Size(67, 19)
+        Me.XrtxtQty.Text = ""
+        Me.XrtxtQty.Tag = "_Qty"
+        Me.XrtxtQty.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'XrlinQty
+        '
+        Me.XrlinQty.Location = New System.Drawing.Point(229, 19)
+        Me.XrlinQty.Name = "XrlinQty"
+        Me.XrlinQty.Size = New System.Drawing.Size(67, 1)
+        Me.XrlinQty.LineWidth = 1
+        '
+        'XrtxtLineID
+        '
+        Me.XrtxtLineID.Location = New System.Drawing.Point(303, 0)
+        Me.XrtxtLineID.Name = "XrtxtLineID"
+        Me.XrtxtLineID.Size = New System.Drawing.Size(67, 19)
+        Me.XrtxtLineID.Text = ""
+        Me.XrtxtLineID.Tag = "_LineID"
+        Me.XrtxtLineID.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'XrlinLineID
+        '
+        Me.XrlinLineID.Location = New System.Drawing.Point(303, 19)
+        Me.XrlinLineID.Name = "XrlinLineID"
+        Me.XrlinLineID.Size = New System.Drawing.Size(66, 1)
+        Me.XrlinLineID.LineWidth = 1
+        '
+        'XrPageFooter
+        '
+        Me.XrPageFooter.Controls.AddRange(New DevExpress.XtraReports.UI.XRControl() {Me.XrlblPrintDate_, Me.XrLine4, Me.XrtxtPage_, Me.XrtxtPageCount_, Me.XrlblOf_, Me.XrlblPage_})
+        Me.XrPageFooter.Height = 24
+        Me.XrPageFooter.Name = "XrPageFooter"
+        '
+        'XrlblPrintDate_
+        '
+        Me.XrlblPrintDate_.Location = New System.Drawing.Point(136, 6)
+        Me.XrlblPrintDate_.Name = "XrlblPrintDate_"
+        Me.XrlblPrintDate_.Size = New System.Drawing.Size(234, 18)
+        Me.XrlblPrintDate_.Text = "Printed On:"
+        Me.XrlblPrintDate_.Tag = ""
+        Me.XrlblPrintDate_.ParentStyleUsing.UseFont = False
+        Me.XrlblPrintDate_.Font = New System.Drawing.Font("Arial", 8.5!, System.Drawing.FontStyle.Bold)
+        '
+        'XrLine4
+        '
+        Me.XrLine4.Location = New System.Drawing.Point(0, 0)
+        Me.XrLine4.Name = "XrLine4"
+        Me.XrLine4.Size = New System.Drawing.Size(376, 2)
+        Me.XrLine4.LineWidth = 2
+        '
+        'XrtxtPage_
+        '
+        Me.XrtxtPage_.Location = New System.Drawing.Point(42, 6)
+        Me.XrtxtPage_.Name = "XrtxtPage_"
+        Me.XrtxtPage_.Size = New System.Drawing.Size(36, 18)
+        Me.XrtxtPage_.Text = ""
+        Me.XrtxtPage_.Tag = "_"
+        Me.XrtxtPage_.ParentStyleUsing.UseFont = False
+        Me.XrtxtPage_.Font = New System.Drawing.Font("Arial", 8.5!)
+        Me.XrtxtPage_.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'XrtxtPageCount_
+        '
+        Me.XrtxtPageCount_.Location = New System.Drawing.Point(96, 6)
+        Me.XrtxtPageCount_.Name = "XrtxtPageCount_"
+        Me.XrtxtPageCount_.Size = New System.Drawing.Size(30, 18)
+        Me.XrtxtPageCount_.Text = ""
+        Me.XrtxtPageCount_.Tag = "_"
+        Me.XrtxtPageCount_.ParentStyleUsing.UseFont = False
+        Me.XrtxtPageCount_.Font = New System.Drawing.Font("Arial", 8.5!)
+        Me.XrtxtPageCount_.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'XrlblOf_
+        '
+        Me.XrlblOf_.Location = New System.Drawing.Point(78, 6)
+        Me.XrlblOf_.Name = "XrlblOf_"
+        Me.XrlblOf_.Size = New System.Drawing.Size(18, 18)
+        Me.XrlblOf_.Text = "of"
+        Me.XrlblOf_.Tag = ""
+        Me.XrlblOf_.ParentStyleUsing.UseFont = False
+        Me.XrlblOf_.Font = New System.Drawing.Font("Arial", 8.5!)
+        '
+        'XrlblPage_
+        '
+        Me.XrlblPage_.Location = New System.Drawing.Point(0, 6)
+        Me.XrlblPage_.Name = "XrlblPage_"
+        Me.XrlblPage_.Size = New System.Drawing.Size(42, 18)
+        Me.XrlblPage_.Text = "Page"
+        Me.XrlblPage_.Tag = ""
+        Me.XrlblPage_.ParentStyleUsing.UseFont = False
+        Me.XrlblPage_.Font = New System.Drawing.Font("Arial", 8.5!)
+        Me.XrlblPage_.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'XrReportFooter
+        '
+        Me.XrReportFooter.Controls.AddRange(New DevExpress.XtraReports.UI.XRControl() {})
+        Me.XrReportFooter.Height = 0
+        Me.XrReportFooter.Name = "XrReportFooter"
+        '
+        'rptOrderDetailColors
+        '
+        Me.Bands.AddRange(New DevExpress.XtraReports.UI.Band() {Me.XrReportHeader, Me.XrPageHeader, Me.XrDetail, Me.XrPageFooter, Me.XrReportFooter})
+        Me.StyleSheet.Add("Normal", XrControlStyle6)
+        Me.StyleSheet.Add("Heading1", XrControlStyle5)
+        Me.StyleSheet.Add("Heading2", XrControlStyle4)
+        Me.StyleSheet.Add("Heading3", XrControlStyle3)
+        CType(Me, System.ComponentModel.ISupportInitialize).EndInit()
+
+    End Sub
+
+End Class

@@ -1,0 +1,10 @@
+Namespace Forms
+    ''' <summary>
+    ''' Child-record counterparts of IDataForm's Insert, Delete and Edit.
+    ''' </summary>
+    Public Interface IMasterDetailForm
+        Sub InsertChild()
+        Sub DeleteChild()
+        Sub EditChild()
+    End Interface
+End Namespace

@@ -1,0 +1,2 @@
+Partial Public Class SupplierForm
+End Class

@@ -1,0 +1,11 @@
+''' <summary>
+''' spmBrowse is 0, so it is the default of an unset value.
+''' </summary>
+Public Enum CXStartupMode
+	spmBrowse
+	spmSearch
+	spmEdit
+	spmEditAll
+	spmPGBrowse 'Page Browse
+
+End Enum
