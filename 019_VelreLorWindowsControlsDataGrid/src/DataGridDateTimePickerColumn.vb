@@ -243,7 +243,7 @@ Public Class DataGridDateTimePickerColumn
     '  Returns: Nothing.
     '
     ' *************************************************************************/
-    Protected Overrides Sub SetDataGridInColumn(ByVal Value As DataGrid)
+    Protected Overrides Sub SetDataGridInColumn(ByVal Value As System.Windows.Forms.DataGrid)
         ' The base class records the grid first; then the picker leaves any previous grid and
         ' becomes a child of this one, so its Bounds are in the grid's coordinates, and a
         ' Nothing grid leaves it detached.

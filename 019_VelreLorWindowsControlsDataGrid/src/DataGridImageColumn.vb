@@ -288,7 +288,7 @@ Public Class DataGridImageColumn
     '  PARAMETERS: value, the DataGrid that is being placed in the column.
     '  Returns:    Nothing
     ' *************************************************************************/
-    Protected Overrides Sub SetDataGridInColumn(ByVal Value As DataGrid)
+    Protected Overrides Sub SetDataGridInColumn(ByVal Value As System.Windows.Forms.DataGrid)
         ' The base class records the new grid first; then the toolbar moves from any previous
         ' grid into this one, so its Bounds are in that grid's coordinates, and a Nothing grid
         ' leaves it detached.
