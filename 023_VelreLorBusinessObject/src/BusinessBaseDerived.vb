@@ -846,7 +846,7 @@ Public MustInherit Class BusinessBaseDerived
                        lCXLinkProperty = CXLinkPropertyAttribute.GetLinkProperties(pi)
                        If Not lCXLinkProperty Is Nothing Then
                            For i = 0 To UBound(lCXLinkProperty)
-                               Dim ldbf As DBFField
+                               Dim ldbf As FieldInfo
 
                                ldbf = DBFunctions.PropertyToField(DBFunctions.GetProperty(objActualType, lCXLinkProperty(i).ChildProperty), Me)
                                ' CallByName reads the parent property late-bound, so a

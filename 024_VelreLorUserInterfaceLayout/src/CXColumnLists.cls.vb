@@ -24,7 +24,7 @@ Public Class CXColumnLists
 	''' <summary>
 	''' Zero-based index into the CollectionBase list.
 	''' </summary>
-	Public ReadOnly Property Item(ByVal Index As Integer) As CXColumnList
+	Default Public ReadOnly Property Item(ByVal Index As Integer) As CXColumnList
 		Get
 			Item = List.Item(Index)
 		End Get
@@ -33,7 +33,7 @@ Public Class CXColumnLists
 	''' <summary>
 	''' Linear scan by Name with =; returns the first match, or Nothing when there is none.
 	''' </summary>
-	Public ReadOnly Property Item(ByVal vData As String) As CXColumnList
+	Default Public ReadOnly Property Item(ByVal vData As String) As CXColumnList
 		Get
 			Dim TmpItem As CXColumnList
 			For Each TmpItem In List

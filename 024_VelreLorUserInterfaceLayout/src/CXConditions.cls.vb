@@ -17,7 +17,7 @@ Public Class CXConditions
 		End Set
 	End Property
 
-	Public ReadOnly Property Item(ByVal Index As Integer) As CXCondition
+	Default Public ReadOnly Property Item(ByVal Index As Integer) As CXCondition
 		Get
 			Item = List.Item(Index)
 		End Get
@@ -27,7 +27,7 @@ Public Class CXConditions
 	''' <summary>
 	''' Returns the first condition whose Name equals vData by =, otherwise Nothing.
 	''' </summary>
-	Public ReadOnly Property Item(ByVal vData As String) As CXCondition
+	Default Public ReadOnly Property Item(ByVal vData As String) As CXCondition
 		Get
 			Dim TmpItem As CXCondition
 			For Each TmpItem In List

@@ -487,6 +487,9 @@ Public Class CXObjectLay
             End If
         End Get
     End Property
+    Friend Property FormatStyleInternal As CXFormatStyle
+    Friend Property HeaderFormatStyleInternal As CXFormatStyle
+    Friend Property ReadOnlyFormatStyleInternal As CXFormatStyle
     Public Property UseOddEvenColor() As Boolean
         Get
             Return mblnUseOddEvenColor

@@ -7,5 +7,7 @@ Public Enum CXStartupMode
 	spmEdit
 	spmEditAll
 	spmPGBrowse 'Page Browse
+	Collection
+	Listing
 
 End Enum

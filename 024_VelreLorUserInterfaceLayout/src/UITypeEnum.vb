@@ -5,4 +5,6 @@ Public Enum UITypeEnum
 	utListForm
 	utFormOnly
 	utListOnly
+	Lookup
+	BackendOnly
 End Enum

@@ -15,7 +15,7 @@ Namespace CustomAttribute
                 If blnFieldOnly Then
                     strSQL = strSQL & dbAttrib.FieldOnlySQL & ", "
                 Else
-                    strSQL = strSQL & dbAttrib.Item(DBTableName) & ", "
+                    strSQL = strSQL & dbAttrib.FieldSQL(DBTableName) & ", "
                 End If
             End While
 

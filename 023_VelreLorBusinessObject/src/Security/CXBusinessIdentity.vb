@@ -155,7 +155,7 @@ Namespace Security
 
                     cm.CommandText = CleanSQL("SELECT [_Users].UserID FROM [_Users] WHERE [_Users].Username=@User AND [_Users].[Password]=@pw")
 
-                    CType(da, Data.Common.DbDataAdapter).Fill(ds, "_Users")
+                    CType(da, System.Data.Common.DbDataAdapter).Fill(ds, "_Users")
 
                     If ds.Tables(0).Rows.Count > 0 Then
 
@@ -164,7 +164,7 @@ Namespace Security
                         If crit.NewPassword IsNot Nothing Then
                             'a new password is given
                             cm.Parameters.Clear()
-                            Dim prm As Data.IDataParameter = cm.CreateParameter
+                            Dim prm As System.Data.IDataParameter = cm.CreateParameter
                             prm.ParameterName = DBFunctions.pMark & "pw"
                             prm.Value = crit.NewPassword
                             cm.Parameters.Add(prm)
@@ -178,7 +178,7 @@ Namespace Security
 
                         cm.Parameters.Clear()
 
-                        Dim prmT As Data.IDataParameter = cm.CreateParameter
+                        Dim prmT As System.Data.IDataParameter = cm.CreateParameter
                         prmT.ParameterName = DBFunctions.pMark & "UserID"
                         prmT.Value = ds.Tables(0).DefaultView.Item(0).Item(0)
                         cm.Parameters.Add(prmT)
@@ -189,11 +189,11 @@ Namespace Security
 
                         cm.CommandText = CleanSQL("SELECT [_Groups].UserGroupName FROM [_UserGroups] INNER JOIN [_Groups] ON [_UserGroups].UserGroupID = [_Groups].UserGroupID WHERE [_UserGroups].UserID = @UserID")
 
-                        CType(da, Data.Common.DbDataAdapter).Fill(ds, "_UserGroups")
+                        CType(da, System.Data.Common.DbDataAdapter).Fill(ds, "_UserGroups")
 
                         cm.CommandText = CleanSQL("SELECT [_Privileges].ObjectName, [_Privileges].ReadOK, [_Privileges].WriteOK, [_Privileges].DeleteOK, [_Privileges].InsertOK, [_Privileges].WritablePropertyList, [_Privileges].ReadablePropertyList, [_Privileges].InsertablePropertyList, [_Privileges].CustomList FROM ([_UserGroups] INNER JOIN [_Groups] ON  [_UserGroups].UserGroupID = [_Groups].UserGroupID) INNER JOIN [_Privileges] ON [_Groups].UserGroupID = [_Privileges].UserGroupID WHERE [_UserGroups].UserID = @UserID")
 
-                        CType(da, Data.Common.DbDataAdapter).Fill(ds, "_Privileges")
+                        CType(da, System.Data.Common.DbDataAdapter).Fill(ds, "_Privileges")
                         mUsername = crit.Username
                     Else
                         mUsername = ""
@@ -235,7 +235,7 @@ Namespace Security
 
         Private Sub CreateParameters(ByVal crit As Criteria, ByVal cm As IDbCommand, ByVal CreateOutputPrm As Boolean)
             If DBFunctions.pMark = String.Empty Then DBFunctions.pMark = "@"
-            Dim prm As Data.IDbDataParameter = cm.CreateParameter
+            Dim prm As System.Data.IDbDataParameter = cm.CreateParameter
             prm.ParameterName = DBFunctions.pMark & "user"
             prm.Value = crit.Username
             cm.Parameters.Add(prm)

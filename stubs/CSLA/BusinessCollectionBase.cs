@@ -1,0 +1,235 @@
+// Stands in for the CSLA business framework: base of editable collections of child business objects.
+using System;
+using System.Collections;
+using System.ComponentModel;
+using System.Reflection;
+
+namespace CSLA
+{
+    [Serializable]
+    public abstract class BusinessCollectionBase : Core.SortableCollectionBase, ICloneable
+    {
+        // Items removed from the list; the next save deletes them from the database.
+        protected DeletedCollection deletedList = new DeletedCollection();
+
+        private bool mIsChild;
+        private readonly Stack mStateStack = new Stack();
+
+        [Serializable]
+        public class DeletedCollection : CollectionBase
+        {
+            public BusinessBase this[int index] { get { return (BusinessBase)List[index]; } }
+
+            public void Add(BusinessBase item) { List.Add(item); }
+
+            public void Remove(BusinessBase item) { List.Remove(item); }
+
+            public bool Contains(BusinessBase item) { return List.Contains(item); }
+
+            internal void SetItems(ArrayList items)
+            {
+                InnerList.Clear();
+                InnerList.AddRange(items);
+            }
+        }
+
+        protected BusinessCollectionBase()
+        {
+        }
+
+        protected bool IsChild { get { return mIsChild; } }
+
+        protected void MarkAsChild()
+        {
+            mIsChild = true;
+        }
+
+        public bool IsDirty
+        {
+            get
+            {
+                if (deletedList.Count > 0)
+                    return true;
+                foreach (BusinessBase child in InnerList)
+                    if (child.IsDirty)
+                        return true;
+                return false;
+            }
+        }
+
+        public bool IsValid
+        {
+            get
+            {
+                foreach (BusinessBase child in InnerList)
+                    if (!child.IsValid)
+                        return false;
+                return true;
+            }
+        }
+
+        public bool Contains(BusinessBase item)
+        {
+            return InnerList.Contains(item);
+        }
+
+        public bool ContainsDeleted(BusinessBase item)
+        {
+            return deletedList.Contains(item);
+        }
+
+        #region Collection hooks
+
+        protected override void OnRemove(int index, object value)
+        {
+            base.OnRemove(index, value);
+            if (!ActivelySorting)
+                deletedList.Add((BusinessBase)value);
+        }
+
+        // Clear deletes every item, as removing each one would.
+        protected override void OnClear()
+        {
+            base.OnClear();
+            if (ActivelySorting)
+                return;
+            foreach (BusinessBase child in InnerList)
+            {
+                MarkChildDeleted(child);
+                deletedList.Add(child);
+            }
+        }
+
+        // Uses the most derived parameterless MarkDeleted, so a subclass that redeclares it
+        // (e.g. to cascade to its own children) is honoured.
+        private static void MarkChildDeleted(BusinessBase child)
+        {
+            for (Type type = child.GetType(); type != null; type = type.BaseType)
+            {
+                MethodInfo method = type.GetMethod("MarkDeleted", BindingFlags.Instance | BindingFlags.Public | BindingFlags.NonPublic | BindingFlags.DeclaredOnly, null, Type.EmptyTypes, null);
+                if (method != null)
+                {
+                    try
+                    {
+                        method.Invoke(child, null);
+                    }
+                    catch (TargetInvocationException ex)
+                    {
+                        DataPortal.Rethrow(ex);
+                    }
+                    return;
+                }
+            }
+        }
+
+        #endregion
+
+        #region Undo
+
+        public void BeginEdit()
+        {
+            CopyState();
+        }
+
+        public void CancelEdit()
+        {
+            UndoChanges();
+        }
+
+        public void ApplyEdit()
+        {
+            AcceptChanges();
+        }
+
+        internal void CopyState()
+        {
+            foreach (BusinessBase child in InnerList)
+                UndoableBase.CascadeCopy(child);
+            foreach (BusinessBase child in deletedList)
+                UndoableBase.CascadeCopy(child);
+            mStateStack.Push(new ArrayList[] { new ArrayList(InnerList), new ArrayList(deletedList) });
+        }
+
+        // Items get their own values back; items added since BeginEdit go, removed ones return.
+        internal void UndoChanges()
+        {
+            ArrayList all = new ArrayList(InnerList);
+            foreach (object child in deletedList)
+                if (!all.Contains(child))
+                    all.Add(child);
+            foreach (BusinessBase child in all)
+                UndoableBase.CascadeUndo(child);
+
+            if (mStateStack.Count == 0)
+            {
+                OnListChanged(new ListChangedEventArgs(ListChangedType.Reset, 0));
+                return;
+            }
+            ArrayList[] state = (ArrayList[])mStateStack.Pop();
+            InnerList.Clear();
+            InnerList.AddRange(state[0]);
+            deletedList.SetItems(state[1]);
+            OnListChanged(new ListChangedEventArgs(ListChangedType.Reset, 0));
+        }
+
+        internal void AcceptChanges()
+        {
+            foreach (BusinessBase child in InnerList)
+                UndoableBase.CascadeAccept(child);
+            foreach (BusinessBase child in deletedList)
+                UndoableBase.CascadeAccept(child);
+            if (mStateStack.Count > 0)
+                mStateStack.Pop();
+        }
+
+        #endregion
+
+        #region Save and clone
+
+        public virtual object Save()
+        {
+            if (!IsValid)
+                throw new ValidationException("Object is not valid and can not be saved");
+            if (IsDirty)
+                return DataPortal.Update(this);
+            return this;
+        }
+
+        public object Clone()
+        {
+            using (System.IO.MemoryStream buffer = new System.IO.MemoryStream())
+            {
+                System.Runtime.Serialization.Formatters.Binary.BinaryFormatter formatter = new System.Runtime.Serialization.Formatters.Binary.BinaryFormatter();
+                formatter.Serialize(buffer, this);
+                buffer.Position = 0;
+                return formatter.Deserialize(buffer);
+            }
+        }
+
+        #endregion
+
+        #region Data portal methods
+
+        protected virtual void DataPortal_Create(object Criteria)
+        {
+            throw new NotSupportedException("Invalid operation - create not allowed");
+        }
+
+        protected virtual void DataPortal_Fetch(object Criteria)
+        {
+            throw new NotSupportedException("Invalid operation - fetch not allowed");
+        }
+
+        protected virtual void DataPortal_Update()
+        {
+            throw new NotSupportedException("Invalid operation - update not allowed");
+        }
+
+        protected virtual void DataPortal_Delete(object Criteria)
+        {
+            throw new NotSupportedException("Invalid operation - delete not allowed");
+        }
+
+        #endregion
+    }
+}
