@@ -183,6 +183,7 @@ End Class
 <Serializable()> Public Delegate Sub CXToolbarEventHandler(ByVal sender As Object, ByVal e As CXToolbarEventArgs)
 
 Partial Public Class SwitchboardItem : Inherits CXViewStateItemBase
+    Friend Owner As SwitchboardItems
     ''' <summary>
     ''' Only arguments that are not Nothing are written. Passing Nothing leaves that key absent
     ''' from view state, so its getter keeps returning the default.
@@ -293,6 +294,9 @@ Partial Public Class SwitchboardItem : Inherits CXViewStateItemBase
 End Class
 
 Partial Public Class SwitchboardGroup : Inherits CXViewStateItemBase : Implements INamingContainer
+    Friend Owner As SwitchboardGroups
+    Private mItems As SwitchboardItems
+    Private mobjTemplate As ITemplate
 
     ' internal object 
     <PersistenceMode(PersistenceMode.InnerProperty), DefaultValue(""), Category("Data"), TemplateContainerAttribute(GetType(SWPanel))> Public Property ItemTemplate() As ITemplate
@@ -453,6 +457,8 @@ Partial Public Class SwitchboardGroup : Inherits CXViewStateItemBase : Implement
 End Class
 
 <ParseChildren(True)> Partial Public Class CXToolbarButton : Inherits CXViewStateItemBase
+    Public Enum CXToolbarButtonStyleConstants : ctbsButton : ctbsText : End Enum
+    Friend Owner As CXToolbarButtons
     Sub New()
         MyBase.New()
         Owner = Nothing
@@ -564,6 +570,8 @@ End Class
     End Property
 End Class
 Partial Public Class CXViewStateItemBase : Implements IStateManager
+    Private _viewState As StateBag
+    Private _isTrackingViewState As Boolean
 
     Sub New()
         MyBase.New()
@@ -626,7 +634,6 @@ Partial Public Class CXViewStateItemBase : Implements IStateManager
     End Sub
 End Class
 
-<ToolboxData("<{0}:CXSearch runat=server></{0}:CXSearch>")> _
 Partial Public Class CXSearch : Inherits WebControl
     Implements IPostBackEventHandler
     ''' <summary>

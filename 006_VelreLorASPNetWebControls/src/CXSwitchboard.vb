@@ -13,6 +13,7 @@ Partial Public Class SwitchboardItems
     ''' Set to True by TrackViewState and never reset here; reported through IsTrackingViewState.
     ''' </summary>
     Private _isTrackingViewState As Boolean
+    Friend Owner As SwitchboardGroup
 
     ''' <summary>
     ''' Takes the group that owns these items. LinkItem later reaches that group through an item's

@@ -91,7 +91,7 @@ Public Class ReflectionHelper
                 If aProp.DeclaringType Is objType Then
                     aField = CXDBFieldAttribute.GetDBFieldInfo(aProp)
                     If Not aField Is Nothing _
-                    AndAlso (Not ((aField.Flags And FieldFlags.IsPrimaryKey) = 0)) Then
+                    AndAlso (Not ((aField.Flags And CXDBFieldFlags.IsPrimaryKey) = 0)) Then
                         htReturn.Add(aProp.Name, aProp.GetValue(objBO, Nothing))
                     End If
 

@@ -475,9 +475,9 @@ Public Class CXWebDataForm
         objObjLay = Proxy.GetLayout.CXObjectLays(strObjectName)
 
         ' Each related lookup name is taken as a method name on the lookup object and called with
-        ' RefreshNow.
+        ' ccReset, which reruns the lookup query, and no parameter values.
         For Each strLookupName In objObjLay.RelatedLookupNames
-            ReflectionHelper.CallMethod(Proxy.GetLookup, strLookupName, CXLookupCallTypeConstants.RefreshNow)
+            ReflectionHelper.CallMethod(Proxy.GetLookup, strLookupName, CXLookupCallTypeConstants.ccReset, Nothing)
         Next
     End Sub
 

@@ -16,7 +16,7 @@ Public Class CXWebFormBase
     ''' "StringRoot", which is the type name String plus the suffix Root. If the setting is missing,
     ''' Nothing cannot be stored, so the setting is read again on every call.
     ''' </summary>
-    Public Function GetRoot() As String
+    Public Function GetRoot() As String Implements ICXWebBase.GetRoot
         '-------------------------------------------------------
         'Retrieve AppRoot setting from Web.config and cache it
         '-------------------------------------------------------
