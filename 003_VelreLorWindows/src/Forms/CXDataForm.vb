@@ -418,8 +418,8 @@ Namespace Forms
                 End Try
 
                 ' Prompt-form controls are initialised from the field's bound-object names. Only
-                ' other controls whose category is DropDownBox get a lookup list, always with the
-                ' Master call type.
+                ' other controls whose category is fcComboListEdit get a lookup list, always with the
+                ' ccCache call type.
                 If TypeOf EditControl Is CXPromptForm Then
                     Dim PromptEdit As CXPromptForm
                     PromptEdit = CType(EditControl, CXPromptForm)
@@ -430,10 +430,10 @@ Namespace Forms
                     End If
                     PromptEdit = Nothing
                 Else
-                    ' Categories other than DropDownBox get no list loading here.
+                    ' Categories other than fcComboListEdit get no list loading here.
                     Select Case objectField.FieldControlCategory
-                        Case FieldControlCategoryEnum.DropDownBox
-                            LoadComboControl(BusinessObject.CXLookupCallTypeConstants.Master, EditControl, PropertyName, ComboLoader)
+                        Case FieldControlCategoryEnum.fcComboListEdit
+                            LoadComboControl(BusinessObject.CXLookupCallTypeConstants.ccCache, EditControl, PropertyName, ComboLoader)
                     End Select
                 End If
 
@@ -445,11 +445,11 @@ Namespace Forms
                         ' 0, which is HorizontalAlignment.Left.
                         Dim HAlign As HorizontalAlignment
                         Select Case objectField.FieldControlAlign
-                            Case FieldControlAlignEnum.AlignLeft
+                            Case FieldControlAlignEnum.fcLeft
                                 HAlign = HorizontalAlignment.Left
-                            Case FieldControlAlignEnum.AlignRight
+                            Case FieldControlAlignEnum.fcRight
                                 HAlign = HorizontalAlignment.Right
-                            Case FieldControlAlignEnum.AlignCenter
+                            Case FieldControlAlignEnum.fcCenter
                                 HAlign = HorizontalAlignment.Center
                         End Select
                         args(0) = HAlign
@@ -551,7 +551,7 @@ Namespace Forms
                     ' The row's type must expose a static LoadListFromObj taking the object and a
                     ' flag. After saving, the standalone form calls LoadBindChildGrids to reload
                     ' and rebind this parent's grids.
-                    bc = CSLA.ReflectionHelper.CallStaticMethod(bo.GetType(), "LoadListFromObj", New Object() {bo, True})
+                    bc = ReflectionHelper.CallStaticMethod(bo.GetType(), "LoadListFromObj", New Object() {bo, True})
                     ChildForm = mobjApp.LoadForm(bc, 0, Nothing, AddressOf Me.LoadBindChildGrids, CXDataFormType.cdfStandalone)
                 End If
                 '// pass the GridPosition when loading a detail child dataform to the newest child
@@ -825,7 +825,7 @@ Namespace Forms
                     bm.MakeTransparent(System.Drawing.Color.Magenta)
                 End If
                 MyBase.GetToolbarService.AddButton(BK_DESIGN, Nothing, bm, Nothing, "Close", True, _
-                                                   False, BusinessObject.CXPermissionsActions.Edit)
+                                                   False, ToolButtonType.tbDefault)
             End If
         End Sub
 

@@ -1095,9 +1095,9 @@ Partial Public Class CXWinFormBase
 
                 ' Row menu visibility comes from the layout alone and does not change with edit or
                 ' browse mode.
-                .MenuVisible(BK_ADDROW) = Not Me.IsButtonHidden(BK_ADDROW)
-                .MenuVisible(BK_EDITROW) = Not Me.IsButtonHidden(BK_EDITROW)
-                .MenuVisible(BK_DELETEROW) = Not Me.IsButtonHidden(BK_DELETEROW)
+                .ButtonVisibility(BK_ADDROW) = Not Me.IsButtonHidden(BK_ADDROW)
+                .ButtonVisibility(BK_EDITROW) = Not Me.IsButtonHidden(BK_EDITROW)
+                .ButtonVisibility(BK_DELETEROW) = Not Me.IsButtonHidden(BK_DELETEROW)
 
             End With
         End If

@@ -14,5 +14,6 @@ Namespace Forms
         Sub AddGroup(ByVal Key As String, ByVal Caption As String, ByVal Img As Object, ByVal UseLargeImage As Boolean)
         Sub AddGroupItem(ByVal Key As String, ByVal Caption As String, ByVal Img As Object, ByVal ParentKey As String)
         Function IsGroupExisted(ByVal Key As String) As Boolean
+        Property ImageList() As System.Windows.Forms.ImageList
     End Interface
 End Namespace

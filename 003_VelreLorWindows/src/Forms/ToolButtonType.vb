@@ -9,6 +9,11 @@ Public Enum ToolButtonType
     ''' </summary>
     tbMenu = 98
     tbWindowList = 99
+    Radio = tbButtonGroup
+    CheckLeft = tbCheck
+    CheckRight = tbCheck
+    MenuRoot = tbMenu
+    MdiChildListMenu = tbWindowList
 End Enum 'ToolButtonType
 
 

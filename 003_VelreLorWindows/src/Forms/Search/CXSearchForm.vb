@@ -106,26 +106,26 @@ Public Class CXSearchForm
             Dim fieldtype As VelreLor.UserInterface.Layout.FieldTypeEnum = CType(dr(6), VelreLor.UserInterface.Layout.FieldTypeEnum)
 
             Select Case fieldtype
-                Case VelreLor.UserInterface.Layout.FieldTypeEnum.cxFieldTypeBoolean
+                Case VelreLor.UserInterface.Layout.FieldTypeEnum.ftBoolean
                     Return CBool(strValue)
-                Case VelreLor.UserInterface.Layout.FieldTypeEnum.cxFieldTypeCurrency
+                Case VelreLor.UserInterface.Layout.FieldTypeEnum.ftCurrency
                     Return Decimal.Parse(strValue)
-                Case VelreLor.UserInterface.Layout.FieldTypeEnum.cxFieldTypeDate
+                Case VelreLor.UserInterface.Layout.FieldTypeEnum.ftDate
                     Return Date.Parse(strValue)
-                Case VelreLor.UserInterface.Layout.FieldTypeEnum.cxFieldTypeDecimal
+                Case VelreLor.UserInterface.Layout.FieldTypeEnum.ftDecimal
                     Return Decimal.Parse(strValue)
-                Case VelreLor.UserInterface.Layout.FieldTypeEnum.cxFieldTypeDouble
+                Case VelreLor.UserInterface.Layout.FieldTypeEnum.ftDouble
                     Return Double.Parse(strValue)
-                Case VelreLor.UserInterface.Layout.FieldTypeEnum.cxFieldTypeGUID
+                Case VelreLor.UserInterface.Layout.FieldTypeEnum.ftGUID
                     Dim gid As New Guid(strValue)
                     Return gid
-                Case VelreLor.UserInterface.Layout.FieldTypeEnum.cxFieldTypeLong
+                Case VelreLor.UserInterface.Layout.FieldTypeEnum.ftInt64
                     Return CLng(strValue)
-                Case VelreLor.UserInterface.Layout.FieldTypeEnum.cxFieldTypeShort
+                Case VelreLor.UserInterface.Layout.FieldTypeEnum.ftInteger
                     Return CShort(strValue)
-                Case VelreLor.UserInterface.Layout.FieldTypeEnum.cxFieldTypeInteger
+                Case VelreLor.UserInterface.Layout.FieldTypeEnum.ftLong
                     Return CInt(strValue)
-                Case VelreLor.UserInterface.Layout.FieldTypeEnum.cxFieldTypeSingle
+                Case VelreLor.UserInterface.Layout.FieldTypeEnum.ftSingle
                     Return Single.Parse(strValue)
                 Case Else
                     Return strValue
@@ -169,7 +169,7 @@ Public Class CXSearchForm
 
             ' Groups are combined with OR. Conditions inside each nested collection keep that
             ' collection's own AndOrOper.
-            objFilters.AndOrOper = CType(CXFilters.AndOrTypeConstants.cxFilterOr, CXFilters.AndOrTypeConstants)
+            objFilters.AndOrOper = CType(CXFilters.AndOrTypeConstants.atOR, CXFilters.AndOrTypeConstants)
 
             For Each dt In mobjDS.Tables
                 objSubFilters = New CXFilters
@@ -360,7 +360,7 @@ Public Class CXSearchForm
                 dr(1) = objFld.DefaultSearchOperator
                 dr(4) = objFld.FieldCaptionText
                 Select Case objFld.FieldControlCategory
-                    Case FieldControlCategoryEnum.cxFieldControlDatePicker, FieldControlCategoryEnum.cxFieldControlDateTimePicker
+                    Case FieldControlCategoryEnum.fcCalendar, FieldControlCategoryEnum.fcTime
                         dr(5) = True
                     Case Else
                         dr(5) = False
@@ -410,7 +410,7 @@ Public Class CXSearchForm
                 dr(3) = objFilter.Value2
                 dr(4) = objFld.FieldCaptionText
                 Select Case objFld.FieldControlCategory
-                    Case FieldControlCategoryEnum.cxFieldControlDatePicker, FieldControlCategoryEnum.cxFieldControlDateTimePicker
+                    Case FieldControlCategoryEnum.fcCalendar, FieldControlCategoryEnum.fcTime
                         dr(5) = True
                     Case Else
                         dr(5) = False
@@ -584,9 +584,9 @@ Public Class CXSearchForm
         Dim objFld As CXField
         objFld = objClass.Columns(objClass.GetNameByFieldNameIncludeTableName(strFieldName))
 
-        If objFld.FieldControlCategory = FieldControlCategoryEnum.cxFieldControlComboBox Then
+        If objFld.FieldControlCategory = FieldControlCategoryEnum.fcComboListEdit Then
             Try
-                objDV = objFld.FieldLookupDomain(mobjApp.CreateObjectEx(mstrObjectName), CXLookupCallTypeConstants.cxFetchAllLookupData)
+                objDV = objFld.FieldLookupDomain(mobjApp.CreateObjectEx(mstrObjectName), CXLookupCallTypeConstants.ccCache)
                 objDV.RowFilter = String.Empty
                 ' The first caller receives the cached view itself; later callers get copies.
                 mobjLookups.Add(strFieldName, objDV)
@@ -628,7 +628,7 @@ Public Class CXSearchForm
         Next
     End Sub
 
-    Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
         EndEdit()
     End Sub
 

@@ -41,7 +41,7 @@ Partial Public Class SearchComboBox
         End Set
     End Property
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox1.Click
         Me.ComboBox1.SelectedValue = DBNull.Value
     End Sub
 
