@@ -12,7 +12,7 @@ Public Class BusinessPropertyDescriptor
 	End Sub
 	Protected Overrides ReadOnly Property StringResourceManager() As Resources.ResourceManager
 		Get
-			Return NorthWindCX.BusinessObject.mGlobal.gResourceManager
+			Return NorthWindCX.mGlobal.gResourceManager
 		End Get
 	End Property
 End Class

@@ -546,7 +546,7 @@ Public MustInherit Class OrderBase_
     ''' The flags mark OrderID as the auto-increment primary key, hidden from users. It is the
     ''' key used by Fetch, Load and Delete.
     ''' </summary>
-    <CXDBField(DBFieldName:="OrderID", DataType:=3, Size:=4, Flags:=CXDBFieldFlags.cxfldPrimaryKey + CXDBFieldFlags.cxfldAutoIncrement + CXDBFieldFlags.cxfldHideForUser + CXDBFieldFlags.cxfldSupportsFormContentCreation), _
+    <CXDBField(DBFieldName:="OrderID", DataType:=3, Size:=4, Flags:=CXDBFieldFlags.IsPrimaryKey + CXDBFieldFlags.Identity), _
     BusinessProperty("ID_cap_Order_OrderID")> _
     Public Overridable ReadOnly Property OrderID() As Int32
         Get

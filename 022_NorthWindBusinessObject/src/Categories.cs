@@ -6,7 +6,7 @@ using System;
 using VelreLor.BusinessObject;
 using VelreLor.BusinessObject.CustomAttribute;
 using CSLA;
-using CSLA.BrokenRules;
+using static CSLA.BrokenRules;
 using VelreLor.BusinessObject.Filters;
 
 namespace NorthWind.BusinessObject

@@ -10,7 +10,7 @@ using System.ComponentModel;
 using VelreLor.BusinessObject;
 using VelreLor.BusinessObject.Filters;
 using CSLA;
-using CSLA.BrokenRules;
+using static CSLA.BrokenRules;
 
 namespace NorthWind.BusinessObject
 {

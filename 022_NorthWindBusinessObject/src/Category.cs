@@ -7,7 +7,7 @@ using System.ComponentModel;
 using VelreLor.BusinessObject;
 using VelreLor.BusinessObject.CustomAttribute;
 using CSLA;
-using CSLA.BrokenRules;
+using static CSLA.BrokenRules;
 
 namespace NorthWind.BusinessObject
 {

@@ -12,7 +12,7 @@ using System.Resources;
 using VelreLor.BusinessObject;
 using VelreLor.BusinessObject.CustomAttribute;
 using CSLA;
-using CSLA.BrokenRules;
+using static CSLA.BrokenRules;
 using System.ComponentModel;
 
 namespace NorthWind.BusinessObject
@@ -56,25 +56,25 @@ namespace NorthWind.BusinessObject
         // ********** Properties  ********************************
 
         [BusinessPropertyAttribute("ID_cap_Category_CategoryID")]
-        [CXDBFieldAttribute(DBFieldName = "CategoryID", DataType = DBType.adInteger, Size = 4, Flags = CXDBFieldFlags.adFldMayDefer | CXDBFieldFlags.adFldUnknownUpdatable | CXDBFieldFlags.adFldFixed | CXDBFieldFlags.adFldIsNullable)]
+        [CXDBFieldAttribute(DBFieldName = "CategoryID", DataType = ADODB.DataTypeEnum.adInteger, Size = 4, Flags = CXDBFieldFlags.PrimaryKey | CXDBFieldFlags.Identity)]
         public virtual int CategoryID { get { if (IsReadOK("CategoryID")) { return mlngCategoryID; } else { return 0; } } }
 
 
         // mstrDescription
         [BusinessPropertyAttribute("ID_cap_Category_Description")]
         [NullValueAttribute("")]
-        [CXDBFieldAttribute(DBFieldName = "Description", DataType = DBType.adLongVarWChar, Size = 536870910)]
+        [CXDBFieldAttribute(DBFieldName = "Description", DataType = ADODB.DataTypeEnum.adLongVarWChar, Size = 536870910)]
         public virtual string Description { get {if (IsReadOK("Description")){return mstrDescription;} else {return string.Empty;}} set { if (!IsWriteOK("Description")){return;} if (!Object.Equals(mstrDescription, value)) { mstrDescription = value; if (!mblnIgnoreCheckRules) { BrokenRules.CheckRules("Description"); MarkDirty("Description");}}}}
         // mstrCategoryName
         [BusinessPropertyAttribute("ID_cap_Category_CategoryName")]
         [NullValueAttribute("")]
-        [CXDBFieldAttribute(DBFieldName = "CategoryName", DataType = DBType.adVarWChar, Size = 15)]
+        [CXDBFieldAttribute(DBFieldName = "CategoryName", DataType = ADODB.DataTypeEnum.adVarWChar, Size = 15)]
         [CXRuleAttribute("rlCategoryName")]
         public virtual string CategoryName { get {if (IsReadOK("CategoryName")){return mstrCategoryName;} else {return string.Empty;}} set { if (!IsWriteOK("CategoryName")){return;} if (!Object.Equals(mstrCategoryName, value)) { mstrCategoryName = value; if (!mblnIgnoreCheckRules) { BrokenRules.CheckRules("CategoryName"); MarkDirty("CategoryName");}}}}
 
         
         // mbytPicture_
-        [CXDBFieldAttribute(DBFieldName = "Picture", DataType = DBType.adLongVarBinary, Size = 1073741823)]
+        [CXDBFieldAttribute(DBFieldName = "Picture", DataType = ADODB.DataTypeEnum.adLongVarBinary, Size = 1073741823)]
         [Browsable(false)]
         public virtual byte[] Picture_ {
             get{if (IsReadOK("Picture_")) { return mbytPicture_; } else { return null; }}
@@ -127,7 +127,7 @@ namespace NorthWind.BusinessObject
             return (Category)CSLA.DataPortal.Fetch(new Criteria(typeof(Category), nLevel, "CategoryID", vCategoryID));
         }
 
-        public static Categories LoadList(CXFilters _Filters, int nLevel)
+        public static Categories LoadList(VelreLor.BusinessObject.Filters.CXFilters _Filters, int nLevel)
         {
             return CategoriesBase_.Fetch(_Filters, nLevel);
         }
@@ -160,7 +160,7 @@ namespace NorthWind.BusinessObject
 
         // ********** Validation  ********************************
 
-        protected virtual void AddBusinessRules()
+        protected override void AddBusinessRules()
         {
             // Base rules are added first, then the target object is set before this class adds its
             // own rules.

@@ -12,9 +12,6 @@ using System;
 
 using CSLA;
 using System.Security.Principal;
-using VelreLor.Common;
-using VelreLor.Common.Framework;
-using VelreLor.DBSupport;
 using VelreLor.BusinessObject;
 using VelreLor.BusinessObject.Filters;
 using VelreLor.BusinessObject.CustomAttribute;
@@ -518,7 +515,7 @@ namespace NorthWind.BusinessObject
         /// This method is called by the .ctor() in order to add any business specific
         /// validation rules to the base rule set.
         /// </summary>
-        protected virtual void AddBusinessRules()
+        protected override void AddBusinessRules()
         {
             // Base rules are added first, then SetTargetObject points BrokenRules at this instance
             // so that rule handlers check its fields.

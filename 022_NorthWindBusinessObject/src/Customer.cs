@@ -717,7 +717,7 @@ namespace NorthWind.BusinessObject
         /// registered. The final CheckRules, skipped when mblnIgnoreCheckRules is set, then
         /// validates every registered rule at once.
         /// </summary>
-        protected virtual void AddBusinessRules()
+        protected override void AddBusinessRules()
         {
             //Set Target Object
             base.AddBusinessRules();

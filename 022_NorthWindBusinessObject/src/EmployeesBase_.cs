@@ -4,7 +4,6 @@ namespace NorthWind.BusinessObject
 	using System.Data;
 	using System.Data.SqlClient;
 	using VelreLor.BusinessObject;
-	using VelreLor.Common.Libraries;
 	using System.ComponentModel;
 	using CSLA;
 
@@ -103,7 +102,7 @@ namespace NorthWind.BusinessObject
 		}
 		//*** EmployeeID
 		[VelreLor.BusinessObject.CustomAttribute.BusinessPropertyAttribute("ID_cap_Employees_EmployeeID")]
-		[VelreLor.BusinessObject.CustomAttribute.CXDBFieldAttribute(DBFieldName="EmployeeID", DataType=3, Size=4, Flags= VelreLor.BusinessObject.CustomAttribute.CXDBFieldFlags.PrimaryKey | VelreLor.BusinessObject.CustomAttribute.CXDBFieldFlags.Identity | VelreLor.BusinessObject.CustomAttribute.CXDBFieldFlags.Discardable )]
+		[VelreLor.BusinessObject.CustomAttribute.CXDBFieldAttribute(DBFieldName="EmployeeID", DataType=3, Size=4, Flags= VelreLor.BusinessObject.CustomAttribute.CXDBFieldFlags.PrimaryKey | VelreLor.BusinessObject.CustomAttribute.CXDBFieldFlags.Identity)]
 		public virtual int EmployeeID
 		{
 			get {
@@ -537,7 +536,7 @@ namespace NorthWind.BusinessObject
 					{
 						bool vvaValueIsValid = false;
 						if (this.LookupObject != null) {
-							DataView dvwLookupCollection = GetReportsToLookupList(VelreLor.BusinessObject.CXLookupCallTypeConstants.CXLookupCallType_LookupCollection);
+							DataView dvwLookupCollection = GetReportsToLookupList(VelreLor.BusinessObject.CXLookupCallTypeConstants.ccCache);
 							int tmpIndex = 0; // Index of the item if an item is present...
 							if (dvwLookupCollection != null) {
 								dvwLookupCollection.Sort = dvwLookupCollection.Table.Columns[0].ColumnName;
@@ -659,10 +658,10 @@ namespace NorthWind.BusinessObject
 		/// <summary>
 		/// Adds validation rules
 		/// </summary>
-		protected virtual void AddBusinessRules()
+		protected override void AddBusinessRules()
 		{
 			base.AddBusinessRules();
-			ValidationRulesBase tmpBrokenRules = BrokenRules;
+			CSLA.BrokenRules tmpBrokenRules = BrokenRules;
 			tmpBrokenRules.SetTargetObject(this);
 			BrokenRules.AddRule(new CSLA.BrokenRules.RuleHandler(VelreLor.BusinessObject.ValidationRulesBase.rlMaxFieldLength),"LastName",  new VelreLor.BusinessObject.MaxLengthArgs("LastName", 20));
 			BrokenRules.AddRule(new CSLA.BrokenRules.RuleHandler(VelreLor.BusinessObject.ValidationRulesBase.rlMaxFieldLength),"FirstName",  new VelreLor.BusinessObject.MaxLengthArgs("FirstName", 10));

@@ -21,7 +21,7 @@ namespace NorthWind.BusinessObject
     using VelreLor.BusinessObject.Design;
     using VelreLor.BusinessObject.Filters;
     using CSLA;
-    using CSLA.BrokenRules;
+    using static CSLA.BrokenRules;
 
     /// <summary>
     /// SelectFromClause gives the aliases that the FirstName, LastName and ShipperName fields name.
@@ -112,7 +112,7 @@ namespace NorthWind.BusinessObject
         /// Registers the rules, then checks them all once unless mblnIgnoreCheckRules is set. The
         /// property setters later re-check only the rules of the property they change.
         /// </summary>
-        protected virtual void AddBusinessRules()
+        protected override void AddBusinessRules()
         {
             base.AddBusinessRules();
             base.BrokenRules.SetTargetObject(this);
@@ -700,7 +700,7 @@ namespace NorthWind.BusinessObject
         /// The flags mark the key as read-only, and no setter exists; the value reaches mlngOrderID
         /// only from inside this class or the framework.
         /// </summary>
-        [CXDBField(DBFieldName="OrderID", DataType=3, Size=4, Flags=CXDBFieldFlags.cxPropertyFlags_AllPersist | CXDBFieldFlags.cxLoad | CXDBFieldFlags.cxPropertyFlags_ReadOnly), BusinessProperty("ID_cap_Order_OrderID")]
+        [CXDBField(DBFieldName="OrderID", DataType=3, Size=4, Flags=CXDBFieldFlags.PrimaryKey | CXDBFieldFlags.Identity | CXDBFieldFlags.READONLY), BusinessProperty("ID_cap_Order_OrderID")]
         public virtual int OrderID
         {
             get

@@ -6,7 +6,7 @@ using System;
 using System.Data.SqlClient;
 using System.Resources;
 using CSLA;
-using CSLA.BrokenRules;
+using static CSLA.BrokenRules;
 using VelreLor.BusinessObject;
 using VelreLor.BusinessObject.CustomAttribute;
 using VelreLor.BusinessObject.Filters;

@@ -14,7 +14,7 @@ using System.Data.SqlClient;
 using System.Drawing;
 using System.Resources;
 using CSLA;
-using CSLA.BrokenRules;
+using static CSLA.BrokenRules;
 using VelreLor.BusinessObject;
 using VelreLor.BusinessObject.CustomAttribute;
 using VelreLor.BusinessObject.Filters;
@@ -317,7 +317,7 @@ namespace NorthWind.BusinessObject
 		/// Has no setter; the value is set only by the ProductID setter or read from the joined
 		/// Products column through this field mapping.
 		/// </summary>
-		[CXDBField(DBFieldName="[Products_ProductID].[ProductName]" , FieldAlias="ProductName" , Flags=CXDBFieldFlags.LookupField)]
+		[CXDBField(DBFieldName="[Products_ProductID].[ProductName]" , FieldAlias="ProductName" , Flags=CXDBFieldFlags.IsLookup)]
 		public virtual string ProductName
 		{
 			get
@@ -586,7 +586,7 @@ namespace NorthWind.BusinessObject
 		/// Registers rlDiscount for Discount. Then, unless rule checking is off, it runs every rule
 		/// once so the object starts with its broken rules known.
 		/// </summary>
-		protected virtual void AddBusinessRules()
+		protected override void AddBusinessRules()
 		{
 			base.AddBusinessRules();
 			

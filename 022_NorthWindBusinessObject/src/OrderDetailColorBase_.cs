@@ -13,7 +13,7 @@ using System.Data.SqlClient;
 using System.Drawing;
 using System.Resources;
 using CSLA;
-using CSLA.BrokenRules;
+using static CSLA.BrokenRules;
 using VelreLor.BusinessObject;
 using VelreLor.BusinessObject.CustomAttribute;
 using VelreLor.BusinessObject.Filters;
@@ -290,7 +290,7 @@ namespace NorthWind.BusinessObject
 		/// outside this class cannot change it through the property.
 		/// </summary>
 		[BusinessProperty("ID_cap_OrderDetailColor_LineID")]
-		[CXDBField(DBFieldName="LineID" , DataType=3, Size=4 , Flags=CXDBFieldFlags.PrimaryKey | CXDBFieldFlags.Identity | CXDBFieldFlags.TimeStamp)]
+		[CXDBField(DBFieldName="LineID" , DataType=3, Size=4 , Flags=CXDBFieldFlags.PrimaryKey | CXDBFieldFlags.Identity | CXDBFieldFlags.IsTimeStamp)]
 		public virtual int LineID
 		{
 			get
@@ -377,7 +377,7 @@ namespace NorthWind.BusinessObject
 		}
 		
 		
-		protected virtual void AddBusinessRules()
+		protected override void AddBusinessRules()
 		{
 			base.AddBusinessRules();
 			

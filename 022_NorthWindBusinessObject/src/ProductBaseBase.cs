@@ -215,7 +215,7 @@ namespace NorthWind.BusinessObject
 
 		/// <summary> Get or Set mlngProductID </summary>
 		[BusinessPropertyAttribute ("ID_cap_Product_ProductID")]
-		[CXDBFieldAttribute ("ProductID", CXDBFieldFlags.READONLY|CXDBFieldFlags.KEYFIELD|CXDBFieldFlags.NEW_IDENTITY|CXDBFieldFlags.CHILDFIELD, CXDataTypeEnum.CXLong, 4, 0, "", "Products.ProductID", "")]
+		[CXDBFieldAttribute ("ProductID", CXDBFieldFlags.READONLY|CXDBFieldFlags.KeyField|CXDBFieldFlags.Identity|CXDBFieldFlags.IsParentLink, CXDataTypeEnum.CXLong, 4, 0, "", "Products.ProductID", "")]
     public virtual int ProductID
 		{
 			// There is no setter, so the key is read-only through this property. Its CXDBField
@@ -615,7 +615,7 @@ namespace NorthWind.BusinessObject
 		/// so the business rules from all base classes are also added
 		/// to the object.
 		/// </remarks>
-		protected virtual void AddBusinessRules() 
+		protected override void AddBusinessRules() 
 		{
 			// Base rules are added first. This object is then set as the rule target, so the rules
 			// registered next apply to it.

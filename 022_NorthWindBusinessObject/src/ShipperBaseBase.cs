@@ -131,7 +131,7 @@ namespace NorthWind.BusinessObject
 		
 		/// <summary> Get or Set mlngShipperID </summary>
 		[BusinessPropertyAttribute ("ID_cap_Shipper_ShipperID")]
-		[CXDBFieldAttribute ("ShipperID", CXDBFieldFlags.READONLY|CXDBFieldFlags.KEYFIELD|CXDBFieldFlags.NEW_IDENTITY|CXDBFieldFlags.CHILDFIELD, CXDataTypeEnum.CXLong, 4, 0, "", "Shippers.ShipperID", "")]
+		[CXDBFieldAttribute ("ShipperID", CXDBFieldFlags.READONLY|CXDBFieldFlags.KeyField|CXDBFieldFlags.Identity|CXDBFieldFlags.IsParentLink, CXDataTypeEnum.CXLong, 4, 0, "", "Shippers.ShipperID", "")]
     public virtual int ShipperID
 		{
 			// There is no setter, so ShipperID is a read-only identity key through this property.
@@ -227,7 +227,7 @@ namespace NorthWind.BusinessObject
 		/// so that business rules from all base classes are also added
 		/// to the object.
 		/// </remarks>
-		protected virtual void AddBusinessRules() 
+		protected override void AddBusinessRules() 
 		{
 			// Base rules are added first. This object then becomes the target for the length rules
 			// that follow.

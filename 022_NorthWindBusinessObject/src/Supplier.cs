@@ -532,7 +532,7 @@ namespace NorthWind.BusinessObject
             return SuppliersBase_.Fetch(strWhereClause, nLevel);
         }
         #region To Add Business Rules
-        protected virtual void AddBusinessRules()
+        protected override void AddBusinessRules()
         {
             // Base rules are added first. SetTargetObject then makes this object the target the
             // rules are checked against.

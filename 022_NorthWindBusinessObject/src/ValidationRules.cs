@@ -5,7 +5,7 @@
 using System;
 
 using CSLA;
-using CSLA.BrokenRules;
+using static CSLA.BrokenRules;
 using VelreLor.BusinessObject;
 
 namespace NorthWind.BusinessObject

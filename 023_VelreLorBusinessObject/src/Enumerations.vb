@@ -22,4 +22,29 @@ Public Enum CXLookupCallTypeConstants
     ccReset  ' Force list to the empty state
     ccResetOnly  ' Force list to the empty state, without setting IsLoaded
     ccCacheOnly
+    ' Other names the business objects pass for a cached list
+    cxLookupList = ccCache
+    cxLookupLookupProperty = ccCache
+    cxLookupCallTypeConstants_ValidatingTheValue = ccCache
+    NotSet = ccCache
+    PropertySet = ccCache
+    READ_ONLY = ccCache
+    FindByID = ccCache
+End Enum
+
+' Column type codes (the ADO type numbers that CXDBFieldAttribute.DataType holds)
+Public Enum DataType
+    [Integer] = 2
+    LongInteger = 3
+    [Single] = 4
+    Currency = 6
+    Text = 202
+End Enum
+
+Public Enum CXDataTypeEnum
+    CXShort = 2
+    CXLong = 3
+    CXCurrency = 6
+    CXBool = 11
+    CXString = 202
 End Enum

@@ -90,11 +90,6 @@ namespace CSLA
 
             public Rule this[int index] { get { return (Rule)InnerList[index]; } }
 
-            public bool Contains(string ruleName)
-            {
-                return IndexOf(ruleName) >= 0;
-            }
-
             public Rule RuleForProperty(string propertyName)
             {
                 foreach (Rule rule in InnerList)
@@ -144,11 +139,23 @@ namespace CSLA
         }
 
         private object mTarget;
-        private readonly ArrayList mRules = new ArrayList();
+        // Rules are code, not data: they are not serialized, and the owner adds them again after a copy.
+        [NonSerialized]
+        private ArrayList mRules;
         private readonly RulesCollection mBroken = new RulesCollection();
 
         public BrokenRules()
         {
+        }
+
+        private ArrayList Rules
+        {
+            get
+            {
+                if (mRules == null)
+                    mRules = new ArrayList();
+                return mRules;
+            }
         }
 
         internal BrokenRules(object target)
@@ -159,11 +166,6 @@ namespace CSLA
         public void SetTargetObject(object target)
         {
             mTarget = target;
-        }
-
-        public void AddRule(RuleHandler handler, string propertyName)
-        {
-            AddRule(handler, propertyName, new RuleArgs(propertyName));
         }
 
         public void AddRule(RuleHandler handler, string propertyName, RuleArgs args)
@@ -177,7 +179,7 @@ namespace CSLA
 
             string name = handler.Method.Name + "!" + propertyName;
             // The same rule for the same property is kept once, even if rule setup runs again.
-            foreach (RuleMethod existing in mRules)
+            foreach (RuleMethod existing in Rules)
                 if (existing.Name == name)
                 {
                     existing.Handler = handler;
@@ -191,7 +193,7 @@ namespace CSLA
             rule.Args = args;
             rule.Name = name;
             rule.Description = DescribeRule(handler.Method, propertyName);
-            mRules.Add(rule);
+            Rules.Add(rule);
         }
 
         private static string DescribeRule(MethodInfo method, string propertyName)
@@ -212,14 +214,14 @@ namespace CSLA
 
         public void CheckRules(string propertyName)
         {
-            foreach (RuleMethod rule in mRules.ToArray())
+            foreach (RuleMethod rule in Rules.ToArray())
                 if (string.Equals(rule.PropertyName, propertyName, StringComparison.OrdinalIgnoreCase))
                     Check(rule);
         }
 
         public void CheckRules()
         {
-            foreach (RuleMethod rule in mRules.ToArray())
+            foreach (RuleMethod rule in Rules.ToArray())
                 Check(rule);
         }
 
@@ -240,29 +242,14 @@ namespace CSLA
                 mBroken.Remove(ruleName);
         }
 
-        public void Assert(string ruleName, string description, bool isBroken)
-        {
-            Assert(ruleName, description, string.Empty, isBroken);
-        }
-
         public bool IsValid
         {
             get { return mBroken.Count == 0; }
         }
 
-        public bool IsBroken(string ruleName)
-        {
-            return mBroken.Contains(ruleName);
-        }
-
         public RulesCollection GetBrokenRules()
         {
             return mBroken;
-        }
-
-        internal bool HasRules
-        {
-            get { return mRules.Count > 0; }
         }
 
         // One line per broken rule.

@@ -3,6 +3,7 @@ using System;
 using System.ComponentModel;
 using System.IO;
 using System.Reflection;
+using System.Runtime.Serialization;
 using System.Runtime.Serialization.Formatters.Binary;
 
 namespace CSLA
@@ -19,6 +20,9 @@ namespace CSLA
         private bool mBindingEdit;
         [NotUndoable]
         private BrokenRules mBrokenRules;
+        // The collection holding this object, so that a new row cancelled by data binding can leave it.
+        [NotUndoable]
+        private BusinessCollectionBase mParentCollection;
 
         [field: NonSerialized]
         public event Core.CustomObjectErrorEventHandler CustomObjectError;
@@ -66,7 +70,7 @@ namespace CSLA
             OnIsDirtyChanged();
         }
 
-        protected void MarkClean()
+        private void MarkClean()
         {
             mIsDirty = false;
             OnIsDirtyChanged();
@@ -93,9 +97,10 @@ namespace CSLA
 
         #region Save and clone
 
+        // Broken rules stop a save, but not the deletion of an object marked deleted.
         public virtual BusinessBase Save()
         {
-            if (!IsValid)
+            if (!IsDeleted && !IsValid)
                 throw new ValidationException("Object is not valid and can not be saved: " + BrokenRules.ToString());
             if (IsDirty)
                 return (BusinessBase)DataPortal.Update(this);
@@ -157,12 +162,22 @@ namespace CSLA
             ApplyEdit();
         }
 
+        // A new object added to a collection and then cancelled (e.g. Esc on a grid's new row)
+        // never reached the database, so it simply leaves the collection.
         void IEditableObject.CancelEdit()
         {
             if (!mBindingEdit)
                 return;
             mBindingEdit = false;
             CancelEdit();
+            if (IsNew && EditLevel == 0 && mParentCollection != null)
+                mParentCollection.RemoveNewChild(this);
+        }
+
+        internal BusinessCollectionBase ParentCollection
+        {
+            get { return mParentCollection; }
+            set { mParentCollection = value; }
         }
 
         #endregion
@@ -181,6 +196,13 @@ namespace CSLA
 
         protected virtual void AddBusinessRules()
         {
+        }
+
+        // A deserialized copy (e.g. from Clone) gets its rules back from the class's own setup.
+        [OnDeserialized]
+        private void OnDeserializedRules(StreamingContext context)
+        {
+            AddBusinessRules();
         }
 
         public virtual string BrokenRulesString

@@ -7,12 +7,13 @@ using System.Reflection;
 namespace CSLA
 {
     [Serializable]
-    public abstract class BusinessCollectionBase : Core.SortableCollectionBase, ICloneable
+    public abstract class BusinessCollectionBase : Core.SortableCollectionBase
     {
         // Items removed from the list; the next save deletes them from the database.
         protected DeletedCollection deletedList = new DeletedCollection();
 
         private bool mIsChild;
+        private bool mRemovingNewChild;
         private readonly Stack mStateStack = new Stack();
 
         [Serializable]
@@ -36,8 +37,6 @@ namespace CSLA
         protected BusinessCollectionBase()
         {
         }
-
-        protected bool IsChild { get { return mIsChild; } }
 
         protected void MarkAsChild()
         {
@@ -68,23 +67,41 @@ namespace CSLA
             }
         }
 
-        public bool Contains(BusinessBase item)
-        {
-            return InnerList.Contains(item);
-        }
-
-        public bool ContainsDeleted(BusinessBase item)
-        {
-            return deletedList.Contains(item);
-        }
-
         #region Collection hooks
+
+        protected override void OnInsertComplete(int index, object value)
+        {
+            ((BusinessBase)value).ParentCollection = this;
+            base.OnInsertComplete(index, value);
+        }
 
         protected override void OnRemove(int index, object value)
         {
             base.OnRemove(index, value);
-            if (!ActivelySorting)
+            if (!ActivelySorting && !mRemovingNewChild)
                 deletedList.Add((BusinessBase)value);
+        }
+
+        protected override void OnRemoveComplete(int index, object value)
+        {
+            ((BusinessBase)value).ParentCollection = null;
+            base.OnRemoveComplete(index, value);
+        }
+
+        // A new item whose first edit was cancelled goes without being recorded for deletion.
+        internal void RemoveNewChild(BusinessBase child)
+        {
+            if (!InnerList.Contains(child))
+                return;
+            mRemovingNewChild = true;
+            try
+            {
+                List.Remove(child);
+            }
+            finally
+            {
+                mRemovingNewChild = false;
+            }
         }
 
         // Clear deletes every item, as removing each one would.
@@ -96,6 +113,7 @@ namespace CSLA
             foreach (BusinessBase child in InnerList)
             {
                 MarkChildDeleted(child);
+                child.ParentCollection = null;
                 deletedList.Add(child);
             }
         }
@@ -166,8 +184,12 @@ namespace CSLA
                 return;
             }
             ArrayList[] state = (ArrayList[])mStateStack.Pop();
+            foreach (BusinessBase child in InnerList)
+                child.ParentCollection = null;
             InnerList.Clear();
             InnerList.AddRange(state[0]);
+            foreach (BusinessBase child in InnerList)
+                child.ParentCollection = this;
             deletedList.SetItems(state[1]);
             OnListChanged(new ListChangedEventArgs(ListChangedType.Reset, 0));
         }
@@ -184,7 +206,7 @@ namespace CSLA
 
         #endregion
 
-        #region Save and clone
+        #region Save
 
         public virtual object Save()
         {
@@ -195,16 +217,6 @@ namespace CSLA
             return this;
         }
 
-        public object Clone()
-        {
-            using (System.IO.MemoryStream buffer = new System.IO.MemoryStream())
-            {
-                System.Runtime.Serialization.Formatters.Binary.BinaryFormatter formatter = new System.Runtime.Serialization.Formatters.Binary.BinaryFormatter();
-                formatter.Serialize(buffer, this);
-                buffer.Position = 0;
-                return formatter.Deserialize(buffer);
-            }
-        }
 
         #endregion
 

@@ -4,21 +4,10 @@ using System;
 namespace CSLA
 {
     [Serializable]
-    public abstract class ReadOnlyBase : ICloneable
+    public abstract class ReadOnlyBase
     {
         protected ReadOnlyBase()
         {
-        }
-
-        public object Clone()
-        {
-            using (System.IO.MemoryStream buffer = new System.IO.MemoryStream())
-            {
-                System.Runtime.Serialization.Formatters.Binary.BinaryFormatter formatter = new System.Runtime.Serialization.Formatters.Binary.BinaryFormatter();
-                formatter.Serialize(buffer, this);
-                buffer.Position = 0;
-                return formatter.Deserialize(buffer);
-            }
         }
 
         protected virtual void DataPortal_Fetch(object Criteria)

@@ -4,7 +4,7 @@ using System;
 namespace CSLA
 {
     [Serializable]
-    public abstract class ReadOnlyCollectionBase : Core.SortableCollectionBase, ICloneable
+    public abstract class ReadOnlyCollectionBase : Core.SortableCollectionBase
     {
         private bool mLocked = true;
 
@@ -47,17 +47,6 @@ namespace CSLA
         {
             CheckLocked();
             base.OnClear();
-        }
-
-        public object Clone()
-        {
-            using (System.IO.MemoryStream buffer = new System.IO.MemoryStream())
-            {
-                System.Runtime.Serialization.Formatters.Binary.BinaryFormatter formatter = new System.Runtime.Serialization.Formatters.Binary.BinaryFormatter();
-                formatter.Serialize(buffer, this);
-                buffer.Position = 0;
-                return formatter.Deserialize(buffer);
-            }
         }
 
         protected virtual void DataPortal_Fetch(object Criteria)

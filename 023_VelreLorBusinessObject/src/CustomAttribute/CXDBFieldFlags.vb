@@ -11,5 +11,15 @@ Public Enum CXDBFieldFlags
     [IsPrimaryKey] = CXDBFieldFlags.AutoIncremental * 2
     [NonUpdatable] = CXDBFieldFlags.IsPrimaryKey * 2
     [IsTimeStamp] = CXDBFieldFlags.NonUpdatable * 2
+    ' Other names the business objects use for the same flags
+    [NONE] = 0
+    [PrimaryKey] = CXDBFieldFlags.IsPrimaryKey
+    [KeyField] = CXDBFieldFlags.IsPrimaryKey
+    [IsParentLink] = CXDBFieldFlags.IsPrimaryKey
+    [Identity] = CXDBFieldFlags.AutoIncremental Or CXDBFieldFlags.NonUpdatable
+    [READONLY] = CXDBFieldFlags.NonUpdatable
+    [cxfldDisplayOnly] = CXDBFieldFlags.AutoComputed
+    [cxCalculatedField] = CXDBFieldFlags.AutoComputed
+    [IsLookup] = CXDBFieldFlags.AutoComputed
 End Enum
 End Namespace

@@ -62,5 +62,13 @@ Namespace CustomAttribute
 
         Public PropertyName As String
 
+        Public Sub New()
+        End Sub
+
+        ' The second argument of the positional form is not kept.
+        Public Sub New(ByVal PropertyName As String, ByVal IsReadOnly As Boolean)
+            Me.PropertyName = PropertyName
+        End Sub
+
     End Class
 End Namespace

@@ -93,6 +93,16 @@ Namespace CustomAttribute
         Public Sub New()
         End Sub
 
+        ' Positional form: the source column name and the description are not kept.
+        Public Sub New(ByVal DBFieldName As String, ByVal Flags As CXDBFieldFlags, ByVal DataType As CXDataTypeEnum, ByVal Size As Integer, ByVal Scale As Byte, ByVal FieldAlias As String, ByVal SourceColumn As String, ByVal Description As String)
+            mstrDBFieldName = DBFieldName
+            mFlags = Flags
+            mlngDataType = DataType
+            mlngSize = Size
+            mbytScale = Scale
+            mstrFieldAlias = FieldAlias
+        End Sub
+
         Public Property SPKeyOrdinal() As Integer
             Get
                 Return mintSPKeyOrdinal
@@ -263,6 +273,10 @@ Namespace CustomAttribute
         Private mstrSelectFromClause As String
 
         Public Sub New()
+        End Sub
+
+        Public Sub New(ByVal TableName As String)
+            mstrTableName = TableName
         End Sub
 
         Public Property TableName() As String

@@ -41,13 +41,11 @@ namespace CSLA.Data
         public int GetValues(object[] values) { return mDataReader.GetValues(values); }
 
         public string GetString(int i) { return mDataReader.IsDBNull(i) ? string.Empty : mDataReader.GetString(i); }
-        public string GetString(string name) { return GetString(GetOrdinal(name)); }
         public bool GetBoolean(int i) { return !mDataReader.IsDBNull(i) && mDataReader.GetBoolean(i); }
         public byte GetByte(int i) { return mDataReader.IsDBNull(i) ? (byte)0 : mDataReader.GetByte(i); }
         public char GetChar(int i) { return mDataReader.IsDBNull(i) ? char.MinValue : mDataReader.GetChar(i); }
         public short GetInt16(int i) { return mDataReader.IsDBNull(i) ? (short)0 : mDataReader.GetInt16(i); }
         public int GetInt32(int i) { return mDataReader.IsDBNull(i) ? 0 : mDataReader.GetInt32(i); }
-        public int GetInt32(string name) { return GetInt32(GetOrdinal(name)); }
         public long GetInt64(int i) { return mDataReader.IsDBNull(i) ? 0 : mDataReader.GetInt64(i); }
         public float GetFloat(int i) { return mDataReader.IsDBNull(i) ? 0 : mDataReader.GetFloat(i); }
         public double GetDouble(int i) { return mDataReader.IsDBNull(i) ? 0 : mDataReader.GetDouble(i); }

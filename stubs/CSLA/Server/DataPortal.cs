@@ -6,7 +6,7 @@ using System.Threading;
 
 namespace CSLA.Server
 {
-    public class DataPortal
+    internal class DataPortal
     {
         public DataPortal()
         {
