@@ -1,4 +1,4 @@
-Imports System.Resources
+Imports ResourceManager = System.Resources.ResourceManager
 Imports System.Reflection
 Imports VelreLor.Configuration
 Imports VelreLor.UserInterface.Layout

@@ -444,6 +444,16 @@ Public Class CXWebDataForm
     End Property
 
     ''' <summary>
+    ''' Reruns (ccReset) every lookup the layout lists as related to the object, by calling the
+    ''' lookup object's method of that name, so lists that show the saved object are fresh.
+    ''' </summary>
+    Protected Sub RefreshAssociatedLookups(ByVal strObjectName As String)
+        For Each strLookupName As String In Proxy.GetLayout.CXObjectLays(strObjectName).RelatedLookupNames
+            ReflectionHelper.CallMethod(Proxy.GetLookup, strLookupName, CXLookupCallTypeConstants.ccReset)
+        Next
+    End Sub
+
+    ''' <summary>
     ''' The doubled braces come out of String.Format as single braces, and {0} receives the
     ''' DeleteConfirm text. The function returns the user's choice from confirm.
     ''' </summary>
