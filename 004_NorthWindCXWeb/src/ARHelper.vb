@@ -9,13 +9,13 @@ Module ARHelper
 
 #Region "Public Methods"
 
-    Public Sub PdfPrint(ByVal f As CXWebDataForm, ByVal sRptName As String)
+    Public Sub PdfPrint(ByVal f As Object, ByVal sRptName As String)
 
         Dim r As New ARPreview
         Dim b As Boolean
         Try
 
-            r.Init(f.Proxy, sRptName, f.DataSource, f.Server.MapPath(ConfigurationSettings.AppSettings("Root") & "\Reports\Templates"))
+            r.Init(f.Proxy, sRptName, f.DataSource, f.Server.MapPath(ConfigurationSettings.AppSettings("Root") & "/Reports/Templates"))
             r.Run(False)
 
         Catch ex As Exception
@@ -44,7 +44,7 @@ Module ARHelper
             Dim sRefId As String = Guid.NewGuid.ToString
             f.Session(ACTIVEX_VIEWER_ID) = b1
 
-            f.Page.Response.Redirect(ConfigurationSettings.AppSettings("Root") & "/WebModules/Utility/ARViewer.aspx?")
+            f.Page.Response.Redirect(ConfigurationSettings.AppSettings("Root") & "/WebModules/Utility/ARViewer.aspx?ReturnReport=" & sRefId)
         Else
 
             HttpContext.Current.Response.Buffer = True 'Buffer to hold all content into the stream

@@ -88,14 +88,14 @@ Public Class CXGridFormatter
                 End If
 
                 Select Case objField.FieldControlAlign
-                    Case FieldControlAlignEnum.Center
+                    Case FieldControlAlignEnum.fcCenter
                         HEAD.ItemStyle.HorizontalAlign = HorizontalAlign.Center
 
-                    Case FieldControlAlignEnum.Left
+                    Case FieldControlAlignEnum.fcLeft
                         HEAD.ItemStyle.HorizontalAlign = HorizontalAlign.Left
 
 
-                    Case FieldControlAlignEnum.Right
+                    Case FieldControlAlignEnum.fcRight
                         HEAD.ItemStyle.HorizontalAlign = HorizontalAlign.Right
 
                     Case Else

@@ -36,7 +36,7 @@ Partial Public Class CategoryFormBase__
     Protected WithEvents Category___Picture_X As TextBox
     Protected WithEvents dgProduct As DataGrid 'Associated Products
     Protected WithEvents PageTitle As Literal
-    Protected WithEvents Header As SiteHeader
+    Protected Header As SiteHeader
     Protected WithEvents MyToolbar As CXToolbar
     ''' <summary>
     ''' When this tab control is hidden in insert mode, DoFormatPage returns before any grid
@@ -298,6 +298,12 @@ Partial Public Class CategoryFormBase__
         Me.RefreshAssociatedLookups("Product")
         Me.DoRefreshPage()
     End Sub
+    Private Sub dgProduct_EditCommand(ByVal source As Object, ByVal e As System.Web.UI.WebControls.DataGridCommandEventArgs) Handles dgProduct.EditCommand
+        dgProduct.EditItemIndex = e.Item.ItemIndex
+        DoRefreshPage()
+        SaveGridKeys(dgProduct, CType(CType(DataSource, NorthWindCX.BusinessObject.Categories)(0).Products(e.Item.ItemIndex), CSLA.BusinessBase))
+    End Sub
+
     ''' <summary>
     ''' Leaves edit mode without saving anything and rebinds from stored data.
     ''' </summary>

@@ -31,7 +31,7 @@ Partial Public Class CategoryListBase__
     Protected WithEvents dgCategory As System.Web.UI.WebControls.DataGrid
     Protected WithEvents PageTitle As System.Web.UI.WebControls.Literal
     Protected WithEvents cxsSearch As VelreLor.ASPNet.WebControls.CXSearch
-    Protected WithEvents Header As SiteHeader
+    Protected Header As SiteHeader
 
     'Declaración de botones para el manejo de paginas
     Protected WithEvents PageTool As PageTools
@@ -96,7 +96,7 @@ Partial Public Class CategoryListBase__
                 Header.ImageURL = ""
             End If
 
-            If objCXObjectLay.StartupMode = CXStartupMode.Search Then
+            If objCXObjectLay.StartupMode = CXStartupMode.spmSearch Then
                 SearchMode = True
             Else
                 SearchMode = False
@@ -128,6 +128,16 @@ Partial Public Class CategoryListBase__
         'REFRESH ASSOCIATED LOOKUPS   : 
         RefreshAssociatedLookups("Category")
         DoRefreshPage()
+    End Sub
+
+    Private Sub dgCategory_EditCommand(ByVal source As Object, ByVal e As System.Web.UI.WebControls.DataGridCommandEventArgs) Handles dgCategory.EditCommand
+        dgCategory.EditItemIndex = e.Item.ItemIndex
+        DoRefreshPage()
+        If PageTool.ShowAll Then
+            SaveGridKeys(dgCategory, CType(DataSource, NorthWindCX.BusinessObject.Categories)(e.Item.ItemIndex))
+        Else
+            SaveGridKeys(dgCategory, CType(DataSource, NorthWindCX.BusinessObject.Categories)(e.Item.ItemIndex + dgCategory.PageSize * dgCategory.CurrentPageIndex))
+        End If
     End Sub
 
     Private Sub dgCategory_CancelCommand(ByVal source As System.Object, ByVal e As System.Web.UI.WebControls.DataGridCommandEventArgs) Handles dgCategory.CancelCommand

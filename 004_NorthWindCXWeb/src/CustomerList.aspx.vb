@@ -24,20 +24,15 @@ Partial Public Class CustomerListBase__
     '''<summary>
     '''Header control.
     '''</summary>
-    Protected WithEvents Header As Global.NorthWindCXWeb.SiteHeader
+    Protected Header As Global.NorthWindCXWeb.SiteHeader
 
     '''<summary>
     '''PageTool control.
     '''</summary>
     Protected WithEvents PageTool As Global.NorthWindCXWeb.PageTools
 
-    ''' <summary>
-    ''' The grid's EditCommand handler is attached here in the constructor, not through a Handles
-    ''' clause like the grid's other commands.
-    ''' </summary>
     Public Sub New()
         MyBase.New()
-        AddHandler dgCustomer.EditCommand, AddressOf dgCustomer_EditCommand
     End Sub
 
 #Region " Web Form Designer Generated Code "
@@ -48,6 +43,9 @@ Partial Public Class CustomerListBase__
         'CODEGEN: This method call is required by the Web Form Designer
         'Do not modify it using the code editor.
         InitializeComponent()
+        ' The grid's EditCommand handler is attached here, once the grid exists, not through a
+        ' Handles clause like the grid's other commands.
+        AddHandler dgCustomer.EditCommand, AddressOf dgCustomer_EditCommand
     End Sub
 
 #End Region
@@ -132,7 +130,7 @@ Partial Public Class CustomerListBase__
             ' Data is loaded on the first request only when the page starts in list mode. In
             ' search mode it waits until the search finishes and cxsSearch_FiltersChanged
             ' refreshes it.
-            If objLay.StartupMode = CXStartupMode.CXInSearchMode Then
+            If objLay.StartupMode = CXStartupMode.spmSearch Then
                 SearchMode = True
             Else
                 SearchMode = False
@@ -181,6 +179,16 @@ Partial Public Class CustomerListBase__
         dgCustomer.EditItemIndex = -1
         RefreshAssociatedLookups("Customer")
         DoRefreshPage()
+    End Sub
+
+    Private Sub dgCustomer_EditCommand(ByVal source As Object, ByVal e As System.Web.UI.WebControls.DataGridCommandEventArgs)
+        dgCustomer.EditItemIndex = e.Item.ItemIndex
+        DoRefreshPage()
+        If PageTool.ShowAll Then
+            SaveGridKeys(dgCustomer, CType(DataSource, NorthWindCX.BusinessObject.Customers)(e.Item.ItemIndex))
+        Else
+            SaveGridKeys(dgCustomer, CType(DataSource, NorthWindCX.BusinessObject.Customers)(e.Item.ItemIndex + dgCustomer.PageSize * dgCustomer.CurrentPageIndex))
+        End If
     End Sub
 
     ''' <summary>

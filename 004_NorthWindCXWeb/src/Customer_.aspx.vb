@@ -54,7 +54,7 @@ Public Class CustomerFormBase__
 
     Protected WithEvents PageTitle As System.Web.UI.WebControls.Literal
 
-    Protected WithEvents Header As SiteHeader
+    Protected Header As SiteHeader
 
     ''' <summary>
     ''' Buttons are looked up by ID ("Save", "Undo", "Print", "Back") in Page_Load and the click

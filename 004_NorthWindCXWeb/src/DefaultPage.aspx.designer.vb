@@ -7,7 +7,7 @@ Partial Public Class DefaultPage
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents Header As SiteHeader
+    Protected Header As SiteHeader
 
     '''<summary>
     '''PageTitle control.

@@ -11,7 +11,7 @@ Partial Public Class EmployeesListBase__
     ''' </summary>
     Protected WithEvents dgEmployees As System.Web.UI.WebControls.DataGrid
     Protected WithEvents PageTitle As System.Web.UI.WebControls.Literal
-    Protected WithEvents Header As SiteHeader
+    Protected Header As SiteHeader
     Protected WithEvents PageTool As PageTools
     ''' <summary>
     ''' Its Visible flag is the stored state behind SearchMode, and its Searching flag is read back
@@ -67,7 +67,7 @@ Partial Public Class EmployeesListBase__
         ' attached here on each call rather than at declaration.
         If Not SearchMode Then
             AddHandler dgEmployees.ItemCreated, AddressOf Me.GridItemCreated
-            Me.FormatGrid(dgEmployees, ObjectType.Name,
+            CXGridFormatter.FormatGrid(dgEmployees, ObjectType.Name, Proxy,
                      "Employees_List__")
             ' Sort state is shown against the collection type Employeeses, the same type passed to
             ' ProcessSortExpression in the sort handler.
@@ -118,7 +118,7 @@ Partial Public Class EmployeesListBase__
             End If
 
             'Show search if the list starts in search mode
-            If objObjLay.StartupMode = VelreLor.UserInterface.Layout.CXStartupMode.CXSearchList Then
+            If objObjLay.StartupMode = VelreLor.UserInterface.Layout.CXStartupMode.spmSearch Then
                 SearchMode = True
             Else
                 SearchMode = False
@@ -182,6 +182,16 @@ Partial Public Class EmployeesListBase__
     End Sub
 
     ' Cancel inline editing.
+    Private Sub dgEmployees_EditCommand(ByVal source As Object, ByVal e As System.Web.UI.WebControls.DataGridCommandEventArgs) Handles dgEmployees.EditCommand
+        dgEmployees.EditItemIndex = e.Item.ItemIndex
+        DoRefreshPage()
+        If PageTool.ShowAll Then
+            SaveGridKeys(dgEmployees, CType(DataSource, NorthWindCX.BusinessObject.Employeeses)(e.Item.ItemIndex))
+        Else
+            SaveGridKeys(dgEmployees, CType(DataSource, NorthWindCX.BusinessObject.Employeeses)(e.Item.ItemIndex + dgEmployees.PageSize * dgEmployees.CurrentPageIndex))
+        End If
+    End Sub
+
     Private Sub dgEmployees_CancelCommand(ByVal source As Object, ByVal e As System.Web.UI.WebControls.DataGridCommandEventArgs) Handles dgEmployees.CancelCommand
         ' Setting -1 closes the edit row without saving, and the refresh redraws the grid in
         ' read-only form.

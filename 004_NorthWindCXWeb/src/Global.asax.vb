@@ -37,7 +37,8 @@ Public Class [Global]
     ''' Runs on every request once session state is available, so the principal saved in the session
     ''' at sign-in can be put back on both the thread and the HTTP context before the page runs.
     ''' </summary>
-    Private Sub Global_AcquireRequestState(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.AcquireRequestState
+    Private Sub Global_AcquireRequestState(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.PostAcquireRequestState
+        If Context.Session Is Nothing Then Return ' requests served without session state
 
         If Not Session("CX-Principal") Is Nothing Then
             System.Threading.Thread.CurrentPrincipal = CType(Session("CX-Principal"), System.Security.Principal.IPrincipal)

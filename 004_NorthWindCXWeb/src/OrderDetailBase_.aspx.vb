@@ -19,6 +19,7 @@ Imports VelreLor.BusinessObject
 ''' </summary>
 Public Class OrderDetailFormBase__
     Inherits VelreLor.ASPNet.WebForm.CXWebDataForm
+    Private Enum CXToolbarButtons : Save : Undo : Print : Back : End Enum
 
 #Region " Web Form Designer Generated Code "
 
@@ -34,7 +35,7 @@ Public Class OrderDetailFormBase__
     ''' visibility from the selected index.
     ''' </summary>
     Protected WithEvents dgOrderDetailSN As System.Web.UI.WebControls.DataGrid
-    Protected WithEvents Header As SiteHeader
+    Protected Header As SiteHeader
     Protected WithEvents dgOrderDetailColor As System.Web.UI.WebControls.DataGrid
     Protected WithEvents OrderDetail___UnitPriceX As System.Web.UI.WebControls.TextBox
     Protected WithEvents OrderDetail___QuantityX As System.Web.UI.WebControls.TextBox

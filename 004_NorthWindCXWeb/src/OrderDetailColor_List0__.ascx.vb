@@ -20,7 +20,7 @@ Imports CSLA
 ''' search control's visibility, and both overrides do nothing while it is true.
 ''' </summary>
 Public Class OrderDetailColorListBase__
-    Inherits CXWebDataForm
+    Inherits VelreLor.ASPNet.DotNetNuke.CXWebDataForm
 #Region " Web Form Designer Generated Code "
 
     'This call is required by the Web Form Designer.
@@ -138,7 +138,7 @@ Public Class OrderDetailColorListBase__
 
             ' Search startup shows only the search panel and loads no data; any other startup mode
             ' loads the grid at once.
-            If objObjectLay.StartupMode = CXStartupMode.CXStartupSearch Then
+            If objObjectLay.StartupMode = CXStartupMode.spmSearch Then
                 SearchMode = True
             Else
                 SearchMode = False

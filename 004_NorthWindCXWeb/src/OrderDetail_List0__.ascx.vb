@@ -20,7 +20,7 @@ Imports CSLA
 ''' selected row's keys, and UpdateCommand reads them back to load and save that record.
 ''' </summary>
 Public Class OrderDetailListBase__
-    Inherits CXWebDataForm
+    Inherits VelreLor.ASPNet.DotNetNuke.CXWebDataForm
 #Region " Web Form Designer Generated Code "
 
     'This call is required by the Web Form Designer.
@@ -136,7 +136,7 @@ Public Class OrderDetailListBase__
 
             ' Search startup leaves the grid unbound until a search finishes; otherwise the grid
             ' is loaded right away.
-            If objObjectLay.StartupMode = CXStartupMode.CXStartupSearch Then
+            If objObjectLay.StartupMode = CXStartupMode.spmSearch Then
                 SearchMode = True
             Else
                 SearchMode = False

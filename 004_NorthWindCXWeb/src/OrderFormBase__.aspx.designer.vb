@@ -55,7 +55,7 @@ Partial Public Class OrderFormBase__
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents Header As Global.NorthWindCXWeb.SiteHeader
+    Protected Header As Global.NorthWindCXWeb.SiteHeader
 
     '''<summary>
     '''Order___ShipPostalCodeX control.

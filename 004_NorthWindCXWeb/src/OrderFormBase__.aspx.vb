@@ -113,7 +113,7 @@ Partial Class OrderFormBase__
             Filters = New CXFilters
             Dim filtroKiff As New CXRangeFilter
             filtroKiff.ColumnName = "OrderID"
-            filtroKiff.Operator = ConditionOperator.Equals
+            filtroKiff.Operator = ConditionOperator.Equal
             filtroKiff.Value1 = ViewState("OrderID")
             Filters.Add(filtroKiff)
 
@@ -140,7 +140,7 @@ Partial Class OrderFormBase__
         Order___ShipRegionX.Text = RecKiff.ShipRegion
         Order___OrderIDX.Text = RecKiff.OrderID
         Order___CustomerIDX.SelectedValue = RecKiff.CustomerID
-        Order___ShippedDateX.Text = CStr(RecKiff.ShippedDate)
+        Order___ShippedDateX.Text = RecKiff.ShippedDateText
         Order___FreightX.Text = RecKiff.Freight
         Order___ShipPostalCodeX.Text = RecKiff.ShipPostalCode
         Order___ShipCountryX.Text = RecKiff.ShipCountry
@@ -251,6 +251,12 @@ Partial Class OrderFormBase__
         RefreshAssociatedLookups("OrderDetail")
 
         DoRefreshPage()
+    End Sub
+
+    Private Sub dgOrderDetail_EditCommand(ByVal source As Object, ByVal e As System.Web.UI.WebControls.DataGridCommandEventArgs) Handles dgOrderDetail.EditCommand
+        dgOrderDetail.EditItemIndex = e.Item.ItemIndex
+        DoRefreshPage()
+        SaveGridKeys(dgOrderDetail, CType(CType(DataSource, NorthWindCX.BusinessObject.Orders)(0).OrderDetails(e.Item.ItemIndex), CSLA.BusinessBase))
     End Sub
 
     Private Sub dgOrderDetail_CancelCommand(ByVal source As System.Object, ByVal e As System.Web.UI.WebControls.DataGridCommandEventArgs) Handles dgOrderDetail.CancelCommand

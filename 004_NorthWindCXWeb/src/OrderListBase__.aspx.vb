@@ -111,7 +111,7 @@ Partial Public Class OrderListBase__
             End If
 
             ' Difference 1
-            If objLay.StartupMode = CXStartupMode.Search Then
+            If objLay.StartupMode = CXStartupMode.spmSearch Then
                 SearchMode = True
             Else
                 SearchMode = False
@@ -165,6 +165,16 @@ Partial Public Class OrderListBase__
 
     ' Difference 2
     ' Events handlers changed from button to DataGrid events (CommandName)
+    Private Sub dgOrder_EditCommand(ByVal source As Object, ByVal e As System.Web.UI.WebControls.DataGridCommandEventArgs) Handles dgOrder.EditCommand
+        dgOrder.EditItemIndex = e.Item.ItemIndex
+        DoRefreshPage()
+        If PageTool.ShowAll Then
+            SaveGridKeys(dgOrder, CType(DataSource, NorthWindCX.BusinessObject.Orders)(e.Item.ItemIndex))
+        Else
+            SaveGridKeys(dgOrder, CType(DataSource, NorthWindCX.BusinessObject.Orders)(e.Item.ItemIndex + dgOrder.PageSize * dgOrder.CurrentPageIndex))
+        End If
+    End Sub
+
     Private Sub dgOrder_CancelCommand(ByVal source As System.Object, ByVal e As System.Web.UI.WebControls.DataGridCommandEventArgs) Handles dgOrder.CancelCommand
         ' Cancel saves nothing; it only leaves edit mode and rebinds.
         dgOrder.EditItemIndex = -1
@@ -258,7 +268,7 @@ Partial Public Class OrderListBase__
     Protected WithEvents dgOrder As System.Web.UI.WebControls.DataGrid
     Protected WithEvents PageTitle As System.Web.UI.WebControls.Literal
     Protected WithEvents cxsSearch As VelreLor.ASPNet.WebControls.CXSearch
-    Protected WithEvents Header As NorthWindCXWeb.SiteHeader
+    Protected Header As NorthWindCXWeb.SiteHeader
 
     Protected WithEvents PageTool As NorthWindCXWeb.PageTools
 #End Region

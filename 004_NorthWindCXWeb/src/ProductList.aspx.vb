@@ -17,7 +17,7 @@ Imports System.Web.UI.WebControls
 Public Class ProductListBase__
     Inherits VelreLor.ASPNet.WebForm.CXWebDataForm
 
-    Protected WithEvents Header As SiteHeader
+    Protected Header As SiteHeader
     Protected WithEvents PageTool As PageTools
     Protected WithEvents dgProduct As System.Web.UI.WebControls.DataGrid
     Protected WithEvents cxsSearch As VelreLor.ASPNet.WebControls.CXSearch
@@ -136,7 +136,7 @@ Public Class ProductListBase__
             End If
 
             'searchmode
-            If CXObjectLay.StartupMode = VelreLor.UserInterface.Layout.CXStartupMode.csjSearchMode Then
+            If CXObjectLay.StartupMode = VelreLor.UserInterface.Layout.CXStartupMode.spmSearch Then
                 SearchMode = True
             Else
                 SearchMode = False

@@ -47,7 +47,7 @@ Partial Public Class ShipperFormBase__
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents Header As Global.NorthWindCXWeb.SiteHeader
+    Protected Header As Global.NorthWindCXWeb.SiteHeader
     
     '''<summary>
     '''Shipper___PhoneX control.

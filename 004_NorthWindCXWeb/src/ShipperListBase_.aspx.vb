@@ -24,7 +24,7 @@ Partial Public Class ShipperListBase__
     ''' Filter panel; its Visible flag doubles as the page's search-mode state (see SearchMode).
     ''' </summary>
     Protected WithEvents cxsSearch As VelreLor.ASPNet.WebControls.CXSearch
-    Protected WithEvents Header As SiteHeader
+    Protected Header As SiteHeader
     ''' <summary>
     ''' Toolbar that supplies the page size and the Show All toggle, displays the record count
     ''' and raises the search, new, show and print actions.
@@ -32,7 +32,6 @@ Partial Public Class ShipperListBase__
     Protected WithEvents PageTool As PageTools
 
     Public Sub New()
-        AddHandler dgShipper.EditCommand, AddressOf dgShipper_EditCommand
     End Sub
 
     'Web Form Designer Generated Code
@@ -43,6 +42,7 @@ Partial Public Class ShipperListBase__
         'CODEGEN: El Diseñador de Web Forms requiere esta llamada de método
         'No la modifique con el editor de código.
         InitializeComponent()
+        AddHandler dgShipper.EditCommand, AddressOf dgShipper_EditCommand
     End Sub
 
     ''' <summary>
@@ -176,6 +176,16 @@ Partial Public Class ShipperListBase__
         ' Called with "Shipper" after every save, before the list itself is refreshed.
         RefreshAssociatedLookups("Shipper")
         DoRefreshPage()
+    End Sub
+
+    Private Sub dgShipper_EditCommand(ByVal source As Object, ByVal e As System.Web.UI.WebControls.DataGridCommandEventArgs)
+        dgShipper.EditItemIndex = e.Item.ItemIndex
+        DoRefreshPage()
+        If PageTool.ShowAll Then
+            SaveGridKeys(dgShipper, CType(DataSource, NorthWindCX.BusinessObject.Shippers)(e.Item.ItemIndex))
+        Else
+            SaveGridKeys(dgShipper, CType(DataSource, NorthWindCX.BusinessObject.Shippers)(e.Item.ItemIndex + dgShipper.PageSize * dgShipper.CurrentPageIndex))
+        End If
     End Sub
 
     Private Sub dgShipper_CancelCommand(ByVal source As Object, ByVal e As System.Web.UI.WebControls.DataGridCommandEventArgs) Handles dgShipper.CancelCommand

@@ -28,7 +28,7 @@ Public Class ShowError
 
     Protected WithEvents PageError As System.Web.UI.WebControls.Literal
     Protected WithEvents PageTitle As System.Web.UI.WebControls.Literal
-    Protected WithEvents Header As SiteHeader
+    Protected Header As SiteHeader
 #End Region
 
     Private Sub Page_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

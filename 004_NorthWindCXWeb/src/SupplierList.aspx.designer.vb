@@ -38,7 +38,7 @@ Partial Public Class SupplierListBase__
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents Header As Global.NorthWindCXWeb.SiteHeader
+    Protected Header As Global.NorthWindCXWeb.SiteHeader
     
     '''<summary>
     '''PageTool control.

@@ -96,7 +96,7 @@ Public Class SupplierListBase__
 
             ' The layout's startup mode decides whether the first visit opens the search panel
             ' without loading data, or loads the list straight away.
-            If oLay.StartupMode = VelreLor.UserInterface.Layout.CXStartupMode.cxSearchList Then
+            If oLay.StartupMode = VelreLor.UserInterface.Layout.CXStartupMode.spmSearch Then
                 SearchMode = True
             Else
                 SearchMode = False
@@ -140,6 +140,16 @@ Public Class SupplierListBase__
         dgSupplier.EditItemIndex = -1
         RefreshAssociatedLookups("Supplier")
         DoRefreshPage()
+    End Sub
+
+    Private Sub dgSupplier_EditCommand(ByVal source As Object, ByVal e As System.Web.UI.WebControls.DataGridCommandEventArgs) Handles dgSupplier.EditCommand
+        dgSupplier.EditItemIndex = e.Item.ItemIndex
+        DoRefreshPage()
+        If PageTool.ShowAll Then
+            SaveGridKeys(dgSupplier, CType(DataSource, NorthWindCX.BusinessObject.Suppliers)(e.Item.ItemIndex))
+        Else
+            SaveGridKeys(dgSupplier, CType(DataSource, NorthWindCX.BusinessObject.Suppliers)(e.Item.ItemIndex + dgSupplier.PageSize * dgSupplier.CurrentPageIndex))
+        End If
     End Sub
 
     Private Sub dgSupplier_CancelCommand(ByVal source As Object, ByVal e As System.Web.UI.WebControls.DataGridCommandEventArgs) Handles dgSupplier.CancelCommand

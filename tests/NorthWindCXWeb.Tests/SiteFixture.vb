@@ -1,0 +1,57 @@
+Imports System.Diagnostics
+Imports System.IO
+Imports Xunit
+
+''' <summary>
+''' Starts the web program once for the test class with run-web.sh, on its own port and run folder
+''' (so the database is fresh from database/NorthWind.sql), and stops it afterwards.
+''' </summary>
+Public Class SiteFixture
+    Implements IDisposable
+
+    Public Const Port As String = "8290"
+    Public ReadOnly Repo As String
+    Public ReadOnly RunDir As String
+
+    Public Sub New()
+        Repo = AppDomain.CurrentDomain.BaseDirectory
+        Do Until File.Exists(Path.Combine(Repo, "run-web.sh"))
+            Repo = Path.GetDirectoryName(Repo.TrimEnd("/"c))
+        Loop
+        RunDir = Path.Combine(Path.GetTempPath(), "northwindcxweb-test-" & Guid.NewGuid().ToString("N"))
+        Run(Path.Combine(Repo, "run-web.sh"), "start")
+    End Sub
+
+    Public ReadOnly Property BaseUrl() As String
+        Get
+            Return "http://127.0.0.1:" & Port & "/NorthWindCX/"
+        End Get
+    End Property
+
+    ''' <summary>The rows of a query against the site's database, one line per row.</summary>
+    Public Function Query(ByVal sql As String) As String()
+        Return Run("sqlite3", """" & Path.Combine(RunDir, "NorthWind.db") & """ """ & sql & """").
+            Split(New Char() {ControlChars.Lf}, StringSplitOptions.RemoveEmptyEntries)
+    End Function
+
+    Private Function Run(ByVal program As String, ByVal args As String) As String
+        Dim info As New ProcessStartInfo(program, args)
+        info.WorkingDirectory = Repo
+        info.UseShellExecute = False
+        info.RedirectStandardOutput = True
+        info.EnvironmentVariables("PORT") = Port
+        info.EnvironmentVariables("RUN_DIR") = RunDir
+        Using p As Process = Process.Start(info)
+            Dim output As String = p.StandardOutput.ReadToEnd()
+            p.WaitForExit()
+            If p.ExitCode <> 0 Then Throw New InvalidOperationException(program & " " & args & " failed: " & output)
+            Return output
+        End Using
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Run(Path.Combine(Repo, "run-web.sh"), "stop")
+        If Directory.Exists(RunDir) Then Directory.Delete(RunDir, True)
+    End Sub
+
+End Class
