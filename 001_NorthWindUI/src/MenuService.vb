@@ -45,7 +45,7 @@ Public Class MenuService
         RaiseEvent ItemClick(CType(sender, VelreLor.Windows.Controls.CXImageMenu).Key, CType(sender, VelreLor.Windows.Controls.CXImageMenu).Tag)
     End Sub
 
-    Public Sub RemoveButton(ByVal ToolKey As String) Implements IMenuBaseService.RemoveButton
+    Public Sub RemoveButton(ByVal ToolKey As String) Implements IMenuService.RemoveButton
         Try
             ' When no link matches, il is Nothing and the next line throws; the empty Catch turns
             ' removal of an unknown key into a no-op.
@@ -72,7 +72,7 @@ Public Class MenuService
      Optional ByVal ToolState As Integer = 0, _
      Optional ByVal ToolVisible As Boolean = True, _
      Optional ByVal ParentKey As String = Nothing) _
-    Implements IMenuBaseService.AddButton
+    Implements IMenuService.AddButton
 
         Dim bi As DevExpress.XtraBars.BarItem
 
@@ -154,7 +154,7 @@ Public Class MenuService
 
     End Sub
 
-    Public Sub CommandItemAdded(ByVal Key As String, ByVal Caption As String, ByVal Img As Object, ByVal ParentKey As String) Implements IMenuBaseService.CommandItemAdded
+    Public Sub CommandItemAdded(ByVal Key As String, ByVal Caption As String, ByVal Img As Object, ByVal ParentKey As String) Implements IMenuService.CommandItemAdded
         Dim mnu As DevExpress.XtraBars.BarSubItem
         Dim blsm As DevExpress.XtraBars.BarSubItem
         Dim bis As DevExpress.XtraBars.BarSubItem
@@ -179,10 +179,10 @@ Public Class MenuService
                 ' items.
                 blsm.Category = mobjMenu.Manager.Categories("Command")
                 If Not Img Is Nothing Then
-                    ' When mnuCommand already carries a Tag, it is overwritten with the image
-                    ' count before this add, e.g. 5 if the new image lands at index 5;
-                    ' CommandItemCleared trims iml back to that count.
-                    If Not mnu.Tag Is Nothing Then mnu.Tag = iml.Images.Count
+                    ' The first command image marks mnuCommand's Tag with the image count before
+                    ' it, e.g. "5" if it lands at index 5; CommandItemCleared trims iml back to
+                    ' that count.
+                    If mnu.Tag Is Nothing Then mnu.Tag = CStr(iml.Images.Count)
                     iml.Images.Add(Img)
                     blsm.ImageIndex = iml.Images.Count - 1
                 End If
@@ -198,7 +198,7 @@ Public Class MenuService
                     blm.Tag = Key
                     blm.Category = mobjMenu.Manager.Categories("Command")
                     If Not Img Is Nothing Then
-                        If Not mnu.Tag Is Nothing Then mnu.Tag = iml.Images.Count
+                        If mnu.Tag Is Nothing Then mnu.Tag = CStr(iml.Images.Count)
                         iml.Images.Add(Img)
                         blm.ImageIndex = iml.Images.Count - 1
                     End If
@@ -212,7 +212,7 @@ Public Class MenuService
         End Try
     End Sub
 
-    Public Sub CommandItemCleared() Implements IMenuBaseService.CommandItemCleared
+    Public Sub CommandItemCleared() Implements IMenuService.CommandItemCleared
         Try
             Dim c As Integer
             Dim blm As DevExpress.XtraBars.BarItem

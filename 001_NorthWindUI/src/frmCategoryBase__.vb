@@ -104,7 +104,7 @@ Public Class frmCategoryBase__
 
     End Sub
 
-    Public Overrides ReadOnly Property ReportViewer() As Object
+    Public Overrides ReadOnly Property ReportViewer() As Object Implements VelreLor.Windows.Forms.IPrintableForm.ReportViewer
         Get
             ' This form has no report viewer.
             Return Nothing

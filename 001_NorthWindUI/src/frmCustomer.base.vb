@@ -149,7 +149,7 @@ Partial Public Class frmCustomerBase__
         LoadChildrenData()
     End Sub
 
-    Public Overrides ReadOnly Property ReportViewer() As Object
+    Public Overrides ReadOnly Property ReportViewer() As Object Implements VelreLor.Windows.Forms.IPrintableForm.ReportViewer
         Get
 
         End Get

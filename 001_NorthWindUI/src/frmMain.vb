@@ -370,7 +370,7 @@ Partial Public Class frmMain
     ''' dialogs and exceptions all return Nothing. A missing form class makes CreateInstance return
     ''' Nothing, and the next line's exception ends in the Catch.
     ''' </summary>
-    Public Function LoadForm(ByVal param As Object, Optional ByVal intPos As Integer = 0, Optional ByVal filters As VelreLor.BusinessObject.Filters.CXFilters = Nothing, Optional ByVal GridCaller As RefreshCaller = Nothing, Optional ByVal DataFormType As CXDataForm.CXDataFormType = CXDataForm.CXDataFormType.Normal, Optional ByVal ParentDataForm As CXWinFormBase = Nothing, Optional ByVal ChildAddNewMode As Boolean = False) As CXWinFormBase Implements IWindowsAppManager.LoadForm
+    Public Function LoadForm(ByVal param As Object, Optional ByVal intPos As Integer = 0, Optional ByVal filters As VelreLor.BusinessObject.Filters.CXFilters = Nothing, Optional ByVal GridCaller As RefreshCaller = Nothing, Optional ByVal DataFormType As CXDataForm.CXDataFormType = CXDataForm.CXDataFormType.cdfStandalone, Optional ByVal ParentDataForm As CXWinFormBase = Nothing, Optional ByVal ChildAddNewMode As Boolean = False) As CXWinFormBase Implements IWindowsAppManager.LoadForm
         Dim objFormToLoad As CXDataForm
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
         Dim objAssembly As [Assembly] = GetType(frmMain).Module.Assembly
@@ -499,6 +499,7 @@ Partial Public Class frmMain
             Case "mnuFileExit"
                 Application.Exit()
             Case "mnuHelpAbout"
+                MsgBox(Me.Text & vbCrLf & "Version " & Application.ProductVersion, MsgBoxStyle.Information, Me.Text)
             Case "mnuViewCmdTree"
                 Me.SwitchboardVisibility = Not Me.SwitchboardVisibility
             Case "mnuViewStatusBar"
@@ -517,7 +518,7 @@ Partial Public Class frmMain
             Case Else
                 Try
                     If Not Parameter = String.Empty Then
-                        Me.tvSW_LoadObject(Parameter)
+                        Me.LoadObject(Parameter)
                     End If
                 Catch
                 End Try
@@ -701,7 +702,7 @@ Partial Public Class frmMain
                         LoadForm(colOwner)
                     Case CXStartupMode.Listing
                         LoadForm(CType(Me, IWindowsAppManager).TypeFromString(strObjectName))
-					Case CXStartupMode.Edit
+					Case CXStartupMode.spmPGBrowse
 						frm = New frmObjectPropGrid()
 						' The last argument is True only when the startup mode equals 1; a failed
 						' Initialize closes the form instead of showing it.

@@ -145,7 +145,7 @@ Partial Public Class frmOrderBase__
 #End Region
 
 #Region "IPrintableForm"
-    Public Overrides ReadOnly Property ReportViewer() As Object
+    Public Overrides ReadOnly Property ReportViewer() As Object Implements VelreLor.Windows.Forms.IPrintableForm.ReportViewer
         Get
 
         End Get

@@ -125,7 +125,7 @@ Public Class frmOrderDetailBase__
         LoadChildrenData()
     End Sub
 
-    Public Overrides ReadOnly Property ReportViewer() As Object
+    Public Overrides ReadOnly Property ReportViewer() As Object Implements VelreLor.Windows.Forms.IPrintableForm.ReportViewer
         Get
             Return Nothing
         End Get

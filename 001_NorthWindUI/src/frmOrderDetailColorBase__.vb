@@ -74,7 +74,7 @@ Partial Public Class frmOrderDetailColorBase__
     End Sub
 
 #Region " IPrintableForm "
-    Public Overrides ReadOnly Property ReportViewer() As Object
+    Public Overrides ReadOnly Property ReportViewer() As Object Implements VelreLor.Windows.Forms.IPrintableForm.ReportViewer
         Get
             Return Nothing
         End Get

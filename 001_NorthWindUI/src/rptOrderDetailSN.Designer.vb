@@ -1,5 +1,5 @@
 Partial Public Class rptOrderDetailSN
-   Inherits Framework.Windows.Reports.XtraReportDerived
+   Inherits XtraReportDerived
 
    'Report overrides dispose to clean up the component list.
    Protected Overrides Sub Dispose(ByVal disposing As Boolean)

@@ -1,5 +1,5 @@
 Partial Public Class rptOrderDetailSN
-   Inherits Framework.Windows.Reports.XtraReportDerived
+   Inherits XtraReportDerived
 
    ''' <summary>
    ''' The designer's container constructor chains here through MyClass.New before registering

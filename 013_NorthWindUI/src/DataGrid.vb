@@ -26,7 +26,7 @@ Public Class DataGrid
     ''' and the setter hands the value to the base grid unchanged.
     ''' </summary>
     <System.ComponentModel.Browsable(False), System.ComponentModel.EditorBrowsable(System.ComponentModel.EditorBrowsableState.Never), System.ComponentModel.DesignerSerializationVisibility(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
-    Public Shadows Property DataSource() As Object
+    Public Shadows Property DataSource() As Object Implements VelreLor.Windows.Forms.IGrid.DataSource
         Get
             Return CType(MyBase.DataSource, CSLA.Core.SortableCollectionBase)
         End Get
@@ -89,16 +89,16 @@ Public Class DataGrid
         For Each objField In objClassObjectLay.ColumnLists(strName).FieldColumns
             Dim objColumn As DataGridColumnStyle
             Select Case objField.FieldControlCategory
-                Case FieldControlCategoryEnum.CheckBox
+                Case FieldControlCategoryEnum.fcCheckBox
                     objColumn = New DataGridBoolColumn
                     With CType(objColumn, DataGridBoolColumn)
                         .AllowNull = False
                     End With
-                Case FieldControlCategoryEnum.Date
+                Case FieldControlCategoryEnum.fcCalendar
                     objColumn = New DataGridDateTimePickerColumn("Long Date")
-                Case FieldControlCategoryEnum.Time
+                Case FieldControlCategoryEnum.fcTime
                     objColumn = New DataGridDateTimePickerColumn("Short Time")
-                Case FieldControlCategoryEnum.ComboBox
+                Case FieldControlCategoryEnum.fcComboListEdit
                     objColumn = New DataGridComboBoxColumn
                     With CType(objColumn, DataGridComboBoxColumn)
                         ' The lookup view's filter is cleared so the drop-down can show every
@@ -112,7 +112,7 @@ Public Class DataGrid
                         .ValueMember = FieldLookupDomain.Table.Columns(0).ColumnName
                         .DisplayMember = FieldLookupDomain.Table.Columns(1).ColumnName
                     End With
-                Case FieldControlCategoryEnum.Image
+                Case FieldControlCategoryEnum.fcPicture
                     objColumn = New DataGridImageColumn
                 Case Else
                     objColumn = New DataGridTextBoxColumn
@@ -121,11 +121,11 @@ Public Class DataGrid
 
             ' Align values other than these three leave the column's default alignment.
             Select Case objField.FieldControlAlign
-                Case FieldControlAlignEnum.Center
+                Case FieldControlAlignEnum.fcCenter
                     objColumn.Alignment = HorizontalAlignment.Center
-                Case FieldControlAlignEnum.Left
+                Case FieldControlAlignEnum.fcLeft
                     objColumn.Alignment = HorizontalAlignment.Left
-                Case FieldControlAlignEnum.Right
+                Case FieldControlAlignEnum.fcRight
                     objColumn.Alignment = HorizontalAlignment.Right
             End Select
 

@@ -104,6 +104,10 @@ Namespace Forms
         ' Passing Nothing to StartService detaches this form from the shared service once it has
         ' closed.
         GetToolbarService.StartService(Nothing)
+        ' Mono activates the next MDI child before this form's OnClosed: give it the toolbar back.
+        Dim nextForm As CXBaseForm = Nothing
+        If Not MdiParent Is Nothing Then nextForm = TryCast(MdiParent.ActiveMdiChild, CXBaseForm)
+        If Not nextForm Is Nothing AndAlso Not nextForm Is Me AndAlso Not nextForm.GetToolbarService Is Nothing Then nextForm.GetToolbarService.StartService(nextForm)
       End If
     End Sub
     ''' <summary>

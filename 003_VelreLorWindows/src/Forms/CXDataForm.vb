@@ -1150,6 +1150,9 @@ Namespace Forms
             ' Walks backwards so removing a binding does not shift the ones still to be checked.
             For i = control.DataBindings.Count - 1 To 0 Step -1
                 If control.DataBindings.Item(i).PropertyName = propertyName Then
+                    ' Under Mono a removed binding still writes the control's value into its old
+                    ' object, so it is told never to write before it is removed.
+                    control.DataBindings.Item(i).DataSourceUpdateMode = DataSourceUpdateMode.Never
                     control.DataBindings.Remove(control.DataBindings.Item(i))
                 End If
             Next

@@ -1,8 +1,8 @@
 // Stands in for the DevExpress report controls (DevExpress.XtraReports.UI: XRControl, XRLabel,
-// XRLine, XRCheckBox, XRPageBreak, Subreport, XRControlStyle, XRBorderSide, and the data
-// bindings) that 001's rpt* report designers create. They are plain descriptions of what to draw
-// and where (in hundredths of an inch inside their band); ReportRenderer draws them with their
-// bound values.
+// XRLine, XRCheckBox, XRPageBreak, Subreport, XRControlStyle, XRBorderSide, the data bindings
+// and the PrintOnPage event for per-page texts) that 001's rpt* report designers create. They are
+// plain descriptions of what to draw and where (in hundredths of an inch inside their band);
+// ReportRenderer draws them with their bound values.
 using System;
 using System.Collections;
 using System.Collections.Generic;
@@ -201,6 +201,35 @@ namespace DevExpress.XtraReports.UI
 
         /// <summary>The band this control is placed in.</summary>
         internal Band Band { get; set; }
+
+        /// <summary>
+        /// Raised for each page the control is printed on, once the report's page count is known
+        /// (e.g. for page numbers in a page footer); a handler may set Text for that page.
+        /// </summary>
+        public event EventHandler<PrintOnPageEventArgs> PrintOnPage;
+
+        internal bool HasPrintOnPage
+        {
+            get { return PrintOnPage != null; }
+        }
+
+        internal void RaisePrintOnPage(int pageIndex, int pageCount)
+        {
+            PrintOnPage?.Invoke(this, new PrintOnPageEventArgs(pageIndex, pageCount));
+        }
+    }
+
+    /// <summary>The page a control is printed on (from 0) and the report's number of pages.</summary>
+    public class PrintOnPageEventArgs : EventArgs
+    {
+        public PrintOnPageEventArgs(int pageIndex, int pageCount)
+        {
+            PageIndex = pageIndex;
+            PageCount = pageCount;
+        }
+
+        public int PageIndex { get; }
+        public int PageCount { get; }
     }
 
     /// <summary>A piece of text: a caption, or a value when its Text is bound.</summary>

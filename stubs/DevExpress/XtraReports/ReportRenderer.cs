@@ -232,6 +232,16 @@ namespace DevExpress.XtraReports.UI
                 foreach (var b in report.Bands.OfKind<ReportFooterBand>()) place(RenderBand(report, b, report.CurrentRow, contentWidth));
                 if (page == null) startPage();
                 endPage();
+                // Now that the page count is known, controls printed per page may change their text.
+                for (int p = 0; p < doc.Pages.Count; p++)
+                {
+                    foreach (var i in doc.Pages[p].Items)
+                    {
+                        if (i.Kind != XtraReportPageItemKind.Text || i.Control == null || !i.Control.HasPrintOnPage) continue;
+                        i.Control.RaisePrintOnPage(p, doc.Pages.Count);
+                        i.Text = i.Control.Text ?? string.Empty;
+                    }
+                }
             }
             finally
             {

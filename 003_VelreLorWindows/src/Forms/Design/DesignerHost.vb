@@ -14,6 +14,7 @@ Namespace Forms.Design
         Implements IDesignerHost
         Implements IContainer
         Implements IComponentChangeService
+        Implements ITypeDescriptorFilterService
 
         Private mServices As IServiceContainer
         Private mComponents As New ArrayList
@@ -43,6 +44,7 @@ Namespace Forms.Design
             mServices.AddService(GetType(IDesignerHost), Me)
             mServices.AddService(GetType(IContainer), Me)
             mServices.AddService(GetType(IComponentChangeService), Me)
+            mServices.AddService(GetType(ITypeDescriptorFilterService), Me)
             Dim extenders As New ExtenderServices
             mServices.AddService(GetType(IExtenderProviderService), extenders)
             mServices.AddService(GetType(IExtenderListService), extenders)
@@ -203,8 +205,9 @@ Namespace Forms.Design
         End Sub
 
         ''' <summary>
-        ''' Sites the component under a unique name, creates its designer (a root designer for the
-        ''' first component) and raises ComponentAdding and ComponentAdded.
+        ''' Sites the component under a unique name (a given name is taken as it is: FormDesigner
+        ''' copies the form's own control names, such as tp__Product), creates its designer (a
+        ''' root designer for the first component) and raises ComponentAdding and ComponentAdded.
         ''' </summary>
         Public Sub Add(ByVal component As IComponent, ByVal name As String) Implements IContainer.Add
             If component Is Nothing Then Throw New ArgumentNullException("component")
@@ -216,14 +219,14 @@ Namespace Forms.Design
                 Else
                     name = names.CreateName(Me, component.GetType())
                 End If
-            ElseIf Not names Is Nothing Then
-                names.ValidateName(name)
             End If
             If Not Components(name) Is Nothing Then Throw New ArgumentException("A component named " & name & " already exists.")
 
             RaiseEvent ComponentAdding(Me, New ComponentEventArgs(component))
             If Not component.Site Is Nothing Then component.Site.Container.Remove(component)
             component.Site = New DesignSite(Me, component, name)
+            ' A control keeps its own Name (Mono's Control.Name does not fall back to the site's).
+            If TypeOf component Is Control Then CType(component, Control).Name = name
             mComponents.Add(component)
 
             Dim designer As IDesigner
@@ -233,6 +236,9 @@ Namespace Forms.Design
             Else
                 designer = TypeDescriptor.CreateDesigner(component, GetType(IDesigner))
             End If
+            ' Mono's System.Design lacks the own designers of many controls (TextBox, Label ...):
+            ' those get the ControlDesigner every control has.
+            If designer Is Nothing AndAlso TypeOf component Is Control Then designer = New Global.System.Windows.Forms.Design.ControlDesigner
             If Not designer Is Nothing Then
                 mDesigners(component) = designer
                 designer.Initialize(component)
@@ -250,8 +256,9 @@ Namespace Forms.Design
             End If
             mComponents.Remove(component)
             component.Site = Nothing
-            If component Is mRoot Then mRoot = Nothing
+            ' The root is cleared after ComponentRemoved: the SelectionService then selects it.
             RaiseEvent ComponentRemoved(Me, New ComponentEventArgs(component))
+            If component Is mRoot Then mRoot = Nothing
         End Sub
 
         ''' <summary>
@@ -276,6 +283,36 @@ Namespace Forms.Design
         Friend Sub OnComponentRename(ByVal component As Object, ByVal oldName As String, ByVal newName As String)
             RaiseEvent ComponentRename(Me, New ComponentRenameEventArgs(component, oldName, newName))
         End Sub
+#End Region
+
+#Region "ITypeDescriptorFilterService"
+        ''' <summary>
+        ''' A hosted component's attributes, events and properties pass through its designer's
+        ''' filters, which add the design-time ones (such as a control's Locked).
+        ''' </summary>
+        Public Function FilterAttributes(ByVal component As IComponent, ByVal attributes As IDictionary) As Boolean Implements ITypeDescriptorFilterService.FilterAttributes
+            Dim filter As IDesignerFilter = TryCast(GetDesigner(component), IDesignerFilter)
+            If filter Is Nothing Then Return True
+            filter.PreFilterAttributes(attributes)
+            filter.PostFilterAttributes(attributes)
+            Return True
+        End Function
+
+        Public Function FilterEvents(ByVal component As IComponent, ByVal events As IDictionary) As Boolean Implements ITypeDescriptorFilterService.FilterEvents
+            Dim filter As IDesignerFilter = TryCast(GetDesigner(component), IDesignerFilter)
+            If filter Is Nothing Then Return True
+            filter.PreFilterEvents(events)
+            filter.PostFilterEvents(events)
+            Return True
+        End Function
+
+        Public Function FilterProperties(ByVal component As IComponent, ByVal properties As IDictionary) As Boolean Implements ITypeDescriptorFilterService.FilterProperties
+            Dim filter As IDesignerFilter = TryCast(GetDesigner(component), IDesignerFilter)
+            If filter Is Nothing Then Return True
+            filter.PreFilterProperties(properties)
+            filter.PostFilterProperties(properties)
+            Return True
+        End Function
 #End Region
 
         ''' <summary>
@@ -322,6 +359,7 @@ Namespace Forms.Design
                     If Not mHost.Components(Value) Is Nothing Then Throw New ArgumentException("A component named " & Value & " already exists.")
                     Dim oldName As String = mName
                     mName = Value
+                    If TypeOf mComponent Is Control Then CType(mComponent, Control).Name = Value
                     mHost.OnComponentRename(mComponent, oldName, Value)
                 End Set
             End Property

@@ -40,6 +40,7 @@ Partial Public Class FormDesigner
 
 
         mobjApp = objApp
+        _ToolbarService = objApp.ToolbarService
 
         'set up for design
         pnlViewHost.Controls.Clear()
@@ -51,7 +52,7 @@ Partial Public Class FormDesigner
 
         ' Show the form in the designer	
         objRoot = CType(objDesignerHost.GetDesigner(CType(oForm, ComponentModel.IComponent)), ComponentModel.Design.IRootDesigner)
-        vwForm = CType(objRoot.GetView(ComponentModel.Design.ViewTechnology.WindowsForms), Control)
+        vwForm = CType(objRoot.GetView(ComponentModel.Design.ViewTechnology.Default), Control)
         vwForm.Dock = DockStyle.Fill
         pnlViewHost.Controls.Add(vwForm)
 
@@ -182,7 +183,7 @@ Partial Public Class FormDesigner
                             End Select
                         End If
                     Else
-                        If prop.Category.ToLower = "appearance" Then
+                        If prop.Category.ToLower = "appearance" AndAlso hs.ContainsKey(prop.Name) Then
                             prop.SetValue(Dest, hs.Item(prop.Name))
                         End If
                     End If
@@ -306,6 +307,11 @@ Partial Public Class FormDesigner
     End Property
 #End Region
 #Region "ToolbarIntegration"
+    Public Overrides ReadOnly Property GetToolbarService() As IToolbarService
+        Get
+            Return _ToolbarService
+        End Get
+    End Property
     Protected Overrides Function BeforeInvokeToolAction(ToolKey As String, Optional Pushed As Boolean = False, Optional CustomArgs As Object = Nothing) As Boolean
         Return True 'do the normal processing
     End Function

@@ -1,0 +1,74 @@
+Imports VelreLor.Windows.Forms
+
+''' <summary>
+''' Shows the current record of a business type in a property grid, one row per property, with the
+''' toolbar's navigation, New, Save, Cancel and Delete jobs of CXWinFormBase. In browse mode the
+''' grid is locked; Edit unlocks it.
+''' </summary>
+Public Class frmObjectPropGrid
+    Inherits CXWinFormBase
+
+    Protected Friend WithEvents pgObject As PropertyGrid
+
+    Public Sub New()
+        MyBase.New()
+        Me.pgObject = New PropertyGrid
+        Me.SuspendLayout()
+        Me.pgObject.Dock = DockStyle.Fill
+        Me.pgObject.Name = "pgObject"
+        Me.pgObject.ToolbarVisible = False
+        Me.pgObject.PropertySort = PropertySort.Alphabetical
+        Me.Controls.Add(Me.pgObject)
+        Me.pgObject.BringToFront()
+        Me.ClientSize = New Size(420, 420)
+        Me.Name = "frmObjectPropGrid"
+        Me.SaveFormPosition = True
+        Me.ResumeLayout(False)
+    End Sub
+
+    Public Overrides ReadOnly Property RecordViewType() As RecordViewTypeConstants
+        Get
+            Return RecordViewTypeConstants.rvSingleView
+        End Get
+    End Property
+
+    Protected Overrides ReadOnly Property CaptionText() As String
+        Get
+            Return mobjApp.GetLayout.CXObjectLays(ObjectType.Name).CaptionText
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Shows the record at the new position.
+    ''' </summary>
+    Public Overrides Sub DataBind()
+        MyBase.DataBind()
+        pgObject.SelectedObject = Me.Current
+    End Sub
+
+    Protected Overrides Sub UpdateControlEditStatus()
+        pgObject.Enabled = Me.Editable
+    End Sub
+
+    Public Overrides Sub Format()
+        Try
+            MyBase.Format()
+            UpdateControlEditStatus()
+        Catch ex As Exception
+            ErrorMsg(ex, Me.GetType, "Format")
+        End Try
+    End Sub
+
+    Protected Overrides Function IsButtonHidden(ByVal ToolKey As String) As Boolean
+        Select Case ToolKey
+            Case BK_ADDROW, BK_EDITROW, BK_DELETEROW, BK_FORM
+                Return True
+        End Select
+        Return MyBase.IsButtonHidden(ToolKey)
+    End Function
+
+    Private Sub FormOnError(ByVal sender As Object, ByVal e As FormExceptionEventArgs) Handles MyBase.OnError
+        ErrorMsg(e.Exception, e.ClassType, e.Routine)
+    End Sub
+
+End Class

@@ -1,0 +1,65 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Threading
+Imports Mono.Data.Sqlite
+
+''' <summary>
+''' Runs one scenario (a Shared Sub of Scenarios, named by the first argument) against a fresh
+''' database made from database/NorthWind.sql, on an STA thread, and returns 0 when it passes or 1
+''' with the failure written to the error output. The tests start this program once per scenario.
+''' </summary>
+Public Module ScenarioHost
+
+    Public DatabaseFile As String
+
+    Public Function Main(ByVal args() As String) As Integer
+        Dim result As Integer = 1
+        Dim t As New Thread(Sub()
+                                Try
+                                    MakeDatabase()
+                                    NorthWindUI.[Global].QuietErrors = True
+                                    GetType(Scenarios).GetMethod(args(0)).Invoke(Nothing, Nothing)
+                                    result = 0
+                                Catch ex As TargetInvocationException
+                                    Console.Error.WriteLine(ex.InnerException.ToString())
+                                Catch ex As Exception
+                                    Console.Error.WriteLine(ex.ToString())
+                                Finally
+                                    Try
+                                        File.Delete(DatabaseFile)
+                                    Catch
+                                    End Try
+                                End Try
+                            End Sub)
+        t.SetApartmentState(ApartmentState.STA)
+        t.Start()
+        t.Join()
+        Return result
+    End Function
+
+    Private Sub MakeDatabase()
+        Dim folder As String = Path.GetDirectoryName(GetType(ScenarioHost).Assembly.Location)
+        DatabaseFile = Path.Combine(Path.GetTempPath(), "northwindui-tests-" & Guid.NewGuid().ToString("N") & ".db")
+        Using cn As New SqliteConnection("Data Source=" & DatabaseFile & ";Version=3")
+            cn.Open()
+            Using cmd As New SqliteCommand(File.ReadAllText(Path.Combine(folder, "NorthWind.sql")), cn)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        AppDomain.CurrentDomain.SetData("DataSource", "Data Source=" & DatabaseFile & ";Version=3;FailIfMissing=True")
+    End Sub
+
+    ''' <summary>The first column of the first row of a query on the scenario's database.</summary>
+    Public Function Scalar(ByVal sql As String, ParamArray values() As Object) As Object
+        Using cn As New SqliteConnection("Data Source=" & DatabaseFile & ";Version=3")
+            cn.Open()
+            Using cmd As New SqliteCommand(sql, cn)
+                For i As Integer = 0 To values.Length - 1
+                    cmd.Parameters.AddWithValue("@p" & i, values(i))
+                Next
+                Return cmd.ExecuteScalar()
+            End Using
+        End Using
+    End Function
+
+End Module

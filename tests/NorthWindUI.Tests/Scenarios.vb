@@ -1,0 +1,349 @@
+Imports System.Linq
+Imports System.Reflection
+Imports System.Threading
+Imports NorthWindUI
+Imports VelreLor.Windows.Forms
+Imports Xunit
+
+''' <summary>
+''' The jobs of the desktop program, each run through the real main window and forms (frmMain
+''' loads the layout from UI/NorthWind_lay.xml beside this program, as NorthWindUI.exe does).
+''' </summary>
+Public Class Scenarios
+
+#Region "Helpers"
+
+    Private Shared Function Member(ByVal obj As Object, ByVal name As String) As Object
+        Dim t As Type = obj.GetType()
+        Const flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic
+        While Not t Is Nothing
+            Dim p As PropertyInfo = t.GetProperty(name, flags Or BindingFlags.DeclaredOnly)
+            If Not p Is Nothing Then Return p.GetValue(obj, Nothing)
+            Dim f As FieldInfo = t.GetField(name, flags Or BindingFlags.DeclaredOnly)
+            If Not f Is Nothing Then Return f.GetValue(obj)
+            t = t.BaseType
+        End While
+        Throw New MissingMemberException(obj.GetType().Name, name)
+    End Function
+
+    Private Shared Function CallPrivate(ByVal obj As Object, ByVal name As String, ParamArray args() As Object) As Object
+        Dim t As Type = obj.GetType()
+        While Not t Is Nothing
+            Dim m As MethodInfo = t.GetMethod(name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.DeclaredOnly)
+            If Not m Is Nothing Then Return m.Invoke(obj, args)
+            t = t.BaseType
+        End While
+        Throw New MissingMethodException(obj.GetType().Name, name)
+    End Function
+
+    Private Shared Sub Pump(Optional ByVal ms As Integer = 300)
+        Dim until As DateTime = DateTime.Now.AddMilliseconds(ms)
+        While DateTime.Now < until
+            Application.DoEvents()
+            Thread.Sleep(10)
+        End While
+    End Sub
+
+    ''' <summary>The main window, shown and signed in (Authentication None), with errors recorded.</summary>
+    Private Shared Function StartMain() As frmMain
+        Dim frm As New frmMain
+        frm.Show()
+        Pump()
+        Assert.Null([Global].LastError)
+        Return frm
+    End Function
+
+    ''' <summary>Answers the next message box with the button that returns the given result.</summary>
+    Private Shared Sub AnswerNextMessageBox(ByVal answer As DialogResult)
+        Dim tm As New System.Windows.Forms.Timer With {.Interval = 200}
+        AddHandler tm.Tick, Sub()
+                                For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                    If f.GetType().Name.Contains("MessageBox") Then
+                                        tm.Stop()
+                                        f.DialogResult = answer
+                                        Return
+                                    End If
+                                Next
+                            End Sub
+        tm.Start()
+    End Sub
+
+    Private Shared Function AllControls(ByVal parent As Control) As IEnumerable(Of Control)
+        Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) New Control() {c}.Concat(AllControls(c)))
+    End Function
+
+    Private Shared Function CommandEntries(ByVal frm As frmMain) As List(Of String)
+        Dim manager As DevExpress.XtraBars.BarManager = CType(Member(frm, "menuManager"), DevExpress.XtraBars.BarManager)
+        Dim names As New List(Of String)
+        For i As Integer = 0 To manager.Items.Count - 1
+            If manager.Items(i).Name.StartsWith("mnu__") Then names.Add(manager.Items(i).Name)
+        Next
+        Return names
+    End Function
+
+    ''' <summary>Writes the text into an editor and pushes it into the bound record.</summary>
+    Private Shared Sub Type(ByVal ctl As Control, ByVal text As String)
+        ctl.Text = text
+        For Each b As Binding In ctl.DataBindings
+            b.WriteValue()
+        Next
+    End Sub
+
+#End Region
+
+    ''' <summary>
+    ''' The layout's objects become switchboard groups (by category) and items, each copied into the
+    ''' Command menu; the signed-in state shows in the File menu.
+    ''' </summary>
+    Public Shared Sub SwitchboardAndCommandMenuFromLayout()
+        Dim frm As frmMain = StartMain()
+        Dim sw As Switchboard = CType(Member(frm, "tvSW"), Switchboard)
+        Dim groups = sw.Groups.Cast(Of DevExpress.XtraNavBar.NavBarGroup)().ToList()
+        Assert.Equal(New String() {"Products", "Sales"}, groups.Select(Function(g) g.Caption).ToArray())
+        Assert.Equal(New String() {"Category", "Product", "Supplier"}, groups(0).ItemLinks.Cast(Of DevExpress.XtraNavBar.NavBarItemLink)().Select(Function(l) l.Item.Caption).ToArray())
+        Assert.Equal(4, groups(1).ItemLinks.Count)
+        Dim entries As List(Of String) = CommandEntries(frm)
+        Assert.Contains("mnu__Category", entries)
+        Assert.Contains("mnu__Shipper", entries)
+        Assert.Equal(9, entries.Count)   ' 2 groups + 7 objects
+        Assert.True(frm.MenuService.ButtonVisibility("mnuFileLogOff"))
+        Assert.False(frm.MenuService.ButtonVisibility("mnuFileLogin"))
+        frm.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Log off closes the windows and empties the switchboard and the Command menu; signing in again
+    ''' fills them once more without duplicates.
+    ''' </summary>
+    Public Shared Sub LogOffClearsAndLogOnRefills()
+        Dim frm As frmMain = StartMain()
+        CType(frm, ISwitchboardHost).LoadObject("Category")
+        Pump()
+        Assert.Equal(1, frm.MdiChildren.Length)
+        CallPrivate(frm, "MenuClicked", "mnuFileLogOff", "")
+        Pump()
+        Assert.Empty(frm.MdiChildren)
+        Assert.Equal(0, CType(Member(frm, "tvSW"), Switchboard).Groups.Count)
+        Assert.Empty(CommandEntries(frm))
+        Assert.True(frm.MenuService.ButtonVisibility("mnuFileLogin"))
+        CallPrivate(frm, "MenuClicked", "mnuFileLogin", "")
+        Pump()
+        Assert.Equal(2, CType(Member(frm, "tvSW"), Switchboard).Groups.Count)
+        Assert.Equal(9, CommandEntries(frm).Count)
+        Assert.Null([Global].LastError)
+        frm.Close()
+    End Sub
+
+    ''' <summary>The sign-in dialog refuses a wrong password and accepts the administrator.</summary>
+    Public Shared Sub SignInRefusedAndAccepted()
+        Using dlg As New frmLogin
+            dlg.Show()
+            CType(Member(dlg, "txtUserName"), TextBox).Text = "admin"
+            CType(Member(dlg, "txtPassword"), TextBox).Text = "wrong"
+            CType(Member(dlg, "cmdOK"), Button).PerformClick()
+            Assert.NotEqual(DialogResult.OK, dlg.DialogResult)
+            Assert.False(Thread.CurrentPrincipal.Identity.IsAuthenticated)
+            CType(Member(dlg, "txtPassword"), TextBox).Text = "admin"
+            CType(Member(dlg, "cmdOK"), Button).PerformClick()
+            Assert.Equal(DialogResult.OK, dlg.DialogResult)
+            Assert.Equal("admin", Thread.CurrentPrincipal.Identity.Name)
+        End Using
+    End Sub
+
+    ''' <summary>A changed password signs in; the old one no longer does.</summary>
+    Public Shared Sub ChangedPasswordSignsIn()
+        Dim login As New frmLogin
+        Assert.True(login.SignIn("admin", "admin"))
+        Using dlg As New frmChangePwd
+            dlg.Show()
+            CType(Member(dlg, "txtOld"), TextBox).Text = "admin"
+            CType(Member(dlg, "txtNew"), TextBox).Text = "s3cret"
+            CType(Member(dlg, "txtConfirm"), TextBox).Text = "s3cret"
+            CType(Member(dlg, "cmdOK"), Button).PerformClick()
+            Assert.Equal(DialogResult.OK, dlg.DialogResult)
+        End Using
+        Assert.False(login.SignIn("admin", "admin"))
+        Assert.True(login.SignIn("admin", "s3cret"))
+    End Sub
+
+    ''' <summary>
+    ''' Each switchboard entry opens in its layout start-up mode: a data form over all records, the
+    ''' list form, or the property grid.
+    ''' </summary>
+    Public Shared Sub EachEntityOpens()
+        Dim frm As frmMain = StartMain()
+        Dim expected As New Dictionary(Of String, Type) From {
+            {"Category", GetType(frmCategory)}, {"Product", GetType(frmProduct)}, {"Order", GetType(frmOrder)},
+            {"Employees", GetType(frmEmployees)}, {"Customer", GetType(frmObjectList)}, {"Shipper", GetType(frmObjectPropGrid)}}
+        For Each kv In expected
+            CType(frm, ISwitchboardHost).LoadObject(kv.Key)
+            Pump()
+            Assert.Null([Global].LastError)
+            Assert.IsType(kv.Value, frm.ActiveMdiChild)
+            Assert.Equal(kv.Key, CType(frm.ActiveMdiChild, CXWinFormBase).ObjectType.Name)
+            Assert.NotNull(CType(frm.ActiveMdiChild, CXWinFormBase).Current)
+        Next
+        ' The forms the list opens: Customer and Supplier data forms.
+        For Each name As String In New String() {"Customer", "Supplier", "OrderDetail", "OrderDetailColor"}
+            Dim f As CXWinFormBase = frm.LoadForm(frm.TypeFromString(name))
+            Pump()
+            Assert.Null([Global].LastError)
+            Assert.Equal("frm" & name, f.GetType().Name)
+        Next
+        frm.Close()
+    End Sub
+
+    ''' <summary>New, fill in, Save writes the row.</summary>
+    Public Shared Sub SaveFromFormWritesRow()
+        Dim frm As frmMain = StartMain()
+        Dim f As CXDataForm = CType(frm.LoadForm(frm.TypeFromString("Category")), CXDataForm)
+        Pump()
+        CType(f, IToolbarHost).InvokeToolAction("New")
+        Pump()
+        Assert.True(f.Editable)
+        Type(CType(Member(f, "txtCategoryName"), Control), "Soups")
+        Type(CType(Member(f, "txtDescription"), Control), "Soups and broths")
+        Assert.True(f.IsDirty)
+        CType(f, IToolbarHost).InvokeToolAction("Save")
+        Pump()
+        Assert.Null([Global].LastError)
+        Assert.Equal(1L, CLng(Scalar("SELECT COUNT(*) FROM Categories WHERE CategoryName = @p0 AND Description = @p1", "Soups", "Soups and broths")))
+        Assert.False(f.IsDirty)
+        frm.Close()
+    End Sub
+
+    ''' <summary>Delete, confirmed, removes the row.</summary>
+    Public Shared Sub DeleteRemovesRow()
+        Scalar("INSERT INTO Shippers (CompanyName, Phone) VALUES (@p0, @p1)", "Gone Tomorrow", "555")
+        Dim frm As frmMain = StartMain()
+        Dim f As CXWinFormBase = frm.LoadForm(frm.TypeFromString("Supplier"))
+        Dim before As Long = CLng(Scalar("SELECT COUNT(*) FROM Suppliers"))
+        Pump()
+        f.Navigate(CXRecordNavigation.rnLast)
+        Dim id As Object = f.Current.GetType().GetProperty("SupplierID").GetValue(f.Current, Nothing)
+        CType(f, IToolbarHost).InvokeToolAction("Edit", True)
+        AnswerNextMessageBox(DialogResult.OK)
+        CType(f, IToolbarHost).InvokeToolAction("Delete")
+        Pump()
+        Assert.Null([Global].LastError)
+        Assert.Equal(0L, CLng(Scalar("SELECT COUNT(*) FROM Suppliers WHERE SupplierID = @p0", id)))
+        Assert.Equal(before - 1, CLng(Scalar("SELECT COUNT(*) FROM Suppliers")))
+        frm.Close()
+    End Sub
+
+    ''' <summary>A name longer than the field allows blocks the save with an error; nothing is written.</summary>
+    Public Shared Sub InvalidFieldBlocksSave()
+        Dim frm As frmMain = StartMain()
+        Dim f As CXDataForm = CType(frm.LoadForm(frm.TypeFromString("Category")), CXDataForm)
+        Pump()
+        CType(f, IToolbarHost).InvokeToolAction("Edit", True)
+        Type(CType(Member(f, "txtCategoryName"), Control), "A name far too long for it")
+        Assert.False(f.AcceptChanges())
+        Assert.NotNull([Global].LastError)
+        Assert.Contains("CategoryName", [Global].LastError.Message)
+        Assert.Equal(0L, CLng(Scalar("SELECT COUNT(*) FROM Categories WHERE CategoryName = @p0", "A name far too long for it")))
+        Assert.True(f.IsDirty)
+        ' Closing the changed record asks whether to save it; No leaves the database as it was.
+        AnswerNextMessageBox(DialogResult.No)
+        frm.Close()
+        Pump()
+        Assert.Equal(0L, CLng(Scalar("SELECT COUNT(*) FROM Categories WHERE CategoryName = @p0", "A name far too long for it")))
+    End Sub
+
+    ''' <summary>Cancel undoes a change to the record.</summary>
+    Public Shared Sub CancelUndoesChange()
+        Dim frm As frmMain = StartMain()
+        Dim f As CXDataForm = CType(frm.LoadForm(frm.TypeFromString("Category")), CXDataForm)
+        Pump()
+        Dim name As String = CStr(f.Current.GetType().GetProperty("CategoryName").GetValue(f.Current, Nothing))
+        CType(f, IToolbarHost).InvokeToolAction("Edit", True)
+        Type(CType(Member(f, "txtCategoryName"), Control), "Changed")
+        Assert.True(f.IsDirty)
+        CType(f, IToolbarHost).InvokeToolAction("Cancel")
+        Pump()
+        Assert.False(f.IsDirty)
+        Assert.Equal(name, f.Current.GetType().GetProperty("CategoryName").GetValue(f.Current, Nothing))
+        Assert.Equal(name, CType(Member(f, "txtCategoryName"), Control).Text)
+        frm.Close()
+    End Sub
+
+    ''' <summary>From the list form, Form opens the current record in its data form.</summary>
+    Public Shared Sub ListOpensRecordForm()
+        Dim frm As frmMain = StartMain()
+        Dim list As New frmObjectList
+        Assert.True(list.Initialize(frm, frm.TypeFromString("Supplier")))
+        list.MdiParent = frm
+        list.Show()
+        Pump()
+        list.Position = 1
+        CType(list, IToolbarHost).InvokeToolAction("Form")
+        Pump()
+        Assert.Null([Global].LastError)
+        Dim opened As CXWinFormBase = frm.MdiChildren.OfType(Of frmSupplier)().Single()
+        Assert.Equal(1, opened.Position)
+        Assert.Same(list.Current, opened.Current)
+        frm.Close()
+    End Sub
+
+    ''' <summary>The prompt form of a field picks a record and hands its values back.</summary>
+    Public Shared Sub PromptFormPicksCustomer()
+        Dim frm As frmMain = StartMain()
+        Dim values() As Object = New Object() {"BLUEH", Nothing, Nothing}
+        Dim tm As New System.Windows.Forms.Timer With {.Interval = 300}
+        AddHandler tm.Tick, Sub()
+                                Dim picker As frmObjectModal = Application.OpenForms.OfType(Of frmObjectModal)().FirstOrDefault()
+                                If picker Is Nothing Then Return
+                                tm.Stop()
+                                Assert.Equal("BLUEH", picker.Current.GetType().GetProperty("CustomerID").GetValue(picker.Current, Nothing))
+                                picker.Position = 0
+                                CType(Member(picker, "cmdOK"), Button).PerformClick()
+                            End Sub
+        tm.Start()
+        Assert.True(frm.CallPromptForm("Customer", "CustomerID", "CompanyName", "CustomerID", New Point(10, 10), New Point(200, 30), values, Nothing))
+        Assert.Equal(Scalar("SELECT CustomerID FROM Customers ORDER BY CustomerID LIMIT 1"), values(0))
+        Assert.Equal(Scalar("SELECT CompanyName FROM Customers ORDER BY CustomerID LIMIT 1"), values(1))
+        frm.Close()
+    End Sub
+
+    ''' <summary>
+    ''' In an Order, Add row opens the order line form over the order's lines; the line filled in
+    ''' there is saved with the order.
+    ''' </summary>
+    Public Shared Sub ChildRowSavedWithOrder()
+        Dim frm As frmMain = StartMain()
+        Dim f As CXDataForm = CType(frm.LoadForm(frm.TypeFromString("Order")), CXDataForm)
+        Pump()
+        Dim orderID As Object = f.Current.GetType().GetProperty("OrderID").GetValue(f.Current, Nothing)
+        Dim before As Long = CLng(Scalar("SELECT COUNT(*) FROM [Order Details] WHERE OrderID = @p0", orderID))
+        Dim productID As Object = Scalar("SELECT MIN(ProductID) FROM Products WHERE ProductID NOT IN (SELECT ProductID FROM [Order Details] WHERE OrderID = @p0)", orderID)
+        CType(f, IToolbarHost).InvokeToolAction("Edit", True)
+        CType(f, IToolbarHost).InvokeToolAction("AddRow")
+        Pump()
+        Dim child As CXDataForm = frm.MdiChildren.OfType(Of frmOrderDetail)().Single()
+        Assert.Equal(CXDataForm.CXDataFormType.cdfChildForm, child.DataFormType)
+        Assert.Equal(orderID, child.Current.GetType().GetProperty("OrderID").GetValue(child.Current, Nothing))
+        Dim lke As DevExpress.XtraEditors.LookUpEdit = CType(Member(child, "lkeProductID"), DevExpress.XtraEditors.LookUpEdit)
+        lke.EditValue = CInt(productID)
+        For Each b As Binding In lke.DataBindings
+            b.WriteValue()
+        Next
+        Type(CType(Member(child, "txtQuantity"), Control), "3")
+        Type(CType(Member(child, "txtUnitPrice"), Control), "2.5")
+        CType(child, IToolbarHost).InvokeToolAction("Save")
+        Pump()
+        Assert.False(child.IsDirty)
+        child.Close()
+        Pump()
+        Assert.True(f.IsDirty)
+        CType(f, IToolbarHost).InvokeToolAction("Save")
+        Pump()
+        Assert.Null([Global].LastError)
+        Assert.Equal(before + 1, CLng(Scalar("SELECT COUNT(*) FROM [Order Details] WHERE OrderID = @p0", orderID)))
+        Assert.Equal(3L, CLng(Scalar("SELECT Quantity FROM [Order Details] WHERE OrderID = @p0 AND ProductID = @p1", orderID, productID)))
+        ' The business layer leaves the saved line flagged new in memory (see the report), so the
+        ' order still counts as changed and closing asks whether to save; No closes it.
+        AnswerNextMessageBox(DialogResult.No)
+        frm.Close()
+    End Sub
+
+End Class
