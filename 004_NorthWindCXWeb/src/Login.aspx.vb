@@ -30,7 +30,13 @@ Public Class LoginPage
 
         If ok Then
             Session("CX-Principal") = System.Threading.Thread.CurrentPrincipal
-            FormsAuthentication.RedirectFromLoginPage(UserName.Text, False)
+            If Request.QueryString("ReturnUrl") Is Nothing Then
+                ' Signed in from the page itself: Mono's forms authentication ignores defaultUrl.
+                FormsAuthentication.SetAuthCookie(UserName.Text, False)
+                Response.Redirect("~/DefaultPage.aspx", False)
+            Else
+                FormsAuthentication.RedirectFromLoginPage(UserName.Text, False)
+            End If
         Else
             Session.Remove("CX-Principal")
             Message.Text = "Sign-in failed: wrong user name or password."
