@@ -449,7 +449,7 @@ Public Class CXWebDataForm
     ''' </summary>
     Protected Sub RefreshAssociatedLookups(ByVal strObjectName As String)
         For Each strLookupName As String In Proxy.GetLayout.CXObjectLays(strObjectName).RelatedLookupNames
-            ReflectionHelper.CallMethod(Proxy.GetLookup, strLookupName, CXLookupCallTypeConstants.ccReset)
+            ReflectionHelper.CallMethod(Proxy.GetLookup, strLookupName, CXLookupCallTypeConstants.ccReset, Nothing)
         Next
     End Sub
 

@@ -181,7 +181,6 @@ Partial Public Class EmployeesListBase__
 
     End Sub
 
-    ' Cancel inline editing.
     Private Sub dgEmployees_EditCommand(ByVal source As Object, ByVal e As System.Web.UI.WebControls.DataGridCommandEventArgs) Handles dgEmployees.EditCommand
         dgEmployees.EditItemIndex = e.Item.ItemIndex
         DoRefreshPage()
@@ -192,6 +191,7 @@ Partial Public Class EmployeesListBase__
         End If
     End Sub
 
+    ' Cancel inline editing.
     Private Sub dgEmployees_CancelCommand(ByVal source As Object, ByVal e As System.Web.UI.WebControls.DataGridCommandEventArgs) Handles dgEmployees.CancelCommand
         ' Setting -1 closes the edit row without saving, and the refresh redraws the grid in
         ' read-only form.

@@ -3,9 +3,12 @@
 // "..." and [...]):
 //   SELECT @@IDENTITY          -> SELECT last_insert_rowid()
 //   SELECT [DISTINCT] TOP n    -> SELECT [DISTINCT] ... LIMIT n
-//   a & b (concatenation)      -> a || b
+//   a & b (concatenation)      -> IFNULL(a, '') || IFNULL(b, '')  (Jet takes a Null operand of &
+//                                 as empty text, SQLite's || gives NULL; only a plain operand, a
+//                                 name or a quoted text, is wrapped)
 //   UPDATE t SET t.[c]=...     -> UPDATE t SET [c]=...  (SQLite takes no table name on a SET target)
 // Everything else is handed on unchanged.
+using System.Collections.Generic;
 using System.Text;
 using System.Text.RegularExpressions;
 
@@ -30,6 +33,8 @@ namespace JetData
             if (string.IsNullOrEmpty(sql))
                 return sql;
 
+            if (sql.IndexOf('&') >= 0)
+                sql = NullSafeConcatenation(sql);
             var sb = new StringBuilder(sql.Length + 16);
             int i = 0;
             while (i < sql.Length)
@@ -73,6 +78,42 @@ namespace JetData
             if (update.Success)
                 text = text.Substring(0, update.Length) + UnqualifiedTargets(text.Substring(update.Length));
             return text;
+        }
+
+        // Each plain operand of an & outside quoted text wrapped as IFNULL(operand, ''); the & itself
+        // is left for ToSqlite to turn into ||. A plain operand is a run of name characters, dots, @
+        // (a parameter such as @p) and quoted runs; anything else (e.g. a parenthesised expression)
+        // is left as it is.
+        private static string NullSafeConcatenation(string sql)
+        {
+            var tokens = new List<string>();
+            var plain = new List<bool>();
+            int i = 0;
+            while (i < sql.Length)
+            {
+                int start = i;
+                while (i < sql.Length && (char.IsLetterOrDigit(sql[i]) || sql[i] == '_' || sql[i] == '.' || sql[i] == '@' || sql[i] == '\'' || sql[i] == '"' || sql[i] == '['))
+                    i = sql[i] == '\'' || sql[i] == '"' || sql[i] == '[' ? EndOfQuoted(sql, i) : i + 1;
+                if (i == start)
+                    i++;
+                tokens.Add(sql.Substring(start, i - start));
+                plain.Add(i > start + 1 || char.IsLetterOrDigit(sql[start]) || sql[start] == '_');
+            }
+            var wrap = new bool[tokens.Count];
+            for (int t = 0; t < tokens.Count; t++)
+            {
+                if (tokens[t] != "&")
+                    continue;
+                int before = t - 1, after = t + 1;
+                while (before >= 0 && tokens[before].Trim().Length == 0) before--;
+                while (after < tokens.Count && tokens[after].Trim().Length == 0) after++;
+                if (before >= 0 && plain[before]) wrap[before] = true;
+                if (after < tokens.Count && plain[after]) wrap[after] = true;
+            }
+            var sb = new StringBuilder(sql.Length + 32);
+            for (int t = 0; t < tokens.Count; t++)
+                sb.Append(wrap[t] ? "IFNULL(" + tokens[t] + ", '')" : tokens[t]);
+            return sb.ToString();
         }
 
         // The SET list of an UPDATE with the table name taken off each assignment target, up to

@@ -186,6 +186,19 @@ Public Class SiteTests
     End Sub
 
     <Fact>
+    Public Sub OrderRowIsInsertedForAnEmployeeWithoutAFirstName()
+        ' The employee list reads "Last, First"; a missing first name leaves "Quill, ".
+        mSite.Query("INSERT INTO Employees (LastName) VALUES ('Quill')")
+        Dim employee As String = mSite.Query("SELECT EmployeeID FROM Employees WHERE LastName = 'Quill'")(0)
+        Dim b As Browser = OpenList("Order.aspx")
+        b.PostBack(Regex.Match(b.Html, "__doPostBack\(&#39;([^&]*)&#39;,&#39;&#39;\)"">Add a row").Groups(1).Value)
+        Dim update As String = Regex.Match(b.Html, "__doPostBack\(&#39;([^&]*)&#39;,&#39;&#39;\)""><img[^>]*alt='Save'").Groups(1).Value
+        b.PostBack(update, "", New NameValueCollection From {{"Order___ShipNameE", "Quill Stores"}, {"Order___EmployeeIDE", employee}, {"Order___ShipViaE", "1"}, {"Order___CustomerIDE", "BLUEH"}, {"Order___FreightE", "0"}})
+        Assert.Equal(employee, mSite.Query("SELECT EmployeeID FROM Orders WHERE ShipName = 'Quill Stores'")(0))
+        Assert.Contains("Quill Stores", b.Text)
+    End Sub
+
+    <Fact>
     Public Sub PrintedCategoryListIsAPdfCarryingItsRows()
         Dim b As Browser = OpenList("Category.aspx")
         b.PostBack("PageTool$lnkPrint")

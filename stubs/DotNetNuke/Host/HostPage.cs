@@ -4,7 +4,12 @@
 // or every module when no module's code is on it. If that handling cleared the error (the exception
 // service shows it in the module's place), the page is rendered as it stands, so the portal shows the
 // error inside the page instead of ending the request.
+// A portal is an application of its own, with its own session, while this page is served inside the
+// web program's site: so the page keeps the portal's session items apart from the site's (the site's
+// are set aside while the page runs and come back when it unloads), and the modules' session state
+// (e.g. their proxy, a type of their own under a name the site's pages also use) never meets the site's.
 using System;
+using System.Collections;
 using System.Collections.Generic;
 using System.Diagnostics;
 using System.Web.UI;
@@ -14,6 +19,40 @@ namespace DotNetNuke.Host
 {
     public class HostPage : Page
     {
+        private const string SiteItems = "DotNetNuke.Host.SiteItems";
+        private const string PortalItems = "DotNetNuke.Host.PortalItems";
+
+        protected override void OnPreInit(EventArgs e)
+        {
+            SwapSession(PortalItems, SiteItems);
+            base.OnPreInit(e);
+        }
+
+        protected override void OnUnload(EventArgs e)
+        {
+            base.OnUnload(e);
+            SwapSession(SiteItems, PortalItems);
+        }
+
+        // Sets the session's items aside under saveKey and puts back the ones set aside under restoreKey.
+        private void SwapSession(string restoreKey, string saveKey)
+        {
+            Hashtable restore = Session[restoreKey] as Hashtable;
+            Hashtable save = new Hashtable();
+            foreach (string key in new ArrayList(Session.Keys))
+            {
+                if (key == restoreKey)
+                    continue;
+                save[key] = Session[key];
+                Session.Remove(key);
+            }
+            Session.Remove(restoreKey);
+            if (restore != null)
+                foreach (DictionaryEntry item in restore)
+                    Session[(string)item.Key] = item.Value;
+            Session[saveKey] = save;
+        }
+
         protected override void OnError(EventArgs e)
         {
             base.OnError(e);

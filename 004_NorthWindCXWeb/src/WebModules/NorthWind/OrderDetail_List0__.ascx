@@ -25,7 +25,7 @@
         </asp:TemplateColumn>
         <asp:TemplateColumn SortExpression="ProductID">
           <ItemTemplate><%# DataBinder.Eval(Container.DataItem, "ProductID") %></ItemTemplate>
-          <EditItemTemplate><asp:DropDownList ID="OrderDetail___ProductIDE" runat="server" OnInit="LoadLookup" SelectedValue='<%# DataBinder.Eval(Container.DataItem, "ProductID") %>' /></EditItemTemplate>
+          <EditItemTemplate><asp:DropDownList ID="OrderDetail___ProductIDE" runat="server" OnInit="LoadLookup" SelectedValue='<%# 0.Equals(DataBinder.Eval(Container.DataItem, "ProductID")) ? null : DataBinder.Eval(Container.DataItem, "ProductID") %>' /></EditItemTemplate>
         </asp:TemplateColumn>
         <asp:TemplateColumn SortExpression="ProductName">
           <ItemTemplate><%# DataBinder.Eval(Container.DataItem, "ProductName") %></ItemTemplate>
