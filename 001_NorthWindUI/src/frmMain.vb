@@ -497,7 +497,8 @@ Partial Public Class frmMain
             Case "mnuFileCloseAll"
                 CloseMdi(True)
             Case "mnuFileExit"
-                Application.Exit()
+                ' Closing the main window ends the program (Mono's Application.Exit hangs when a closing form pumps messages).
+                Me.Close()
             Case "mnuHelpAbout"
                 MsgBox(Me.Text & vbCrLf & "Version " & Application.ProductVersion, MsgBoxStyle.Information, Me.Text)
             Case "mnuViewCmdTree"
@@ -534,7 +535,7 @@ Partial Public Class frmMain
                 CType(Me, VelreLor.Windows.Forms.IWindowsAppManager).SwitchboardVisibility = _
                     Not CType(Me, VelreLor.Windows.Forms.IWindowsAppManager).SwitchboardVisibility
             Case "Quit"
-                Application.Exit()
+                Me.Close()
         End Select
     End Sub
 

@@ -28,9 +28,11 @@ Public Class DataGridComboBoxColumn
     Private mstrValueMember As String
     ''' <summary>
     ''' Cell value captured when editing starts. RollBack restores the selection to it, and Commit
-    ''' compares against it to skip writes that change nothing.
+    ''' compares against it to skip writes that change nothing. Before any edit it is DBNull (no
+    ''' value), which a combo with a data source accepts, since Mono may roll back a column it
+    ''' never put into edit.
     ''' </summary>
-    Private OldVal As Object
+    Private OldVal As Object = Convert.DBNull
     ''' <summary>
     ''' Set at the end of Edit and cleared by EndEdit. While it is False, Commit returns True
     ''' without writing anything.
@@ -41,6 +43,9 @@ Public Class DataGridComboBoxColumn
     Public Sub New()
         MyBase.New()
         Me.mobjCombo = New DataGridComboBox
+        ' An own binding context fills the list when DataSource is set (Mono does not refill it when
+        ' the combo later joins the grid).
+        Me.mobjCombo.BindingContext = New BindingContext
         Me.mobjCombo.Visible = False
     End Sub
 
@@ -214,9 +219,10 @@ Public Class DataGridComboBoxColumn
     End Sub
 
     ''' <summary>
-    ''' This overload uses the caller's brushes, so alternating row colours do not apply.
+    ''' This overload uses the caller's brushes (the grid's row colours); Mono's grid paints cells
+    ''' through it.
     ''' </summary>
-    Protected Overloads Sub Paint(ByVal g As Graphics, ByVal Bounds As Rectangle, ByVal Source As CurrencyManager, ByVal RowNum As Integer, ByVal BackBrush As Brush, ByVal ForeBrush As Brush, ByVal AlignToRight As Boolean)
+    Protected Overloads Overrides Sub Paint(ByVal g As Graphics, ByVal Bounds As Rectangle, ByVal Source As CurrencyManager, ByVal RowNum As Integer, ByVal BackBrush As Brush, ByVal ForeBrush As Brush, ByVal AlignToRight As Boolean)
         Dim DisplayText As String = Me.GetLookupText(Me.GetColumnValueAtRow(Source, RowNum))
         Me.PaintText(g, Bounds, DisplayText, BackBrush, ForeBrush, AlignToRight)
     End Sub
@@ -298,7 +304,7 @@ Public Class DataGridComboBoxColumn
 
             ' The primary key of the lookup table itself is reassigned to the ValueMember column
             ' on every call, which is every cell paint, so Rows.Find can search by key.
-            ReDim KeyColumns(1)
+            ReDim KeyColumns(0)
             KeyColumns(0) = LookupTable.Columns(Me.mobjCombo.ValueMember)
             LookupTable.PrimaryKey = KeyColumns
 

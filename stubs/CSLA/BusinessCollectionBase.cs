@@ -168,22 +168,26 @@ namespace CSLA
             mStateStack.Push(new ArrayList[] { new ArrayList(InnerList), new ArrayList(deletedList) });
         }
 
-        // Items get their own values back; items added since BeginEdit go, removed ones return.
+        // Items get their own values back (down to the collection's level); items added since
+        // BeginEdit go, removed ones return.
         internal void UndoChanges()
         {
             ArrayList all = new ArrayList(InnerList);
             foreach (object child in deletedList)
                 if (!all.Contains(child))
                     all.Add(child);
+            int level = Math.Max(0, mStateStack.Count - 1);
             foreach (BusinessBase child in all)
-                UndoableBase.CascadeUndo(child);
+                child.UndoChangesTo(level);
 
+            // The list is announced as reset only when its items changed, so grids bound to an
+            // unchanged list (e.g. on a tab not shown yet) are left alone.
             if (mStateStack.Count == 0)
-            {
-                OnListChanged(new ListChangedEventArgs(ListChangedType.Reset, 0));
                 return;
-            }
             ArrayList[] state = (ArrayList[])mStateStack.Pop();
+            bool changed = InnerList.Count != state[0].Count;
+            for (int i = 0; !changed && i < state[0].Count; i++)
+                changed = !ReferenceEquals(InnerList[i], state[0][i]);
             foreach (BusinessBase child in InnerList)
                 child.ParentCollection = null;
             InnerList.Clear();
@@ -191,17 +195,18 @@ namespace CSLA
             foreach (BusinessBase child in InnerList)
                 child.ParentCollection = this;
             deletedList.SetItems(state[1]);
-            OnListChanged(new ListChangedEventArgs(ListChangedType.Reset, 0));
+            if (changed)
+                OnListChanged(new ListChangedEventArgs(ListChangedType.Reset, 0));
         }
 
         internal void AcceptChanges()
         {
-            foreach (BusinessBase child in InnerList)
-                UndoableBase.CascadeAccept(child);
-            foreach (BusinessBase child in deletedList)
-                UndoableBase.CascadeAccept(child);
             if (mStateStack.Count > 0)
                 mStateStack.Pop();
+            foreach (BusinessBase child in InnerList)
+                child.AcceptChangesTo(mStateStack.Count);
+            foreach (BusinessBase child in deletedList)
+                child.AcceptChangesTo(mStateStack.Count);
         }
 
         #endregion

@@ -53,6 +53,21 @@ namespace CSLA
                 CascadeAccept(field.GetValue(this));
         }
 
+        // Accepts or undoes pending edits until at most the given edit level is left: the items of a
+        // collection stay at or below the collection's own level, so the edits that a direct
+        // BeginEdit stacked on an item are settled along with the collection's.
+        internal void AcceptChangesTo(int level)
+        {
+            while (mStateStack.Count > level)
+                AcceptChanges();
+        }
+
+        internal void UndoChangesTo(int level)
+        {
+            while (mStateStack.Count > level)
+                UndoChanges();
+        }
+
         // Called after CancelEdit has put the fields back.
         internal virtual void OnStateRestored()
         {

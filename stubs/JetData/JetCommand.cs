@@ -94,7 +94,7 @@ namespace JetData
 
         protected override DbDataReader ExecuteDbDataReader(CommandBehavior behavior)
         {
-            return Ready().ExecuteReader(behavior);
+            return new JetDataReader(Ready().ExecuteReader(behavior));
         }
 
         // Loads the SQLite command with this command's connection, transaction, translated text

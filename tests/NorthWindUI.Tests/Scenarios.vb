@@ -89,6 +89,24 @@ Public Class Scenarios
         Next
     End Sub
 
+    ''' <summary>Fills the given line of the next search dialog with a value and presses OK.</summary>
+    Private Shared Sub AnswerNextSearch(ByVal line As Integer, ByVal value As String)
+        Dim tm As New System.Windows.Forms.Timer With {.Interval = 200}
+        AddHandler tm.Tick, Sub()
+                                Dim dlg As Form = Application.OpenForms.OfType(Of VelreLor.Windows.Forms.Search.CXSearchForm)().FirstOrDefault()
+                                If dlg Is Nothing Then Return
+                                tm.Stop()
+                                Dim field As Control = AllControls(dlg).OfType(Of VelreLor.Windows.Forms.Search.CXSearchField)().ElementAt(line)
+                                AllControls(field).OfType(Of TextBox)().First().Text = value
+                                CType(Member(dlg, "cmdOK"), Button).PerformClick()
+                            End Sub
+        tm.Start()
+    End Sub
+
+    Private Shared Function Prop(ByVal obj As Object, ByVal name As String) As Object
+        Return obj.GetType().GetProperty(name).GetValue(obj, Nothing)
+    End Function
+
 #End Region
 
     ''' <summary>
@@ -340,10 +358,273 @@ Public Class Scenarios
         Assert.Null([Global].LastError)
         Assert.Equal(before + 1, CLng(Scalar("SELECT COUNT(*) FROM [Order Details] WHERE OrderID = @p0", orderID)))
         Assert.Equal(3L, CLng(Scalar("SELECT Quantity FROM [Order Details] WHERE OrderID = @p0 AND ProductID = @p1", orderID, productID)))
-        ' The business layer leaves the saved line flagged new in memory (see the report), so the
-        ' order still counts as changed and closing asks whether to save; No closes it.
-        AnswerNextMessageBox(DialogResult.No)
+        ' The saved line is stored: the order is clean, and saving again adds nothing.
+        Assert.False(f.IsDirty)
+        CType(f, IToolbarHost).InvokeToolAction("Save")
+        Pump()
+        Assert.Equal(before + 1, CLng(Scalar("SELECT COUNT(*) FROM [Order Details] WHERE OrderID = @p0", orderID)))
         frm.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Find with a search that matches some records shows just those; one that matches none leaves
+    ''' only a blank new record. Quick launch on a field filters the same way.
+    ''' </summary>
+    Public Shared Sub FindAndQuickLaunchFilterRecords()
+        Dim frm As frmMain = StartMain()
+        Dim f As CXWinFormBase = frm.LoadForm(frm.TypeFromString("Customer"))
+        Pump()
+        AnswerNextSearch(1, "B%")   ' Company name Like B%
+        Assert.True(f.Find())
+        Assert.Equal(Scalar("SELECT COUNT(*) FROM Customers WHERE CompanyName LIKE 'B%'"), CLng(f.DataSource.Count))
+        For Each c As Object In f.DataSource
+            Assert.StartsWith("B", CStr(Prop(c, "CompanyName")))
+        Next
+        AnswerNextSearch(1, "Nobody%")
+        Assert.True(f.Find())
+        Assert.Equal(1, f.DataSource.Count)
+        Assert.True(f.Current.IsNew)
+        Assert.Null([Global].LastError)
+
+        Dim cat As CXWinFormBase = frm.LoadForm(frm.TypeFromString("Category"))
+        Pump()
+        Dim ql As Control = AllControls(cat).OfType(Of VelreLor.Windows.Forms.Search.CXQuickLaunch)().Single()
+        Assert.Equal("Category ID", ql.Text)
+        Dim box As TextBox = AllControls(ql).OfType(Of TextBox)().Single()
+        box.Text = ">2"
+        CallPrivate(ql, "Common_KeyUp", box, New KeyEventArgs(Keys.Enter))
+        Pump()
+        Assert.Null([Global].LastError)
+        Assert.Equal(Scalar("SELECT COUNT(*) FROM Categories WHERE CategoryID > 2"), CLng(cat.DataSource.Count))
+        For Each c As Object In cat.DataSource
+            Assert.True(CInt(Prop(c, "CategoryID")) > 2)
+        Next
+        frm.Close()
+    End Sub
+
+    ''' <summary>First, Previous, Next and Last move through the records and the fields follow.</summary>
+    Public Shared Sub BrowseMovesThroughRecords()
+        Dim frm As frmMain = StartMain()
+        Dim f As CXWinFormBase = frm.LoadForm(frm.TypeFromString("Category"))
+        Pump()
+        Dim n As Integer = f.DataSource.Count
+        Dim name As Control = CType(Member(f, "txtCategoryName"), Control)
+        For Each kv In New Object()() {New Object() {"Last", n - 1}, New Object() {"Previous", n - 2}, New Object() {"First", 0}, New Object() {"Next", 1}}
+            CType(f, IToolbarHost).InvokeToolAction(CStr(kv(0)))
+            Pump(100)
+            Assert.Equal(CInt(kv(1)), f.Position)
+            Assert.Equal(Prop(f.Current, "CategoryName"), name.Text)
+        Next
+        Assert.Null([Global].LastError)
+        frm.Close()
+    End Sub
+
+    ''' <summary>Refresh shows a record added in the form and one added by someone else.</summary>
+    Public Shared Sub RefreshShowsAddedRecords()
+        Dim frm As frmMain = StartMain()
+        Dim f As CXDataForm = CType(frm.LoadForm(frm.TypeFromString("Category")), CXDataForm)
+        Pump()
+        CType(f, IToolbarHost).InvokeToolAction("New")
+        Pump()
+        Type(CType(Member(f, "txtCategoryName"), Control), "Pasta")
+        CType(f, IToolbarHost).InvokeToolAction("Save")
+        Pump()
+        Scalar("INSERT INTO Categories (CategoryName, Description) VALUES (@p0, @p1)", "Grains", "Rice and oats")
+        CType(f, IToolbarHost).InvokeToolAction("Refresh")
+        Pump()
+        Assert.Null([Global].LastError)
+        Dim names As List(Of String) = f.DataSource.Cast(Of Object)().Select(Function(c) CStr(Prop(c, "CategoryName"))).ToList()
+        Assert.Contains("Pasta", names)
+        Assert.Contains("Grains", names)
+        Assert.Equal(Scalar("SELECT COUNT(*) FROM Categories"), CLng(names.Count))
+        frm.Close()
+    End Sub
+
+    ''' <summary>
+    ''' In an Order, a line changed in its own form keeps the change (and its product) when that
+    ''' form closes, a deleted line goes, and Save writes both.
+    ''' </summary>
+    Public Shared Sub OrderLinesEditedAndDeleted()
+        Dim frm As frmMain = StartMain()
+        Dim f As CXDataForm = CType(frm.LoadForm(frm.TypeFromString("Order")), CXDataForm)
+        Pump()
+        Dim orderID As Object = Prop(f.Current, "OrderID")
+        Dim lines As IList = CType(Prop(f.Current, "OrderDetails"), IList)
+        Dim kept As Object = Prop(lines(0), "ProductID")
+        Dim gone As Object = Prop(lines(1), "ProductID")
+        CType(f, IToolbarHost).InvokeToolAction("Edit", True)
+        CType(f, IToolbarHost).InvokeToolAction("EditRow")
+        Pump()
+        Dim child As CXDataForm = frm.MdiChildren.OfType(Of frmOrderDetail)().Single()
+        Type(CType(Member(child, "txtQuantity"), Control), "9")
+        CType(child, IToolbarHost).InvokeToolAction("Save")
+        Pump()
+        child.Close()
+        Pump()
+        Assert.Equal(9S, Prop(lines(0), "Quantity"))
+        Assert.Equal(kept, Prop(lines(0), "ProductID"))
+        Assert.True(f.IsDirty)
+        CType(Member(f, "gd__OrderDetail"), DataGrid).CurrentRowIndex = 1
+        CType(f, IToolbarHost).InvokeToolAction("DeleteRow")
+        CType(f, IToolbarHost).InvokeToolAction("Save")
+        Pump()
+        Assert.Null([Global].LastError)
+        Assert.False(f.IsDirty)
+        Assert.Equal(9L, CLng(Scalar("SELECT Quantity FROM [Order Details] WHERE OrderID = @p0 AND ProductID = @p1", orderID, kept)))
+        Assert.Equal(0L, CLng(Scalar("SELECT COUNT(*) FROM [Order Details] WHERE OrderID = @p0 AND ProductID = @p1", orderID, gone)))
+        frm.Close()
+    End Sub
+
+    ''' <summary>
+    ''' In an order line, a colour is added and one changed in their own form and one deleted, and in
+    ''' another line a serial number is deleted; Save writes them all.
+    ''' </summary>
+    Public Shared Sub ColoursAndSerialNumbersOfOrderLine()
+        Dim frm As frmMain = StartMain()
+        Dim f As CXDataForm = CType(frm.LoadForm(frm.TypeFromString("OrderDetail")), CXDataForm)
+        Pump()
+        Dim line As Object = f.Current
+        Dim colours As IList = CType(Prop(line, "OrderDetailColors"), IList)
+        Dim n As Integer = colours.Count
+        Dim lineKey As String = "OrderID = " & CInt(Prop(line, "OrderID")) & " AND ProductID = " & CInt(Prop(line, "ProductID"))
+        CType(f, IToolbarHost).InvokeToolAction("Edit", True)
+        CType(Member(f, "tabGrid"), TabControl).SelectedIndex = 1
+        Pump(100)
+        ' Add a colour in its own form.
+        CType(f, IToolbarHost).InvokeToolAction("AddRow")
+        Pump()
+        Dim colour As CXDataForm = frm.MdiChildren.OfType(Of frmOrderDetailColor)().Single()
+        Dim pick As DevExpress.XtraEditors.LookUpEdit = CType(Member(colour, "lkeColor"), DevExpress.XtraEditors.LookUpEdit)
+        pick.EditValue = "Blue"
+        For Each b As Binding In pick.DataBindings
+            b.WriteValue()
+        Next
+        Type(CType(Member(colour, "txtQty"), Control), "3")
+        CType(colour, IToolbarHost).InvokeToolAction("Save")
+        Pump()
+        colour.Close()
+        Pump()
+        ' Change the first colour in its own form, and delete the second.
+        Dim changed As Object = colours(0)
+        Dim gone As Object = Prop(colours(1), "LineID")
+        CType(Member(f, "gd__OrderDetailColor"), DataGrid).CurrentRowIndex = 0
+        CType(f, IToolbarHost).InvokeToolAction("EditRow")
+        Pump()
+        colour = frm.MdiChildren.OfType(Of frmOrderDetailColor)().Single()
+        Type(CType(Member(colour, "txtQty"), Control), "6")
+        CType(colour, IToolbarHost).InvokeToolAction("Save")
+        Pump()
+        colour.Close()
+        Pump()
+        Assert.Equal(6, CInt(Prop(changed, "Qty")))
+        CType(Member(f, "gd__OrderDetailColor"), DataGrid).CurrentRowIndex = 1
+        CType(f, IToolbarHost).InvokeToolAction("DeleteRow")
+        CType(f, IToolbarHost).InvokeToolAction("Save")
+        Pump()
+        Assert.Null([Global].LastError)
+        Assert.False(f.IsDirty)
+        Assert.Equal(CLng(n), CLng(Scalar("SELECT COUNT(*) FROM [Order Detail Color] WHERE " & lineKey)))
+        Assert.Equal(3L, CLng(Scalar("SELECT Qty FROM [Order Detail Color] WHERE Color = 'Blue' AND " & lineKey)))
+        Assert.Equal(6L, CLng(Scalar("SELECT Qty FROM [Order Detail Color] WHERE LineID = @p0", Prop(changed, "LineID"))))
+        Assert.Equal(0L, CLng(Scalar("SELECT COUNT(*) FROM [Order Detail Color] WHERE LineID = @p0", gone)))
+        ' In the next line with serial numbers, delete the second one.
+        Do
+            f.Navigate(CXRecordNavigation.rnNext)
+        Loop Until CType(Prop(f.Current, "OrderDetailSNs"), IList).Count > 1
+        Assert.Null([Global].LastError)
+        Dim sns As IList = CType(Prop(f.Current, "OrderDetailSNs"), IList)
+        Dim goneSN As Object = Prop(sns(1), "SerialNumber")
+        CType(f, IToolbarHost).InvokeToolAction("Edit", True)
+        CType(Member(f, "tabGrid"), TabControl).SelectedIndex = 0
+        Pump(100)
+        CType(Member(f, "gd__OrderDetailSN"), DataGrid).CurrentRowIndex = 1
+        CType(f, IToolbarHost).InvokeToolAction("DeleteRow")
+        CType(f, IToolbarHost).InvokeToolAction("Save")
+        Pump()
+        Assert.Null([Global].LastError)
+        Assert.Equal(0L, CLng(Scalar("SELECT COUNT(*) FROM [Order Detail SerialNumbers] WHERE SerialNumber = @p0", goneSN)))
+        Assert.Equal(1L, CLng(Scalar("SELECT COUNT(*) FROM [Order Detail SerialNumbers] WHERE SerialNumber = @p0", Prop(sns(0), "SerialNumber"))))
+        frm.Close()
+    End Sub
+
+    ''' <summary>
+    ''' File > Close closes the active window (a Product form too), Close all the rest, and Exit
+    ''' ends the program while a window is open.
+    ''' </summary>
+    Public Shared Sub FileCloseCloseAllAndExit()
+        Dim frm As frmMain = StartMain()
+        For Each name As String In New String() {"Category", "Product", "Order"}
+            CType(frm, ISwitchboardHost).LoadObject(name)
+            Pump()
+        Next
+        Assert.Equal(3, frm.MdiChildren.Length)
+        CallPrivate(frm, "MenuClicked", "mnuFileClose", "")
+        Pump()
+        Assert.Equal(2, frm.MdiChildren.Length)
+        Assert.Empty(frm.MdiChildren.OfType(Of frmOrder)())
+        frm.MdiChildren.OfType(Of frmProduct)().Single().Activate()
+        CallPrivate(frm, "MenuClicked", "mnuFileClose", "")
+        Pump()
+        Assert.Empty(frm.MdiChildren.OfType(Of frmProduct)())
+        CType(frm, ISwitchboardHost).LoadObject("Product")
+        Pump()
+        CallPrivate(frm, "MenuClicked", "mnuFileCloseAll", "")
+        Pump()
+        Assert.Empty(frm.MdiChildren)
+        Assert.Null([Global].LastError)
+        CType(frm, ISwitchboardHost).LoadObject("Category")
+        Pump()
+        Dim ticks As Integer = 0
+        Dim tm As New System.Windows.Forms.Timer With {.Interval = 300}
+        AddHandler tm.Tick, Sub()
+                                ticks += 1
+                                If ticks = 1 Then CallPrivate(frm, "MenuClicked", "mnuFileExit", "")
+                                If ticks = 20 Then
+                                    Console.Error.WriteLine("Exit left the program running")
+                                    Environment.Exit(1)
+                                End If
+                            End Sub
+        tm.Start()
+        Application.Run(frm)
+        tm.Stop()
+        Assert.True(frm.IsDisposed)
+    End Sub
+
+    ''' <summary>
+    ''' View hides the status bar; the window size, the switchboard width and the hidden status bar
+    ''' come back at the next start. A list form's position comes back when it is opened again.
+    ''' </summary>
+    Public Shared Sub WindowAndFormLayoutComeBack()
+        Dim settings As String = Application.UserAppDataPath.Replace("\" & Application.ProductVersion, "") & "\NorthWindApp.config"
+        Dim saved As String = If(IO.File.Exists(settings), IO.File.ReadAllText(settings), Nothing)
+        Try
+            Dim frm As frmMain = StartMain()
+            frm.Size = New Size(900, 640)
+            CallPrivate(frm, "MenuClicked", "mnuViewStatusBar", "")
+            Assert.False(frm.StatusbarVisibility)
+            CType(frm, ISwitchboardHost).LoadObject("Customer")
+            Pump()
+            Dim list As Form = frm.ActiveMdiChild
+            list.WindowState = FormWindowState.Normal
+            list.Bounds = New Rectangle(30, 20, 420, 330)
+            Dim bounds As Rectangle = list.Bounds
+            Dim size As Size = frm.Size
+            list.Close()
+            Pump()
+            CType(frm, ISwitchboardHost).LoadObject("Customer")
+            Pump()
+            Assert.Equal(bounds, frm.ActiveMdiChild.Bounds)
+            frm.Close()
+            Pump()
+            frm = StartMain()
+            Assert.Equal(size, frm.Size)
+            Assert.False(frm.StatusbarVisibility)
+            CallPrivate(frm, "MenuClicked", "mnuViewStatusBar", "")
+            Assert.True(frm.StatusbarVisibility)
+            frm.Close()
+        Finally
+            If saved Is Nothing Then IO.File.Delete(settings) Else IO.File.WriteAllText(settings, saved)
+        End Try
     End Sub
 
 End Class

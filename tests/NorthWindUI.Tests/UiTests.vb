@@ -73,4 +73,32 @@ Public Class UiTests
         RunScenario("PromptFormPicksCustomer")
     End Sub
 
+    <Fact> Public Sub FindAndQuickLaunchFilterRecords()
+        RunScenario("FindAndQuickLaunchFilterRecords")
+    End Sub
+
+    <Fact> Public Sub BrowseMovesThroughRecords()
+        RunScenario("BrowseMovesThroughRecords")
+    End Sub
+
+    <Fact> Public Sub RefreshShowsAddedRecords()
+        RunScenario("RefreshShowsAddedRecords")
+    End Sub
+
+    <Fact> Public Sub OrderLinesEditedAndDeleted()
+        RunScenario("OrderLinesEditedAndDeleted")
+    End Sub
+
+    <Fact> Public Sub ColoursAndSerialNumbersOfOrderLine()
+        RunScenario("ColoursAndSerialNumbersOfOrderLine")
+    End Sub
+
+    <Fact> Public Sub FileCloseCloseAllAndExit()
+        RunScenario("FileCloseCloseAllAndExit")
+    End Sub
+
+    <Fact> Public Sub WindowAndFormLayoutComeBack()
+        RunScenario("WindowAndFormLayoutComeBack")
+    End Sub
+
 End Class

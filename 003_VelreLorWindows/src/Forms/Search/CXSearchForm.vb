@@ -894,6 +894,8 @@ Public Class CXSearchForm
     ''' cleared here, so GetFilters can still read the last dataset after the dialog closes.
     ''' </summary>
     Protected Overrides Sub OnClosed(ByVal e As System.EventArgs)
+        ' Mono closes a modal dialog before the OK button's Click runs, so the edits are committed here too.
+        If DialogResult = DialogResult.OK Then EndEdit()
         mobjLookups = Nothing
         MyBase.OnClosed(e)
         DeleteRuntimeControls()
