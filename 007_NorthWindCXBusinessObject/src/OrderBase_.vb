@@ -543,7 +543,7 @@ Public MustInherit Class OrderBase_
     End Property
 
     ''' <summary>
-    ''' The flags mark OrderID as the auto-increment primary key, hidden from users. It is the
+    ''' The flags mark OrderID as the auto-increment primary key. It is the
     ''' key used by Fetch, Load and Delete.
     ''' </summary>
     <CXDBField(DBFieldName:="OrderID", DataType:=3, Size:=4, Flags:=CXDBFieldFlags.IsPrimaryKey + CXDBFieldFlags.Identity), _
