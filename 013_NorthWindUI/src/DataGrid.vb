@@ -181,6 +181,8 @@ Public Class DataGrid
             ' until FormatGrid runs again. Table styles added later don't get the flag themselves
             ' and rely on the grid-level ReadOnly.
             Me.ReadOnly = Not Value
+            ' Mono's grid keeps the rows it built before, so an empty list would get no new-row line.
+            If Not Me.ListManager Is Nothing AndAlso Me.ListManager.Count = 0 Then Me.ListManager.Refresh()
             For Each objTableStyle As DataGridTableStyle In Me.TableStyles
                 objTableStyle.ReadOnly = Not Value
                 For Each objColumnStyle As DataGridColumnStyle In objTableStyle.GridColumnStyles

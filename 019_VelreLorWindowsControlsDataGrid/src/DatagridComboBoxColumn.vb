@@ -151,7 +151,8 @@ Public Class DataGridComboBoxColumn
             Me.mobjCombo.Visible = False
         End If
 
-        Me.mobjCombo.SelectedValue = Me.OldVal
+        ' Mono's combo refuses Nothing as a selected value (a new row has none): it then selects nothing.
+        If Me.OldVal Is Nothing Then Me.mobjCombo.SelectedIndex = -1 Else Me.mobjCombo.SelectedValue = Me.OldVal
 
         ' Text typed to start the edit replaces the stored value as the selected value.
         If Not InstantText Is Nothing Then

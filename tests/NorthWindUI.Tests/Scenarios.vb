@@ -544,6 +544,39 @@ Public Class Scenarios
         Assert.Null([Global].LastError)
         Assert.Equal(0L, CLng(Scalar("SELECT COUNT(*) FROM [Order Detail SerialNumbers] WHERE SerialNumber = @p0", goneSN)))
         Assert.Equal(1L, CLng(Scalar("SELECT COUNT(*) FROM [Order Detail SerialNumbers] WHERE SerialNumber = @p0", Prop(sns(0), "SerialNumber"))))
+        ' In a line without serial numbers or colours, add the first of each (a serial number's
+        ' dialog is cancelled; a colour is saved), in the form opened anew.
+        f.Close()
+        f = CType(frm.LoadForm(frm.TypeFromString("OrderDetail")), CXDataForm)
+        Pump()
+        Do
+            f.Navigate(CXRecordNavigation.rnNext)
+        Loop Until CType(Prop(f.Current, "OrderDetailSNs"), IList).Count = 0 AndAlso CType(Prop(f.Current, "OrderDetailColors"), IList).Count = 0
+        lineKey = "OrderID = " & CInt(Prop(f.Current, "OrderID")) & " AND ProductID = " & CInt(Prop(f.Current, "ProductID"))
+        CType(f, IToolbarHost).InvokeToolAction("Edit", True)
+        CType(Member(f, "tabGrid"), TabControl).SelectedIndex = 0
+        Pump(100)
+        Dim tm As New System.Windows.Forms.Timer With {.Interval = 200}
+        AddHandler tm.Tick, Sub() Application.OpenForms.OfType(Of frmOrderDetailSN)().ToList().ForEach(Sub(d) d.DialogResult = DialogResult.Cancel)
+        tm.Start()
+        CType(f, IToolbarHost).InvokeToolAction("AddRow")
+        tm.Stop()
+        Assert.Null([Global].LastError)
+        CType(Member(f, "tabGrid"), TabControl).SelectedIndex = 1
+        Pump(100)
+        CType(f, IToolbarHost).InvokeToolAction("AddRow")
+        Pump()
+        Assert.Null([Global].LastError)
+        colour = frm.MdiChildren.OfType(Of frmOrderDetailColor)().Single()
+        Type(CType(Member(colour, "txtQty"), Control), "2")
+        CType(colour, IToolbarHost).InvokeToolAction("Save")
+        Pump()
+        colour.Close()
+        Pump()
+        CType(f, IToolbarHost).InvokeToolAction("Save")
+        Pump()
+        Assert.Null([Global].LastError)
+        Assert.Equal(2L, CLng(Scalar("SELECT Qty FROM [Order Detail Color] WHERE " & lineKey)))
         frm.Close()
     End Sub
 
