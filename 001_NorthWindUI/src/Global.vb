@@ -20,10 +20,9 @@ Public Module [Global]
     Public QuietErrors As Boolean
 
     ''' <summary>
-    ''' The last error passed to ErrorMsg, with the routine that reported it.
+    ''' The last error passed to ErrorMsg.
     ''' </summary>
     Public LastError As Exception
-    Public LastErrorRoutine As String
 
     Public Sub InitializeApp(ByVal frm As IWindowsAppManager)
         MainForm = frm
@@ -41,7 +40,6 @@ Public Module [Global]
         Dim where As String = routine
         If Not t Is Nothing Then where = t.Name & "." & routine
         LastError = inner
-        LastErrorRoutine = where
         Console.Error.WriteLine("NorthWindUI error in " & where & ": " & inner.ToString())
         If QuietErrors Then Return
         Dim title As String = "NorthWind"
