@@ -13,17 +13,6 @@ Public Module [Global]
     ''' </summary>
     Public MainForm As IWindowsAppManager
 
-    ''' <summary>
-    ''' When True, ErrorMsg only records the error (LastError) and writes it to the error output
-    ''' instead of showing a message box, e.g. for a run without a person at the screen.
-    ''' </summary>
-    Public QuietErrors As Boolean
-
-    ''' <summary>
-    ''' The last error passed to ErrorMsg.
-    ''' </summary>
-    Public LastError As Exception
-
     Public Sub InitializeApp(ByVal frm As IWindowsAppManager)
         MainForm = frm
     End Sub
@@ -39,9 +28,7 @@ Public Module [Global]
         End While
         Dim where As String = routine
         If Not t Is Nothing Then where = t.Name & "." & routine
-        LastError = inner
         Console.Error.WriteLine("NorthWindUI error in " & where & ": " & inner.ToString())
-        If QuietErrors Then Return
         Dim title As String = "NorthWind"
         Try
             If Not MainForm Is Nothing AndAlso Not MainForm.GetLayout Is Nothing Then title = MainForm.GetLayout.ApplicationTitle

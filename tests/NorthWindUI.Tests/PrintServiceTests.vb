@@ -25,7 +25,7 @@ Partial Public Class Scenarios
         Pump()
         CType(f, IToolbarHost).InvokeToolAction("Print")
         Pump()
-        Assert.Null([Global].LastError)
+        Assert.Empty(ReportedErrors)
         Dim preview As XtraReportPreviewForm = Application.OpenForms.OfType(Of XtraReportPreviewForm)().Single()
         Assert.Equal("rptCategory", preview.Document.DocumentName)
         Dim items = preview.Document.Pages(0).Items

@@ -12,12 +12,31 @@ Public Module ScenarioHost
 
     Public DatabaseFile As String
 
+    ''' <summary>The errors the program reported (Global.ErrorMsg) during the scenario.</summary>
+    Public ReportedErrors As New List(Of String)
+
+    ''' <summary>
+    ''' The program's error output: passes everything on, keeps each error ErrorMsg writes and
+    ''' answers the message box that follows it with OK.
+    ''' </summary>
+    Private Class ErrorOutput
+        Inherits StringWriter
+        Private ReadOnly Original As TextWriter = Console.Error
+        Public Overrides Sub WriteLine(ByVal value As String)
+            Original.WriteLine(value)
+            If value.StartsWith("NorthWindUI error in") Then
+                ReportedErrors.Add(value)
+                Scenarios.AnswerNextMessageBox(DialogResult.OK)
+            End If
+        End Sub
+    End Class
+
     Public Function Main(ByVal args() As String) As Integer
         Dim result As Integer = 1
         Dim t As New Thread(Sub()
                                 Try
                                     MakeDatabase()
-                                    NorthWindUI.[Global].QuietErrors = True
+                                    Console.SetError(New ErrorOutput)
                                     GetType(Scenarios).GetMethod(args(0)).Invoke(Nothing, Nothing)
                                     result = 0
                                 Catch ex As TargetInvocationException

@@ -44,17 +44,17 @@ Public Class Scenarios
         End While
     End Sub
 
-    ''' <summary>The main window, shown and signed in (Authentication None), with errors recorded.</summary>
+    ''' <summary>The main window, shown and signed in (Authentication None), with no error reported.</summary>
     Private Shared Function StartMain() As frmMain
         Dim frm As New frmMain
         frm.Show()
         Pump()
-        Assert.Null([Global].LastError)
+        Assert.Empty(ReportedErrors)
         Return frm
     End Function
 
     ''' <summary>Answers the next message box with the button that returns the given result.</summary>
-    Private Shared Sub AnswerNextMessageBox(ByVal answer As DialogResult)
+    Friend Shared Sub AnswerNextMessageBox(ByVal answer As DialogResult)
         Dim tm As New System.Windows.Forms.Timer With {.Interval = 200}
         AddHandler tm.Tick, Sub()
                                 For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
@@ -148,7 +148,7 @@ Public Class Scenarios
         Pump()
         Assert.Equal(2, CType(Member(frm, "tvSW"), Switchboard).Groups.Count)
         Assert.Equal(9, CommandEntries(frm).Count)
-        Assert.Null([Global].LastError)
+        Assert.Empty(ReportedErrors)
         frm.Close()
     End Sub
 
@@ -196,7 +196,7 @@ Public Class Scenarios
         For Each kv In expected
             CType(frm, ISwitchboardHost).LoadObject(kv.Key)
             Pump()
-            Assert.Null([Global].LastError)
+            Assert.Empty(ReportedErrors)
             Assert.IsType(kv.Value, frm.ActiveMdiChild)
             Assert.Equal(kv.Key, CType(frm.ActiveMdiChild, CXWinFormBase).ObjectType.Name)
             Assert.NotNull(CType(frm.ActiveMdiChild, CXWinFormBase).Current)
@@ -205,7 +205,7 @@ Public Class Scenarios
         For Each name As String In New String() {"Customer", "Supplier", "OrderDetail", "OrderDetailColor"}
             Dim f As CXWinFormBase = frm.LoadForm(frm.TypeFromString(name))
             Pump()
-            Assert.Null([Global].LastError)
+            Assert.Empty(ReportedErrors)
             Assert.Equal("frm" & name, f.GetType().Name)
         Next
         frm.Close()
@@ -224,7 +224,7 @@ Public Class Scenarios
         Assert.True(f.IsDirty)
         CType(f, IToolbarHost).InvokeToolAction("Save")
         Pump()
-        Assert.Null([Global].LastError)
+        Assert.Empty(ReportedErrors)
         Assert.Equal(1L, CLng(Scalar("SELECT COUNT(*) FROM Categories WHERE CategoryName = @p0 AND Description = @p1", "Soups", "Soups and broths")))
         Assert.False(f.IsDirty)
         frm.Close()
@@ -243,7 +243,7 @@ Public Class Scenarios
         AnswerNextMessageBox(DialogResult.OK)
         CType(f, IToolbarHost).InvokeToolAction("Delete")
         Pump()
-        Assert.Null([Global].LastError)
+        Assert.Empty(ReportedErrors)
         Assert.Equal(0L, CLng(Scalar("SELECT COUNT(*) FROM Suppliers WHERE SupplierID = @p0", id)))
         Assert.Equal(before - 1, CLng(Scalar("SELECT COUNT(*) FROM Suppliers")))
         frm.Close()
@@ -257,8 +257,7 @@ Public Class Scenarios
         CType(f, IToolbarHost).InvokeToolAction("Edit", True)
         Type(CType(Member(f, "txtCategoryName"), Control), "A name far too long for it")
         Assert.False(f.AcceptChanges())
-        Assert.NotNull([Global].LastError)
-        Assert.Contains("CategoryName", [Global].LastError.Message)
+        Assert.Contains("CategoryName", ReportedErrors.Single())
         Assert.Equal(0L, CLng(Scalar("SELECT COUNT(*) FROM Categories WHERE CategoryName = @p0", "A name far too long for it")))
         Assert.True(f.IsDirty)
         ' Closing the changed record asks whether to save it; No leaves the database as it was.
@@ -296,7 +295,7 @@ Public Class Scenarios
         list.Position = 1
         CType(list, IToolbarHost).InvokeToolAction("Form")
         Pump()
-        Assert.Null([Global].LastError)
+        Assert.Empty(ReportedErrors)
         Dim opened As CXWinFormBase = frm.MdiChildren.OfType(Of frmSupplier)().Single()
         Assert.Equal(1, opened.Position)
         Assert.Same(list.Current, opened.Current)
@@ -355,7 +354,7 @@ Public Class Scenarios
         Assert.True(f.IsDirty)
         CType(f, IToolbarHost).InvokeToolAction("Save")
         Pump()
-        Assert.Null([Global].LastError)
+        Assert.Empty(ReportedErrors)
         Assert.Equal(before + 1, CLng(Scalar("SELECT COUNT(*) FROM [Order Details] WHERE OrderID = @p0", orderID)))
         Assert.Equal(3L, CLng(Scalar("SELECT Quantity FROM [Order Details] WHERE OrderID = @p0 AND ProductID = @p1", orderID, productID)))
         ' The saved line is stored: the order is clean, and saving again adds nothing.
@@ -384,7 +383,7 @@ Public Class Scenarios
         Assert.True(f.Find())
         Assert.Equal(1, f.DataSource.Count)
         Assert.True(f.Current.IsNew)
-        Assert.Null([Global].LastError)
+        Assert.Empty(ReportedErrors)
 
         Dim cat As CXWinFormBase = frm.LoadForm(frm.TypeFromString("Category"))
         Pump()
@@ -394,7 +393,7 @@ Public Class Scenarios
         box.Text = ">2"
         CallPrivate(ql, "Common_KeyUp", box, New KeyEventArgs(Keys.Enter))
         Pump()
-        Assert.Null([Global].LastError)
+        Assert.Empty(ReportedErrors)
         Assert.Equal(Scalar("SELECT COUNT(*) FROM Categories WHERE CategoryID > 2"), CLng(cat.DataSource.Count))
         For Each c As Object In cat.DataSource
             Assert.True(CInt(Prop(c, "CategoryID")) > 2)
@@ -415,7 +414,7 @@ Public Class Scenarios
             Assert.Equal(CInt(kv(1)), f.Position)
             Assert.Equal(Prop(f.Current, "CategoryName"), name.Text)
         Next
-        Assert.Null([Global].LastError)
+        Assert.Empty(ReportedErrors)
         frm.Close()
     End Sub
 
@@ -432,7 +431,7 @@ Public Class Scenarios
         Scalar("INSERT INTO Categories (CategoryName, Description) VALUES (@p0, @p1)", "Grains", "Rice and oats")
         CType(f, IToolbarHost).InvokeToolAction("Refresh")
         Pump()
-        Assert.Null([Global].LastError)
+        Assert.Empty(ReportedErrors)
         Dim names As List(Of String) = f.DataSource.Cast(Of Object)().Select(Function(c) CStr(Prop(c, "CategoryName"))).ToList()
         Assert.Contains("Pasta", names)
         Assert.Contains("Grains", names)
@@ -468,7 +467,7 @@ Public Class Scenarios
         CType(f, IToolbarHost).InvokeToolAction("DeleteRow")
         CType(f, IToolbarHost).InvokeToolAction("Save")
         Pump()
-        Assert.Null([Global].LastError)
+        Assert.Empty(ReportedErrors)
         Assert.False(f.IsDirty)
         Assert.Equal(9L, CLng(Scalar("SELECT Quantity FROM [Order Details] WHERE OrderID = @p0 AND ProductID = @p1", orderID, kept)))
         Assert.Equal(0L, CLng(Scalar("SELECT COUNT(*) FROM [Order Details] WHERE OrderID = @p0 AND ProductID = @p1", orderID, gone)))
@@ -521,7 +520,7 @@ Public Class Scenarios
         CType(f, IToolbarHost).InvokeToolAction("DeleteRow")
         CType(f, IToolbarHost).InvokeToolAction("Save")
         Pump()
-        Assert.Null([Global].LastError)
+        Assert.Empty(ReportedErrors)
         Assert.False(f.IsDirty)
         Assert.Equal(CLng(n), CLng(Scalar("SELECT COUNT(*) FROM [Order Detail Color] WHERE " & lineKey)))
         Assert.Equal(3L, CLng(Scalar("SELECT Qty FROM [Order Detail Color] WHERE Color = 'Blue' AND " & lineKey)))
@@ -531,7 +530,7 @@ Public Class Scenarios
         Do
             f.Navigate(CXRecordNavigation.rnNext)
         Loop Until CType(Prop(f.Current, "OrderDetailSNs"), IList).Count > 1
-        Assert.Null([Global].LastError)
+        Assert.Empty(ReportedErrors)
         Dim sns As IList = CType(Prop(f.Current, "OrderDetailSNs"), IList)
         Dim goneSN As Object = Prop(sns(1), "SerialNumber")
         CType(f, IToolbarHost).InvokeToolAction("Edit", True)
@@ -541,7 +540,7 @@ Public Class Scenarios
         CType(f, IToolbarHost).InvokeToolAction("DeleteRow")
         CType(f, IToolbarHost).InvokeToolAction("Save")
         Pump()
-        Assert.Null([Global].LastError)
+        Assert.Empty(ReportedErrors)
         Assert.Equal(0L, CLng(Scalar("SELECT COUNT(*) FROM [Order Detail SerialNumbers] WHERE SerialNumber = @p0", goneSN)))
         Assert.Equal(1L, CLng(Scalar("SELECT COUNT(*) FROM [Order Detail SerialNumbers] WHERE SerialNumber = @p0", Prop(sns(0), "SerialNumber"))))
         ' In a line without serial numbers or colours, add the first of each (a serial number's
@@ -561,12 +560,12 @@ Public Class Scenarios
         tm.Start()
         CType(f, IToolbarHost).InvokeToolAction("AddRow")
         tm.Stop()
-        Assert.Null([Global].LastError)
+        Assert.Empty(ReportedErrors)
         CType(Member(f, "tabGrid"), TabControl).SelectedIndex = 1
         Pump(100)
         CType(f, IToolbarHost).InvokeToolAction("AddRow")
         Pump()
-        Assert.Null([Global].LastError)
+        Assert.Empty(ReportedErrors)
         colour = frm.MdiChildren.OfType(Of frmOrderDetailColor)().Single()
         Type(CType(Member(colour, "txtQty"), Control), "2")
         CType(colour, IToolbarHost).InvokeToolAction("Save")
@@ -575,7 +574,7 @@ Public Class Scenarios
         Pump()
         CType(f, IToolbarHost).InvokeToolAction("Save")
         Pump()
-        Assert.Null([Global].LastError)
+        Assert.Empty(ReportedErrors)
         Assert.Equal(2L, CLng(Scalar("SELECT Qty FROM [Order Detail Color] WHERE " & lineKey)))
         frm.Close()
     End Sub
@@ -604,7 +603,7 @@ Public Class Scenarios
         CallPrivate(frm, "MenuClicked", "mnuFileCloseAll", "")
         Pump()
         Assert.Empty(frm.MdiChildren)
-        Assert.Null([Global].LastError)
+        Assert.Empty(ReportedErrors)
         CType(frm, ISwitchboardHost).LoadObject("Category")
         Pump()
         Dim ticks As Integer = 0
