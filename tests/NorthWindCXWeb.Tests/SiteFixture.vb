@@ -1,5 +1,6 @@
 Imports System.Diagnostics
 Imports System.IO
+Imports Mono.Data.Sqlite
 Imports Xunit
 
 ''' <summary>
@@ -28,10 +29,26 @@ Public Class SiteFixture
         End Get
     End Property
 
-    ''' <summary>The rows of a query against the site's database, one line per row.</summary>
-    Public Function Query(ByVal sql As String) As String()
-        Return Run("sqlite3", """" & Path.Combine(RunDir, "NorthWind.db") & """ """ & sql & """").
-            Split(New Char() {ControlChars.Lf}, StringSplitOptions.RemoveEmptyEntries)
+    ''' <summary>
+    ''' The first column of each row of a query against the site's database, with the values as
+    ''' parameters @p0, @p1, ...
+    ''' </summary>
+    Public Function Query(ByVal sql As String, ParamArray values() As Object) As String()
+        Dim rows As New List(Of String)
+        Using cn As New SqliteConnection("Data Source=" & Path.Combine(RunDir, "NorthWind.db") & ";Version=3")
+            cn.Open()
+            Using cmd As New SqliteCommand(sql, cn)
+                For i As Integer = 0 To values.Length - 1
+                    cmd.Parameters.AddWithValue("@p" & i, values(i))
+                Next
+                Using reader As SqliteDataReader = cmd.ExecuteReader()
+                    While reader.Read()
+                        rows.Add(Convert.ToString(reader(0), Globalization.CultureInfo.InvariantCulture))
+                    End While
+                End Using
+            End Using
+        End Using
+        Return rows.ToArray()
     End Function
 
     Private Function Run(ByVal program As String, ByVal args As String) As String

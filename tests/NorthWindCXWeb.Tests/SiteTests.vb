@@ -175,14 +175,14 @@ Public Class SiteTests
     Public Sub OrderFormAddsAnOrderDetailRow()
         Dim b As Browser = SignedIn()
         Dim order As String = "2"
-        Dim before As Integer = mSite.Query("SELECT ProductID FROM [Order Details] WHERE OrderID = " & order).Length
-        Dim product As String = mSite.Query("SELECT ProductID FROM Products WHERE ProductID NOT IN (SELECT ProductID FROM [Order Details] WHERE OrderID = " & order & ") LIMIT 1")(0)
+        Dim before As Integer = mSite.Query("SELECT ProductID FROM [Order Details] WHERE OrderID = @p0", order).Length
+        Dim product As String = mSite.Query("SELECT ProductID FROM Products WHERE ProductID NOT IN (SELECT ProductID FROM [Order Details] WHERE OrderID = @p0) LIMIT 1", order)(0)
         b.Open(mSite.BaseUrl & "WebModules/NorthWind/OrderForm.aspx?OrderID=" & order)
         b.PostBack(Regex.Match(b.Html, "__doPostBack\(&#39;([^&]*)&#39;,&#39;&#39;\)"">Add a row").Groups(1).Value)
         Dim update As String = Regex.Match(b.Html, "__doPostBack\(&#39;([^&]*)&#39;,&#39;&#39;\)""><img[^>]*alt='Save'").Groups(1).Value
         b.PostBack(update, "", New NameValueCollection From {{"OrderDetail___ProductIDE", product}, {"OrderDetail___UnitPriceE", "3.5"}, {"OrderDetail___QuantityE", "2"}, {"OrderDetail___DiscountE", "0"}})
-        Assert.Equal(before + 1, mSite.Query("SELECT ProductID FROM [Order Details] WHERE OrderID = " & order).Length)
-        Assert.Equal("2", mSite.Query("SELECT Quantity FROM [Order Details] WHERE OrderID = " & order & " AND ProductID = " & product)(0))
+        Assert.Equal(before + 1, mSite.Query("SELECT ProductID FROM [Order Details] WHERE OrderID = @p0", order).Length)
+        Assert.Equal("2", mSite.Query("SELECT Quantity FROM [Order Details] WHERE OrderID = @p0 AND ProductID = @p1", order, product)(0))
     End Sub
 
     <Fact>

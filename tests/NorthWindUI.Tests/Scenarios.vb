@@ -485,7 +485,7 @@ Public Class Scenarios
         Dim line As Object = f.Current
         Dim colours As IList = CType(Prop(line, "OrderDetailColors"), IList)
         Dim n As Integer = colours.Count
-        Dim lineKey As String = "OrderID = " & CInt(Prop(line, "OrderID")) & " AND ProductID = " & CInt(Prop(line, "ProductID"))
+        Dim lineKey() As Object = {Prop(line, "OrderID"), Prop(line, "ProductID")}
         CType(f, IToolbarHost).InvokeToolAction("Edit", True)
         CType(Member(f, "tabGrid"), TabControl).SelectedIndex = 1
         Pump(100)
@@ -522,8 +522,8 @@ Public Class Scenarios
         Pump()
         Assert.Empty(ReportedErrors)
         Assert.False(f.IsDirty)
-        Assert.Equal(CLng(n), CLng(Scalar("SELECT COUNT(*) FROM [Order Detail Color] WHERE " & lineKey)))
-        Assert.Equal(3L, CLng(Scalar("SELECT Qty FROM [Order Detail Color] WHERE Color = 'Blue' AND " & lineKey)))
+        Assert.Equal(CLng(n), CLng(Scalar("SELECT COUNT(*) FROM [Order Detail Color] WHERE OrderID = @p0 AND ProductID = @p1", lineKey)))
+        Assert.Equal(3L, CLng(Scalar("SELECT Qty FROM [Order Detail Color] WHERE Color = 'Blue' AND OrderID = @p0 AND ProductID = @p1", lineKey)))
         Assert.Equal(6L, CLng(Scalar("SELECT Qty FROM [Order Detail Color] WHERE LineID = @p0", Prop(changed, "LineID"))))
         Assert.Equal(0L, CLng(Scalar("SELECT COUNT(*) FROM [Order Detail Color] WHERE LineID = @p0", gone)))
         ' In the next line with serial numbers, delete the second one.
@@ -551,7 +551,7 @@ Public Class Scenarios
         Do
             f.Navigate(CXRecordNavigation.rnNext)
         Loop Until CType(Prop(f.Current, "OrderDetailSNs"), IList).Count = 0 AndAlso CType(Prop(f.Current, "OrderDetailColors"), IList).Count = 0
-        lineKey = "OrderID = " & CInt(Prop(f.Current, "OrderID")) & " AND ProductID = " & CInt(Prop(f.Current, "ProductID"))
+        lineKey = {Prop(f.Current, "OrderID"), Prop(f.Current, "ProductID")}
         CType(f, IToolbarHost).InvokeToolAction("Edit", True)
         CType(Member(f, "tabGrid"), TabControl).SelectedIndex = 0
         Pump(100)
@@ -575,7 +575,7 @@ Public Class Scenarios
         CType(f, IToolbarHost).InvokeToolAction("Save")
         Pump()
         Assert.Empty(ReportedErrors)
-        Assert.Equal(2L, CLng(Scalar("SELECT Qty FROM [Order Detail Color] WHERE " & lineKey)))
+        Assert.Equal(2L, CLng(Scalar("SELECT Qty FROM [Order Detail Color] WHERE OrderID = @p0 AND ProductID = @p1", lineKey)))
         frm.Close()
     End Sub
 
