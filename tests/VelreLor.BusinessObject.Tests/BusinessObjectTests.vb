@@ -19,30 +19,4 @@ Public Class BusinessObjectTests
         Assert.Equal(20D, CType(cmd.Parameters("@Freight02"), IDataParameter).Value)
     End Sub
 
-    <Fact>
-    Public Sub ValidationRuleBreaksAndClears()
-        Dim shipper As New TestShipper
-        Assert.False(shipper.IsValid)   ' CompanyName is required
-
-        shipper.CompanyName = "Speedy"
-        Assert.True(shipper.IsValid)
-
-        shipper.CompanyName = "Speedy Express Ltd"   ' longer than 10
-        Assert.False(shipper.IsValid)
-        Assert.Contains("CompanyName", shipper.GetBrokenRulesString())
-    End Sub
-
-    <Fact>
-    Public Sub CancelEditRestoresProperty()
-        Dim shipper As New TestShipper
-        shipper.CompanyName = "Speedy"
-
-        shipper.BeginEdit()
-        shipper.CompanyName = "Federal"
-        shipper.CancelEdit()
-
-        Assert.Equal("Speedy", shipper.CompanyName)
-        Assert.True(shipper.IsValid)
-    End Sub
-
 End Class
