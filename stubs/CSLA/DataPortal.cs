@@ -2,7 +2,6 @@
 using System;
 using System.Reflection;
 using System.Runtime.ExceptionServices;
-using System.Threading;
 
 namespace CSLA
 {
@@ -46,7 +45,7 @@ namespace CSLA
 
         private static Server.DataPortalContext Context()
         {
-            return new Server.DataPortalContext(Thread.CurrentPrincipal, false);
+            return new Server.DataPortalContext();
         }
 
         internal static Type GetObjectType(object criteria)

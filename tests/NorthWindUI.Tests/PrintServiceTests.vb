@@ -41,7 +41,7 @@ Partial Public Class Scenarios
         Next
         Assert.NotEmpty(products)
         Assert.Equal(products.ToArray(), printed("_ProductName"))
-        Assert.Contains("Products", preview.Document.Pages(0).Texts)
+        Assert.Contains("Products", items.Select(Function(i) i.Text))
         preview.Close()
         frm.Close()
     End Sub

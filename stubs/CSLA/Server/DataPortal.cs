@@ -2,7 +2,6 @@
 using System;
 using System.Data;
 using System.Reflection;
-using System.Threading;
 
 namespace CSLA.Server
 {
@@ -14,7 +13,6 @@ namespace CSLA.Server
 
         public object Create(object Criteria, DataPortalContext context)
         {
-            SetPrincipal(context);
             object obj = CreateBusinessObject(CSLA.DataPortal.GetObjectType(Criteria));
             CallMethod(obj, "DataPortal_Create", Criteria);
             return obj;
@@ -23,7 +21,6 @@ namespace CSLA.Server
         // Returns the object even when nothing was found; it then simply stays new.
         public object Fetch(object Criteria, DataPortalContext context)
         {
-            SetPrincipal(context);
             object obj = CreateBusinessObject(CSLA.DataPortal.GetObjectType(Criteria));
             CallMethod(obj, "DataPortal_Fetch", Criteria);
             return obj;
@@ -32,50 +29,37 @@ namespace CSLA.Server
         // Works on the instance it is given.
         public object Update(object obj, DataPortalContext context)
         {
-            SetPrincipal(context);
             CallMethod(obj, "DataPortal_Update");
             return obj;
         }
 
         public void Delete(object Criteria, DataPortalContext context)
         {
-            SetPrincipal(context);
             object obj = CreateBusinessObject(CSLA.DataPortal.GetObjectType(Criteria));
             CallMethod(obj, "DataPortal_Delete", Criteria);
         }
 
         public DataSet FetchDataSet(Type TypetoCreate, object Filters, int nLevel, DataPortalContext context)
         {
-            SetPrincipal(context);
             object obj = CreateBusinessObject(TypetoCreate);
             return (DataSet)CallMethod(obj, "DataPortal_FetchDataSet", Filters, nLevel);
         }
 
         public object FetchList(Type TypetoCreate, object Filters, int nLevel, DataPortalContext context)
         {
-            SetPrincipal(context);
             object obj = CreateBusinessObject(TypetoCreate);
             return CallMethod(obj, "DataPortal_FetchList", Filters, nLevel);
         }
 
         public object FetchList2(Type TypetoCreate, string strWhereClause, int nLevel, DataPortalContext context)
         {
-            SetPrincipal(context);
             object obj = CreateBusinessObject(TypetoCreate);
             return CallMethod(obj, "DataPortal_FetchList2", strWhereClause, nLevel);
         }
 
         public object LoadRelatedChildren(object objBO, string PropertyName, int nLevel, DataPortalContext context)
         {
-            SetPrincipal(context);
             return CallMethod(objBO, "DataPortal_LoadRelatedChildren", PropertyName, nLevel);
-        }
-
-        // A call that came from another process brings the caller's principal along.
-        private static void SetPrincipal(DataPortalContext context)
-        {
-            if (context != null && context.IsRemotePortal && context.Principal != null)
-                Thread.CurrentPrincipal = context.Principal;
         }
 
         // Business classes hide their constructors, so non-public ones are used too.

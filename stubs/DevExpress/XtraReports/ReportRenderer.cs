@@ -51,16 +51,6 @@ namespace DevExpress.XtraReports.UI
         }
 
         public List<XtraReportPageItem> Items { get; }
-
-        /// <summary>The texts on the page, top to bottom and left to right.</summary>
-        public IEnumerable<string> Texts
-        {
-            get
-            {
-                return Items.Where(i => i.Kind == XtraReportPageItemKind.Text && !string.IsNullOrEmpty(i.Text))
-                            .OrderBy(i => i.Bounds.Y).ThenBy(i => i.Bounds.X).Select(i => i.Text);
-            }
-        }
     }
 
     /// <summary>The laid-out pages of a report, printable and previewable as any PrintDocument.</summary>
