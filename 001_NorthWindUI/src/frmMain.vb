@@ -370,7 +370,7 @@ Partial Public Class frmMain
     ''' dialogs and exceptions all return Nothing. A missing form class makes CreateInstance return
     ''' Nothing, and the next line's exception ends in the Catch.
     ''' </summary>
-    Public Function LoadForm(ByVal param As Object, Optional ByVal intPos As Integer = 0, Optional ByVal filters As VelreLor.BusinessObject.Filters.CXFilters = Nothing, Optional ByVal GridCaller As RefreshCaller = Nothing, Optional ByVal DataFormType As CXDataForm.CXDataFormType = CXDataForm.CXDataFormType.cdfStandalone, Optional ByVal ParentDataForm As CXWinFormBase = Nothing, Optional ByVal ChildAddNewMode As Boolean = False) As CXWinFormBase Implements IWindowsAppManager.LoadForm
+    Public Function LoadForm(ByVal param As Object, Optional ByVal intPos As Integer = 0, Optional ByVal filters As VelreLor.BusinessObject.Filters.CXFilters = Nothing, Optional ByVal GridCaller As RefreshCaller = Nothing, Optional ByVal DataFormType As CXDataForm.CXDataFormType = CXDataForm.CXDataFormType.Normal, Optional ByVal ParentDataForm As CXWinFormBase = Nothing, Optional ByVal ChildAddNewMode As Boolean = False) As CXWinFormBase Implements IWindowsAppManager.LoadForm
         Dim objFormToLoad As CXDataForm
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
         Dim objAssembly As [Assembly] = GetType(frmMain).Module.Assembly

@@ -88,14 +88,14 @@ Public Class CXGridFormatter
                 End If
 
                 Select Case objField.FieldControlAlign
-                    Case FieldControlAlignEnum.fcCenter
+                    Case FieldControlAlignEnum.Center
                         HEAD.ItemStyle.HorizontalAlign = HorizontalAlign.Center
 
-                    Case FieldControlAlignEnum.fcLeft
+                    Case FieldControlAlignEnum.Left
                         HEAD.ItemStyle.HorizontalAlign = HorizontalAlign.Left
 
 
-                    Case FieldControlAlignEnum.fcRight
+                    Case FieldControlAlignEnum.Right
                         HEAD.ItemStyle.HorizontalAlign = HorizontalAlign.Right
 
                     Case Else

@@ -96,7 +96,7 @@ Partial Public Class CategoryListBase__
                 Header.ImageURL = ""
             End If
 
-            If objCXObjectLay.StartupMode = CXStartupMode.spmSearch Then
+            If objCXObjectLay.StartupMode = CXStartupMode.Search Then
                 SearchMode = True
             Else
                 SearchMode = False

@@ -130,7 +130,7 @@ Partial Public Class CustomerListBase__
             ' Data is loaded on the first request only when the page starts in list mode. In
             ' search mode it waits until the search finishes and cxsSearch_FiltersChanged
             ' refreshes it.
-            If objLay.StartupMode = CXStartupMode.spmSearch Then
+            If objLay.StartupMode = CXStartupMode.CXInSearchMode Then
                 SearchMode = True
             Else
                 SearchMode = False

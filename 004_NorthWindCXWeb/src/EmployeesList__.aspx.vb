@@ -118,7 +118,7 @@ Partial Public Class EmployeesListBase__
             End If
 
             'Show search if the list starts in search mode
-            If objObjLay.StartupMode = VelreLor.UserInterface.Layout.CXStartupMode.spmSearch Then
+            If objObjLay.StartupMode = VelreLor.UserInterface.Layout.CXStartupMode.CXSearchList Then
                 SearchMode = True
             Else
                 SearchMode = False

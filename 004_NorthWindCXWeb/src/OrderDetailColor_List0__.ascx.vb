@@ -138,7 +138,7 @@ Public Class OrderDetailColorListBase__
 
             ' Search startup shows only the search panel and loads no data; any other startup mode
             ' loads the grid at once.
-            If objObjectLay.StartupMode = CXStartupMode.spmSearch Then
+            If objObjectLay.StartupMode = CXStartupMode.CXStartupSearch Then
                 SearchMode = True
             Else
                 SearchMode = False

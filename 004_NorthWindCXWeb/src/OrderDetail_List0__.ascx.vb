@@ -136,7 +136,7 @@ Public Class OrderDetailListBase__
 
             ' Search startup leaves the grid unbound until a search finishes; otherwise the grid
             ' is loaded right away.
-            If objObjectLay.StartupMode = CXStartupMode.spmSearch Then
+            If objObjectLay.StartupMode = CXStartupMode.CXStartupSearch Then
                 SearchMode = True
             Else
                 SearchMode = False

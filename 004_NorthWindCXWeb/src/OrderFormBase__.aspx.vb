@@ -113,7 +113,7 @@ Partial Class OrderFormBase__
             Filters = New CXFilters
             Dim filtroKiff As New CXRangeFilter
             filtroKiff.ColumnName = "OrderID"
-            filtroKiff.Operator = ConditionOperator.Equal
+            filtroKiff.Operator = ConditionOperator.Equals
             filtroKiff.Value1 = ViewState("OrderID")
             Filters.Add(filtroKiff)
 

@@ -111,7 +111,7 @@ Partial Public Class OrderListBase__
             End If
 
             ' Difference 1
-            If objLay.StartupMode = CXStartupMode.spmSearch Then
+            If objLay.StartupMode = CXStartupMode.Search Then
                 SearchMode = True
             Else
                 SearchMode = False

@@ -136,7 +136,7 @@ Public Class ProductListBase__
             End If
 
             'searchmode
-            If CXObjectLay.StartupMode = VelreLor.UserInterface.Layout.CXStartupMode.spmSearch Then
+            If CXObjectLay.StartupMode = VelreLor.UserInterface.Layout.CXStartupMode.csjSearchMode Then
                 SearchMode = True
             Else
                 SearchMode = False

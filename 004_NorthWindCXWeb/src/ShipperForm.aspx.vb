@@ -126,7 +126,7 @@ Public Class ShipperFormBase__
 
             Dim oRangeFilter As New CXRangeFilter
             oRangeFilter.ColumnName = "ShipperID"
-            oRangeFilter.Operator = VelreLor.BusinessObject.Filters.ConditionOperator.Equal
+            oRangeFilter.Operator = VelreLor.BusinessObject.Filters.ConditionOperator.cxEqual
             oRangeFilter.Value1 = ViewState("ShipperID")
             Filters.Add(oRangeFilter)
             MyBase.RefreshData(1)

@@ -96,7 +96,7 @@ Public Class SupplierListBase__
 
             ' The layout's startup mode decides whether the first visit opens the search panel
             ' without loading data, or loads the list straight away.
-            If oLay.StartupMode = VelreLor.UserInterface.Layout.CXStartupMode.spmSearch Then
+            If oLay.StartupMode = VelreLor.UserInterface.Layout.CXStartupMode.cxSearchList Then
                 SearchMode = True
             Else
                 SearchMode = False

@@ -374,7 +374,7 @@ Partial Public Class CXSearch
                 ' Lookup columns get two drop-down lists and other columns get two text boxes.
                 ' RaisePostBackEvent repeats this same test to decide how to read the posted
                 ' values, so the two must agree.
-                If mobjLayout.Columns.ItemByDbFieldName(objFilter.ColumnName).FieldControlCategory = FieldControlCategoryEnum.fcComboListEdit Then
+                If mobjLayout.Columns.ItemByDbFieldName(objFilter.ColumnName).FieldControlCategory = FieldControlCategoryEnum.ValueList Then
                     strHtmlValueList = ValueListHtml(objFilter.ColumnName, objFilter.Value1)
                     ' ValueListHtml names the list ColumnName followed by Value%%. This
                     ' Replace turns PriceValue%% into Price_Value1, and the one below into
@@ -486,17 +486,17 @@ Partial Public Class CXSearch
         & ">=</Option>"
         strHtml = strHtml & "<Option Value=" & ConditionOperator.GreaterThan & SelectedString([operator] = ConditionOperator.GreaterThan) _
         & ">&gt;</Option>"
-        strHtml = strHtml & "<Option Value=" & ConditionOperator.GreaterThanOrEqualTo & SelectedString([operator] = ConditionOperator.GreaterThanOrEqualTo) _
+        strHtml = strHtml & "<Option Value=" & ConditionOperator.GreaterEqualThan & SelectedString([operator] = ConditionOperator.GreaterEqualThan) _
         & ">&gt;=</Option>"
         strHtml = strHtml & "<Option Value=" & ConditionOperator.LessThan & SelectedString([operator] = ConditionOperator.LessThan) _
         & ">&lt;</Option>"
-        strHtml = strHtml & "<Option Value=" & ConditionOperator.LessThanOrEqualTo & SelectedString([operator] = ConditionOperator.LessThanOrEqualTo) _
+        strHtml = strHtml & "<Option Value=" & ConditionOperator.LessEqualThan & SelectedString([operator] = ConditionOperator.LessEqualThan) _
         & ">&lt;=</Option>"
         strHtml = strHtml & "<Option Value=" & ConditionOperator.NotBetween & SelectedString([operator] = ConditionOperator.NotBetween) _
         & ">" + Strings.GetResourceString("OperatorNotBetweenAnd") + "</Option>"
-        strHtml = strHtml & "<Option Value=" & ConditionOperator.LikeWise & SelectedString([operator] = ConditionOperator.LikeWise) _
+        strHtml = strHtml & "<Option Value=" & ConditionOperator.Like & SelectedString([operator] = ConditionOperator.Like) _
         & ">" + Strings.GetResourceString("OperatorLike") + "</Option>"
-        strHtml = strHtml & "<Option Value=" & ConditionOperator.NotContains & SelectedString([operator] = ConditionOperator.NotContains) _
+        strHtml = strHtml & "<Option Value=" & ConditionOperator.NotLike & SelectedString([operator] = ConditionOperator.NotLike) _
         & ">" + Strings.GetResourceString("OperatorNotLike") + "</Option>"
         strHtml = strHtml & "</SElECT>"
         Return (strHtml)
@@ -575,7 +575,7 @@ Partial Public Class CXSearch
             For Each objFilter In CType(Me.Filters, CXFilters)
                 ' The posted operator is the numeric string written by OperatorHtml.
                 objFilter.Operator = CType(Me.Page.Request.Form(objFilter.ColumnName + NAMETAG_Oper), ConditionOperator)
-                If mobjLayout.Columns.ItemByDbFieldName(objFilter.ColumnName).FieldControlCategory = VelreLor.UserInterface.Layout.FieldControlCategoryEnum.fcComboListEdit Then
+                If mobjLayout.Columns.ItemByDbFieldName(objFilter.ColumnName).FieldControlCategory = VelreLor.UserInterface.Layout.FieldControlCategoryEnum.ValueList Then
                     ' Choosing none leaves the filter's existing value in place rather than
                     ' clearing it.
                     If Me.Page.Request.Form(objFilter.ColumnName + NAMETAG_Value1) <> NO_SELECT Then

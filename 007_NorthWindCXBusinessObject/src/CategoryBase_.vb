@@ -63,9 +63,9 @@ Public MustInherit Class CategoryBase_
 		''' <summary>Gets the underlying <c>Int32</c> value for property <c>CategoryID</c>.</summary>							
 			<CustomAttribute.CXDBFieldAttribute(DBFieldName:="CategoryID", _
 				DataType:=3, Size:=4, _
-				Flags:=(CustomAttribute.CXDBFieldFlags.IsPrimaryKey Or CustomAttribute.CXDBFieldFlags.Identity Or _
-				 	CustomAttribute.CXDBFieldFlags.NotNullable Or _
-				 	CustomAttribute.CXDBFieldFlags.NonUpdatable))> _
+				Flags:=(CustomAttribute.CXDBFieldFlags.ePrimaryKey Or CustomAttribute.CXDBFieldFlags.eRowIdentity Or _
+				 	CustomAttribute.CXDBFieldFlags.eUniqueValueRequired Or CustomAttribute.CXDBFieldFlags.eVisible Or _
+				 	CustomAttribute.CXDBFieldFlags.eReadOnly))> _
 			<CustomAttribute.BusinessPropertyAttribute("ID_cap_Category_CategoryID")> _
 			Public Overridable ReadOnly Property CategoryID() As Int32
 		Get

@@ -543,10 +543,10 @@ Public MustInherit Class OrderBase_
     End Property
 
     ''' <summary>
-    ''' The flags mark OrderID as the auto-increment primary key. It is the
+    ''' The flags mark OrderID as the auto-increment primary key, hidden from users. It is the
     ''' key used by Fetch, Load and Delete.
     ''' </summary>
-    <CXDBField(DBFieldName:="OrderID", DataType:=3, Size:=4, Flags:=CXDBFieldFlags.IsPrimaryKey + CXDBFieldFlags.Identity), _
+    <CXDBField(DBFieldName:="OrderID", DataType:=3, Size:=4, Flags:=CXDBFieldFlags.cxfldPrimaryKey + CXDBFieldFlags.cxfldAutoIncrement + CXDBFieldFlags.cxfldHideForUser + CXDBFieldFlags.cxfldSupportsFormContentCreation), _
     BusinessProperty("ID_cap_Order_OrderID")> _
     Public Overridable ReadOnly Property OrderID() As Int32
         Get

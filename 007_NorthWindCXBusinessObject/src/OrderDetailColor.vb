@@ -266,9 +266,9 @@ Public Overridable Property Qty() As Int32
 	''' </summary>
 	<BusinessProperty("ID_cap_OrderDetailColor_LineID"), _
    CXDBField(DBFieldName:="LineID", DataType:=VelreLor.BusinessObject.DataType.LongInteger, Size:=4, _
-   Flags:=CXDBFieldFlags.KeyField _
+   Flags:=CXDBFieldFlags.IsKeyField _
 	   Or CXDBFieldFlags.IsParentLink _
-	   Or CXDBFieldFlags.Identity _
+	   Or CXDBFieldFlags.IsServerGenerated _
 	   Or CXDBFieldFlags.IsLookup)> _
 	Public Overridable ReadOnly Property LineID() As Int32
 		Get

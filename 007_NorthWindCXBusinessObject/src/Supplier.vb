@@ -527,7 +527,7 @@ Public MustInherit Class SupplierBase_
     ''' and Contains match on.
     ''' </summary>
     <VelreLor.BusinessObject.CustomAttribute.BusinessProperty("ID_cap_Supplier_SupplierID"), _
-     CXDBField(DBFieldName:="SupplierID", DataType:=3, Size:=4, Flags:=CXDBFieldFlags.Identity Or CXDBFieldFlags.AutoComputed Or CXDBFieldFlags.PrimaryKey Or CXDBFieldFlags.NotNullable)> _
+     CXDBField(DBFieldName:="SupplierID", DataType:=3, Size:=4, Flags:=CXDBFieldFlags.Identity Or CXDBFieldFlags.DBGenerated Or CXDBFieldFlags.PrimaryKey Or CXDBFieldFlags.UniqueKey)> _
     Public Overridable ReadOnly Property SupplierID() As Integer
         Get
             If IsReadOK("SupplierID") Then

@@ -89,16 +89,16 @@ Public Class DataGrid
         For Each objField In objClassObjectLay.ColumnLists(strName).FieldColumns
             Dim objColumn As DataGridColumnStyle
             Select Case objField.FieldControlCategory
-                Case FieldControlCategoryEnum.fcCheckBox
+                Case FieldControlCategoryEnum.CheckBox
                     objColumn = New DataGridBoolColumn
                     With CType(objColumn, DataGridBoolColumn)
                         .AllowNull = False
                     End With
-                Case FieldControlCategoryEnum.fcCalendar
+                Case FieldControlCategoryEnum.Date
                     objColumn = New DataGridDateTimePickerColumn("Long Date")
-                Case FieldControlCategoryEnum.fcTime
+                Case FieldControlCategoryEnum.Time
                     objColumn = New DataGridDateTimePickerColumn("Short Time")
-                Case FieldControlCategoryEnum.fcComboListEdit
+                Case FieldControlCategoryEnum.ComboBox
                     objColumn = New DataGridComboBoxColumn
                     With CType(objColumn, DataGridComboBoxColumn)
                         ' The lookup view's filter is cleared so the drop-down can show every
@@ -112,7 +112,7 @@ Public Class DataGrid
                         .ValueMember = FieldLookupDomain.Table.Columns(0).ColumnName
                         .DisplayMember = FieldLookupDomain.Table.Columns(1).ColumnName
                     End With
-                Case FieldControlCategoryEnum.fcPicture
+                Case FieldControlCategoryEnum.Image
                     objColumn = New DataGridImageColumn
                 Case Else
                     objColumn = New DataGridTextBoxColumn
@@ -121,11 +121,11 @@ Public Class DataGrid
 
             ' Align values other than these three leave the column's default alignment.
             Select Case objField.FieldControlAlign
-                Case FieldControlAlignEnum.fcCenter
+                Case FieldControlAlignEnum.Center
                     objColumn.Alignment = HorizontalAlignment.Center
-                Case FieldControlAlignEnum.fcLeft
+                Case FieldControlAlignEnum.Left
                     objColumn.Alignment = HorizontalAlignment.Left
-                Case FieldControlAlignEnum.fcRight
+                Case FieldControlAlignEnum.Right
                     objColumn.Alignment = HorizontalAlignment.Right
             End Select
 

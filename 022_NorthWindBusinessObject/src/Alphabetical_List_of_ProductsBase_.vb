@@ -238,7 +238,7 @@ Namespace NorthWind.BusinessObject
     ' Read property for VALUE mblnDiscontinued:
     <BusinessProperty("ID_cap_Alphabetical_List_of_Products_Discontinued"), _
     CXDBFieldAttribute(DBFieldName:="Discontinued", DataType:=ADODB.DataTypeEnum.adBoolean, Size:=2, _
-    Flags:=CXDBFieldFlags.NonUpdatable)> _
+    Flags:=CXDBFieldFlags.NonUpdateable)> _
     Public Overridable ReadOnly Property Discontinued() As Boolean
       Get
         Dim bValueValid As Boolean

@@ -102,7 +102,7 @@ namespace NorthWind.BusinessObject
 		}
 		//*** EmployeeID
 		[VelreLor.BusinessObject.CustomAttribute.BusinessPropertyAttribute("ID_cap_Employees_EmployeeID")]
-		[VelreLor.BusinessObject.CustomAttribute.CXDBFieldAttribute(DBFieldName="EmployeeID", DataType=3, Size=4, Flags= VelreLor.BusinessObject.CustomAttribute.CXDBFieldFlags.PrimaryKey | VelreLor.BusinessObject.CustomAttribute.CXDBFieldFlags.Identity)]
+		[VelreLor.BusinessObject.CustomAttribute.CXDBFieldAttribute(DBFieldName="EmployeeID", DataType=3, Size=4, Flags= VelreLor.BusinessObject.CustomAttribute.CXDBFieldFlags.PrimaryKey | VelreLor.BusinessObject.CustomAttribute.CXDBFieldFlags.Identity | VelreLor.BusinessObject.CustomAttribute.CXDBFieldFlags.Discardable )]
 		public virtual int EmployeeID
 		{
 			get {
@@ -536,7 +536,7 @@ namespace NorthWind.BusinessObject
 					{
 						bool vvaValueIsValid = false;
 						if (this.LookupObject != null) {
-							DataView dvwLookupCollection = GetReportsToLookupList(VelreLor.BusinessObject.CXLookupCallTypeConstants.ccCache);
+							DataView dvwLookupCollection = GetReportsToLookupList(VelreLor.BusinessObject.CXLookupCallTypeConstants.CXLookupCallType_LookupCollection);
 							int tmpIndex = 0; // Index of the item if an item is present...
 							if (dvwLookupCollection != null) {
 								dvwLookupCollection.Sort = dvwLookupCollection.Table.Columns[0].ColumnName;

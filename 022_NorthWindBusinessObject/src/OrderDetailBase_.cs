@@ -317,7 +317,7 @@ namespace NorthWind.BusinessObject
 		/// Has no setter; the value is set only by the ProductID setter or read from the joined
 		/// Products column through this field mapping.
 		/// </summary>
-		[CXDBField(DBFieldName="[Products_ProductID].[ProductName]" , FieldAlias="ProductName" , Flags=CXDBFieldFlags.IsLookup)]
+		[CXDBField(DBFieldName="[Products_ProductID].[ProductName]" , FieldAlias="ProductName" , Flags=CXDBFieldFlags.LookupField)]
 		public virtual string ProductName
 		{
 			get

@@ -290,7 +290,7 @@ namespace NorthWind.BusinessObject
 		/// outside this class cannot change it through the property.
 		/// </summary>
 		[BusinessProperty("ID_cap_OrderDetailColor_LineID")]
-		[CXDBField(DBFieldName="LineID" , DataType=3, Size=4 , Flags=CXDBFieldFlags.PrimaryKey | CXDBFieldFlags.Identity | CXDBFieldFlags.IsTimeStamp)]
+		[CXDBField(DBFieldName="LineID" , DataType=3, Size=4 , Flags=CXDBFieldFlags.PrimaryKey | CXDBFieldFlags.Identity | CXDBFieldFlags.TimeStamp)]
 		public virtual int LineID
 		{
 			get

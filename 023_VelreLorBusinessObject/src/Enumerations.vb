@@ -30,6 +30,10 @@ Public Enum CXLookupCallTypeConstants
     PropertySet = ccCache
     READ_ONLY = ccCache
     FindByID = ccCache
+    Master = ccCache
+    List = ccCache
+    cxFetchAllLookupData = ccCache
+    CXLookupCallType_LookupCollection = ccCache
 End Enum
 
 ' Column type codes (the ADO type numbers that CXDBFieldAttribute.DataType holds)

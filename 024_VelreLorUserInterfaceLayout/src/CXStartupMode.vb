@@ -9,5 +9,11 @@ Public Enum CXStartupMode
 	spmPGBrowse 'Page Browse
 	Collection
 	Listing
+	' Other names the program uses for the search mode
+	Search = spmSearch
+	CXInSearchMode = spmSearch
+	CXSearchList = spmSearch
+	CXStartupSearch = spmSearch
+	csjSearchMode = spmSearch
 
 End Enum

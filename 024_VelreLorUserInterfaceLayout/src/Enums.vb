@@ -17,6 +17,17 @@ Public Enum FieldTypeEnum
 	ftGUID
 	ftInt64
 	ftObject
+	' Other names the program uses for the same types
+	cxFieldTypeBoolean = ftBoolean
+	cxFieldTypeCurrency = ftCurrency
+	cxFieldTypeDate = ftDate
+	cxFieldTypeDecimal = ftDecimal
+	cxFieldTypeDouble = ftDouble
+	cxFieldTypeGUID = ftGUID
+	cxFieldTypeLong = ftInt64
+	cxFieldTypeShort = ftInteger
+	cxFieldTypeInteger = ftLong
+	cxFieldTypeSingle = ftSingle
 End Enum
 
 ''' <summary>

@@ -5,4 +5,11 @@ Public Enum FieldControlAlignEnum
 	fcLeft
 	fcCenter
 	fcRight
+	' Other names the program uses for the same alignments
+	Left = fcLeft
+	AlignLeft = fcLeft
+	Center = fcCenter
+	AlignCenter = fcCenter
+	Right = fcRight
+	AlignRight = fcRight
 End Enum

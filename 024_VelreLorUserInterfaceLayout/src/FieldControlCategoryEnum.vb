@@ -18,4 +18,17 @@ Public Enum FieldControlCategoryEnum
 	fcColorPick
 	fcFontPick
 	fcLabel
+	' Other names the program uses for the same categories
+	DropDownBox = fcComboListEdit
+	LookUp = fcComboListEdit
+	ComboBox = fcComboListEdit
+	ValueList = fcComboListEdit
+	cxFieldControlComboBox = fcComboListEdit
+	[Date] = fcCalendar
+	DateTime = fcCalendar
+	cxFieldControlDatePicker = fcCalendar
+	Time = fcTime
+	cxFieldControlDateTimePicker = fcTime
+	CheckBox = fcCheckBox
+	Image = fcPicture
 End Enum

@@ -89,7 +89,7 @@ Public Class CXPromptForm
 
         With objRangeFilter
             .ColumnName = objDBFieldInfo.DBFieldName
-            .Operator = ConditionOperator.Equal
+            .Operator = ConditionOperator.EqualTo
             .Value1 = PropertyValue
         End With
         objFilters.Add(objRangeFilter)

@@ -244,6 +244,8 @@ Namespace Forms
         Public Enum CXDataFormType
             cdfStandalone
             cdfChildForm
+            ' Other name the program uses
+            Normal = cdfStandalone
         End Enum
 
         '// standalone or child detail window
@@ -418,8 +420,8 @@ Namespace Forms
                 End Try
 
                 ' Prompt-form controls are initialised from the field's bound-object names. Only
-                ' other controls whose category is fcComboListEdit get a lookup list, always with the
-                ' ccCache call type.
+                ' other controls whose category is DropDownBox get a lookup list, always with the
+                ' Master call type.
                 If TypeOf EditControl Is CXPromptForm Then
                     Dim PromptEdit As CXPromptForm
                     PromptEdit = CType(EditControl, CXPromptForm)
@@ -430,10 +432,10 @@ Namespace Forms
                     End If
                     PromptEdit = Nothing
                 Else
-                    ' Categories other than fcComboListEdit get no list loading here.
+                    ' Categories other than DropDownBox get no list loading here.
                     Select Case objectField.FieldControlCategory
-                        Case FieldControlCategoryEnum.fcComboListEdit
-                            LoadComboControl(BusinessObject.CXLookupCallTypeConstants.ccCache, EditControl, PropertyName, ComboLoader)
+                        Case FieldControlCategoryEnum.DropDownBox
+                            LoadComboControl(BusinessObject.CXLookupCallTypeConstants.Master, EditControl, PropertyName, ComboLoader)
                     End Select
                 End If
 
@@ -445,11 +447,11 @@ Namespace Forms
                         ' 0, which is HorizontalAlignment.Left.
                         Dim HAlign As HorizontalAlignment
                         Select Case objectField.FieldControlAlign
-                            Case FieldControlAlignEnum.fcLeft
+                            Case FieldControlAlignEnum.AlignLeft
                                 HAlign = HorizontalAlignment.Left
-                            Case FieldControlAlignEnum.fcRight
+                            Case FieldControlAlignEnum.AlignRight
                                 HAlign = HorizontalAlignment.Right
-                            Case FieldControlAlignEnum.fcCenter
+                            Case FieldControlAlignEnum.AlignCenter
                                 HAlign = HorizontalAlignment.Center
                         End Select
                         args(0) = HAlign

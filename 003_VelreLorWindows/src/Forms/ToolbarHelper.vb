@@ -42,7 +42,7 @@ Namespace Forms
                 With oLayout
                     With .TButtons
                         ' The layout's LargeButtonImage flag decides which configured size
-                        ' applies. ti16X16, ti24X24 and ti32X32 map to 16, 24 and 32 pixel
+                        ' applies. tbrSmall, tbrMedium and tbrLarge map to 16, 24 and 32 pixel
                         ' squares, and any other value leaves sSize empty at 0 by 0.
                         If .LargeButtonImage Then
                             ImageSize = .LargeButtonImageSize
@@ -50,9 +50,9 @@ Namespace Forms
                             ImageSize = .SmallButtonImageSize
                         End If
                         Select Case ImageSize
-                            Case ToolbarImageSizeConstants.ti16X16 : sSize = New System.Drawing.Size(16, 16)
-                            Case ToolbarImageSizeConstants.ti24X24 : sSize = New System.Drawing.Size(24, 24)
-                            Case ToolbarImageSizeConstants.ti32X32 : sSize = New System.Drawing.Size(32, 32)
+                            Case ToolbarImageSizeConstants.tbrSmall : sSize = New System.Drawing.Size(16, 16)
+                            Case ToolbarImageSizeConstants.tbrMedium : sSize = New System.Drawing.Size(24, 24)
+                            Case ToolbarImageSizeConstants.tbrLarge : sSize = New System.Drawing.Size(32, 32)
                         End Select
                         ' The service learns the image size before any button is added.
                         objToolbarService.BeforeInitialization(sSize, .LargeButtonImage)

@@ -21,5 +21,23 @@ Public Enum CXDBFieldFlags
     [cxfldDisplayOnly] = CXDBFieldFlags.AutoComputed
     [cxCalculatedField] = CXDBFieldFlags.AutoComputed
     [IsLookup] = CXDBFieldFlags.AutoComputed
+    [LookupField] = CXDBFieldFlags.AutoComputed
+    [DBGenerated] = CXDBFieldFlags.AutoComputed
+    [ePrimaryKey] = CXDBFieldFlags.IsPrimaryKey
+    [cxfldPrimaryKey] = CXDBFieldFlags.IsPrimaryKey
+    [IsKeyField] = CXDBFieldFlags.IsPrimaryKey
+    [eRowIdentity] = CXDBFieldFlags.Identity
+    [cxfldAutoIncrement] = CXDBFieldFlags.Identity
+    [IsServerGenerated] = CXDBFieldFlags.Identity
+    [eUniqueValueRequired] = CXDBFieldFlags.NotNullable
+    [UniqueKey] = CXDBFieldFlags.NotNullable
+    [eReadOnly] = CXDBFieldFlags.NonUpdatable
+    [NonUpdateable] = CXDBFieldFlags.NonUpdatable
+    [TimeStamp] = CXDBFieldFlags.IsTimeStamp
+    ' Names with no matching flag
+    [eVisible] = 0
+    [cxfldHideForUser] = 0
+    [cxfldSupportsFormContentCreation] = 0
+    [Discardable] = 0
 End Enum
 End Namespace

@@ -18,6 +18,8 @@ Namespace Filters
         Public Enum AndOrTypeConstants
             atAND = 0
             atOR
+            ' Other name the program uses
+            cxFilterOr = atOR
         End Enum
 
         ''' <summary>

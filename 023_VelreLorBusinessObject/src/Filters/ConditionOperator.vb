@@ -21,5 +21,15 @@ Public Enum ConditionOperator
     NotEqual
     NotIsEmpty
     NotIsNull
+    ' Other names the program uses for the same operators
+    EqualTo = [Equal]
+    cxEqual = [Equal]
+    [Equals] = [Equal]
+    GreaterThanOrEqual = GreaterThanOrEqualTo
+    GreaterEqualThan = GreaterThanOrEqualTo
+    LessThanOrEqual = LessThanOrEqualTo
+    LessEqualThan = LessThanOrEqualTo
+    [Like] = LikeWise
+    NotLike = NotContains
 End Enum
 End Namespace

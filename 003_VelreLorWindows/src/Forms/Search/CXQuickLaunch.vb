@@ -116,13 +116,13 @@ Public Class CXQuickLaunch
             mctlValue1 = Nothing
         End If
 
-        If objFld.FieldControlCategory = FieldControlCategoryEnum.fcComboListEdit Then
+        If objFld.FieldControlCategory = FieldControlCategoryEnum.LookUp Then
             Dim dvw As DataView
             Try
                 ' The lookup list comes from a freshly created business object; the data set is
                 ' copied so the view's filter does not touch the lookup's own tables, and the row
                 ' filter is cleared so every row is listed.
-                dvw = objFld.FieldLookupDomain(objParent.mobjApp.CreateObjectEx(objParent.ObjectLayout.Name), CXLookupCallTypeConstants.ccCache).Table.DataSet.Copy.Tables(0).DefaultView
+                dvw = objFld.FieldLookupDomain(objParent.mobjApp.CreateObjectEx(objParent.ObjectLayout.Name), CXLookupCallTypeConstants.List).Table.DataSet.Copy.Tables(0).DefaultView
                 dvw.RowFilter = String.Empty
             Catch
                 ' Any failure loading the lookup passes a Nothing view on to InitCombo.
@@ -360,7 +360,7 @@ Public Class CXQuickLaunch
         Select Case objFld.FieldControlCategory
             ' Date and time pickers show a check box and run the search both on click and on
             ' Enter.
-            Case FieldControlCategoryEnum.fcCalendar
+            Case FieldControlCategoryEnum.DateTime
                 mctlValue1 = New CXDateTimePicker
                 mctlValue1.Visible = False
                 Me.Controls.Add(mctlValue1)
@@ -371,7 +371,7 @@ Public Class CXQuickLaunch
                 AddHandler mctlValue1.Click, AddressOf Common_Click
                 AddHandler mctlValue1.KeyUp, AddressOf Common_KeyUp
 
-            Case FieldControlCategoryEnum.fcTime
+            Case FieldControlCategoryEnum.Time
                 mctlValue1 = New CXDateTimePicker
                 mctlValue1.Visible = False
                 Me.Controls.Add(mctlValue1)
@@ -382,7 +382,7 @@ Public Class CXQuickLaunch
                 End With
                 AddHandler mctlValue1.Click, AddressOf Common_Click
                 AddHandler mctlValue1.KeyUp, AddressOf Common_KeyUp
-            Case FieldControlCategoryEnum.fcCheckBox
+            Case FieldControlCategoryEnum.CheckBox
                 mctlValue1 = New CXSearchField.CXSearchCheckBox
                 mctlValue1.Visible = False
                 Me.Controls.Add(mctlValue1)
@@ -557,7 +557,7 @@ Public Class CXQuickLaunch
 
     ''' <summary>
     ''' Reads a leading operator from the trimmed text. Two-character operators are tested first so
-    ''' "&lt;=" is not read as "&lt;". Examples: "&gt;= 10" gives GreaterThanOrEqualTo and "10";
+    ''' "&lt;=" is not read as "&lt;". Examples: "&gt;= 10" gives GreaterThanOrEqual and "10";
     ''' "&lt;5" gives LessThan and "5"; "abc" gives Equal and "abc".
     ''' </summary>
     Private Sub ParseText(ByVal strText As String, ByRef Value As String, _
@@ -576,10 +576,10 @@ Public Class CXQuickLaunch
                 Oper = ConditionOperator.NotEqual
                 Value = strText.Substring(2).Trim
             Case ">="
-                Oper = ConditionOperator.GreaterThanOrEqualTo
+                Oper = ConditionOperator.GreaterThanOrEqual
                 Value = strText.Substring(2).Trim
             Case "<="
-                Oper = ConditionOperator.LessThanOrEqualTo
+                Oper = ConditionOperator.LessThanOrEqual
                 Value = strText.Substring(2).Trim
             Case Else
                 Select Case Tok1
@@ -601,7 +601,7 @@ Public Class CXQuickLaunch
         If Oper = ConditionOperator.Equal Then
             If InStr(strText, "%") <> 0 AndAlso InStr(strText, "%%") = 0 Then
                 'a LIKE
-                Oper = ConditionOperator.LikeWise
+                Oper = ConditionOperator.Like
             End If
         End If
     End Sub

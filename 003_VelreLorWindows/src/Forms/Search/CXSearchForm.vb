@@ -106,26 +106,26 @@ Public Class CXSearchForm
             Dim fieldtype As VelreLor.UserInterface.Layout.FieldTypeEnum = CType(dr(6), VelreLor.UserInterface.Layout.FieldTypeEnum)
 
             Select Case fieldtype
-                Case VelreLor.UserInterface.Layout.FieldTypeEnum.ftBoolean
+                Case VelreLor.UserInterface.Layout.FieldTypeEnum.cxFieldTypeBoolean
                     Return CBool(strValue)
-                Case VelreLor.UserInterface.Layout.FieldTypeEnum.ftCurrency
+                Case VelreLor.UserInterface.Layout.FieldTypeEnum.cxFieldTypeCurrency
                     Return Decimal.Parse(strValue)
-                Case VelreLor.UserInterface.Layout.FieldTypeEnum.ftDate
+                Case VelreLor.UserInterface.Layout.FieldTypeEnum.cxFieldTypeDate
                     Return Date.Parse(strValue)
-                Case VelreLor.UserInterface.Layout.FieldTypeEnum.ftDecimal
+                Case VelreLor.UserInterface.Layout.FieldTypeEnum.cxFieldTypeDecimal
                     Return Decimal.Parse(strValue)
-                Case VelreLor.UserInterface.Layout.FieldTypeEnum.ftDouble
+                Case VelreLor.UserInterface.Layout.FieldTypeEnum.cxFieldTypeDouble
                     Return Double.Parse(strValue)
-                Case VelreLor.UserInterface.Layout.FieldTypeEnum.ftGUID
+                Case VelreLor.UserInterface.Layout.FieldTypeEnum.cxFieldTypeGUID
                     Dim gid As New Guid(strValue)
                     Return gid
-                Case VelreLor.UserInterface.Layout.FieldTypeEnum.ftInt64
+                Case VelreLor.UserInterface.Layout.FieldTypeEnum.cxFieldTypeLong
                     Return CLng(strValue)
-                Case VelreLor.UserInterface.Layout.FieldTypeEnum.ftInteger
+                Case VelreLor.UserInterface.Layout.FieldTypeEnum.cxFieldTypeShort
                     Return CShort(strValue)
-                Case VelreLor.UserInterface.Layout.FieldTypeEnum.ftLong
+                Case VelreLor.UserInterface.Layout.FieldTypeEnum.cxFieldTypeInteger
                     Return CInt(strValue)
-                Case VelreLor.UserInterface.Layout.FieldTypeEnum.ftSingle
+                Case VelreLor.UserInterface.Layout.FieldTypeEnum.cxFieldTypeSingle
                     Return Single.Parse(strValue)
                 Case Else
                     Return strValue
@@ -169,7 +169,7 @@ Public Class CXSearchForm
 
             ' Groups are combined with OR. Conditions inside each nested collection keep that
             ' collection's own AndOrOper.
-            objFilters.AndOrOper = CType(CXFilters.AndOrTypeConstants.atOR, CXFilters.AndOrTypeConstants)
+            objFilters.AndOrOper = CType(CXFilters.AndOrTypeConstants.cxFilterOr, CXFilters.AndOrTypeConstants)
 
             For Each dt In mobjDS.Tables
                 objSubFilters = New CXFilters
@@ -360,7 +360,7 @@ Public Class CXSearchForm
                 dr(1) = objFld.DefaultSearchOperator
                 dr(4) = objFld.FieldCaptionText
                 Select Case objFld.FieldControlCategory
-                    Case FieldControlCategoryEnum.fcCalendar, FieldControlCategoryEnum.fcTime
+                    Case FieldControlCategoryEnum.cxFieldControlDatePicker, FieldControlCategoryEnum.cxFieldControlDateTimePicker
                         dr(5) = True
                     Case Else
                         dr(5) = False
@@ -410,7 +410,7 @@ Public Class CXSearchForm
                 dr(3) = objFilter.Value2
                 dr(4) = objFld.FieldCaptionText
                 Select Case objFld.FieldControlCategory
-                    Case FieldControlCategoryEnum.fcCalendar, FieldControlCategoryEnum.fcTime
+                    Case FieldControlCategoryEnum.cxFieldControlDatePicker, FieldControlCategoryEnum.cxFieldControlDateTimePicker
                         dr(5) = True
                     Case Else
                         dr(5) = False
@@ -584,9 +584,9 @@ Public Class CXSearchForm
         Dim objFld As CXField
         objFld = objClass.Columns(objClass.GetNameByFieldNameIncludeTableName(strFieldName))
 
-        If objFld.FieldControlCategory = FieldControlCategoryEnum.fcComboListEdit Then
+        If objFld.FieldControlCategory = FieldControlCategoryEnum.cxFieldControlComboBox Then
             Try
-                objDV = objFld.FieldLookupDomain(mobjApp.CreateObjectEx(mstrObjectName), CXLookupCallTypeConstants.ccCache)
+                objDV = objFld.FieldLookupDomain(mobjApp.CreateObjectEx(mstrObjectName), CXLookupCallTypeConstants.cxFetchAllLookupData)
                 objDV.RowFilter = String.Empty
                 ' The first caller receives the cached view itself; later callers get copies.
                 mobjLookups.Add(strFieldName, objDV)
