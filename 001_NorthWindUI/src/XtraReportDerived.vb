@@ -41,9 +41,9 @@ Public Class XtraReportDerived
         ElseIf strTag.StartsWith("_") Then
             If objControl.DataBindings.Count = 0 Then
                 If TypeOf objControl Is XRCheckBox Then
-                    objControl.DataBindings.Add("Checked", Nothing, strTag.Substring(1))
+                    objControl.DataBindings.Add("Checked", Nothing, DataMember(strTag.Substring(1)))
                 Else
-                    objControl.DataBindings.Add("Text", Nothing, strTag.Substring(1))
+                    objControl.DataBindings.Add("Text", Nothing, DataMember(strTag.Substring(1)))
                 End If
             End If
         ElseIf strTag.StartsWith("ID_") Then
@@ -121,6 +121,21 @@ Public Class XtraReportDerived
             End If
         Next
         Return Nothing
+    End Function
+
+    ''' <summary>
+    ''' The property a "_&lt;name&gt;" tag binds: the property of that name, or, where the printed
+    ''' rows have none, the one whose CXDBField maps the database column of that name (Phone2 for
+    ''' "Phone 2").
+    ''' </summary>
+    Private Function DataMember(ByVal strName As String) As String
+        Dim objType As Type = ParentType()
+        If objType Is Nothing OrElse Not ComponentModel.TypeDescriptor.GetProperties(objType).Find(strName, True) Is Nothing Then Return strName
+        For Each p As System.Reflection.PropertyInfo In objType.GetProperties()
+            Dim objField As CustomAttribute.CXDBFieldAttribute = CustomAttribute.CXDBFieldAttribute.GetDBFieldInfo(p)
+            If Not objField Is Nothing AndAlso objField.DBFieldName = strName Then Return p.Name
+        Next
+        Return strName
     End Function
 
 End Class

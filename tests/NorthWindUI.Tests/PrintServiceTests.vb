@@ -10,6 +10,10 @@ Partial Public Class UiTests
         RunScenario("PrintCategoryShowsItsProducts")
     End Sub
 
+    <Fact> Public Sub PrintCustomerShowsColumnsNamedApart()
+        RunScenario("PrintCustomerShowsColumnsNamedApart")
+    End Sub
+
 End Class
 
 Partial Public Class Scenarios
@@ -42,6 +46,31 @@ Partial Public Class Scenarios
         Assert.NotEmpty(products)
         Assert.Equal(products.ToArray(), printed("_ProductName"))
         Assert.Contains("Products", preview.Document.Pages(0).Texts)
+        preview.Close()
+        frm.Close()
+    End Sub
+
+    ''' <summary>
+    ''' rptCustomer tags four labels with database column names ("_Phone 2", ...) that differ from
+    ''' the properties (Phone2, ...): each prints every customer's value of that column.
+    ''' </summary>
+    Public Shared Sub PrintCustomerShowsColumnsNamedApart()
+        Dim frm As frmMain = StartMain()
+        Dim f As CXWinFormBase = frm.LoadForm(frm.TypeFromString("Customer"))
+        Pump()
+        CType(f, IToolbarHost).InvokeToolAction("Print")
+        Pump()
+        Assert.Empty(ReportedErrors)
+        Dim preview As XtraReportPreviewForm = Application.OpenForms.OfType(Of XtraReportPreviewForm)().Single()
+        Dim items = preview.Document.Pages.SelectMany(Function(p) p.Items)
+        For Each strColumn As String In New String() {"Phone 2", "Fax 2", "Cell Phone", "Cell Phone 2"}
+            Dim expected As New List(Of String)
+            For Each c As Object In CType(f.DataSource, IList)
+                expected.Add(Scalar("SELECT [" & strColumn & "] FROM Customers WHERE CustomerID = @p0", c.CustomerID).ToString())
+            Next
+            Assert.Contains(expected, Function(v) v <> String.Empty)
+            Assert.Equal(expected.ToArray(), items.Where(Function(i) Not i.Control Is Nothing AndAlso CStr(i.Control.Tag) = "_" & strColumn).Select(Function(i) i.Text).ToArray())
+        Next
         preview.Close()
         frm.Close()
     End Sub
