@@ -224,7 +224,9 @@ Namespace Forms.Design
 
             RaiseEvent ComponentAdding(Me, New ComponentEventArgs(component))
             If Not component.Site Is Nothing Then component.Site.Container.Remove(component)
-            component.Site = New DesignSite(Me, component, name)
+            ' Mono's ControlDesigner.Initialize sets a control's Text to its site's name, which a
+            ' DateTimePicker parses as a date: a picker is sited under its own text until then.
+            component.Site = New DesignSite(Me, component, If(TypeOf component Is DateTimePicker, CType(component, Control).Text, name))
             ' A control keeps its own Name (Mono's Control.Name does not fall back to the site's).
             If TypeOf component Is Control Then CType(component, Control).Name = name
             mComponents.Add(component)
@@ -243,6 +245,7 @@ Namespace Forms.Design
                 mDesigners(component) = designer
                 designer.Initialize(component)
             End If
+            If TypeOf component Is DateTimePicker Then component.Site = New DesignSite(Me, component, name)
             RaiseEvent ComponentAdded(Me, New ComponentEventArgs(component))
         End Sub
 
