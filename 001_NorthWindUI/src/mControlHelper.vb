@@ -14,23 +14,25 @@ Public Module mControlHelper
 #Region "Formatters"
 
     ''' <summary>
-    ''' A DevExpress text editor (a text box): style, then the field's alignment.
+    ''' A DevExpress text editor (a text box): style, then the field's alignment and format.
     ''' </summary>
     Public Sub XtrasTextEditFormatter(ByVal EditControl As Control, ByVal fFont As Font, ByVal fBackColor As Color, ByVal fForeColor As Color, ByVal objFld As CXField)
         ApplyStyle(EditControl, fFont, fBackColor, fForeColor)
         If TypeOf EditControl Is TextBox Then
             CType(EditControl, TextBox).TextAlign = TextAlignOf(objFld)
         End If
+        ApplyFieldFormat(EditControl, objFld)
     End Sub
 
     ''' <summary>
-    ''' A plain Windows Forms text box (multi-line notes and descriptions): style and alignment.
+    ''' A plain Windows Forms text box (multi-line notes and descriptions): style, alignment and format.
     ''' </summary>
     Public Sub TextBoxFormatter(ByVal EditControl As Control, ByVal fFont As Font, ByVal fBackColor As Color, ByVal fForeColor As Color, ByVal objFld As CXField)
         ApplyStyle(EditControl, fFont, fBackColor, fForeColor)
         If TypeOf EditControl Is TextBox Then
             CType(EditControl, TextBox).TextAlign = TextAlignOf(objFld)
         End If
+        ApplyFieldFormat(EditControl, objFld)
     End Sub
 
     ''' <summary>
@@ -65,6 +67,31 @@ Public Module mControlHelper
                 Return HorizontalAlignment.Left
         End Select
     End Function
+
+    Private ReadOnly mFormattedControls As New Runtime.CompilerServices.ConditionalWeakTable(Of Control, CXField)
+
+    ''' <summary>
+    ''' The control shows its bound value in the field's format (FieldFormat, such as N2), as the
+    ''' grids' text columns do, and reads the text back as the bound property's type. The form
+    ''' binds the control afresh for each record, so each binding added later takes the format too
+    ''' (the control's bindings are hooked once).
+    ''' </summary>
+    Private Sub ApplyFieldFormat(ByVal EditControl As Control, ByVal objFld As CXField)
+        Dim objHooked As CXField
+        If objFld Is Nothing OrElse objFld.FieldFormat = Nothing OrElse mFormattedControls.TryGetValue(EditControl, objHooked) Then Return
+        mFormattedControls.Add(EditControl, objFld)
+        For Each objBinding As Binding In EditControl.DataBindings
+            FormatBinding(objBinding, objFld.FieldFormat)
+        Next
+        AddHandler EditControl.DataBindings.CollectionChanged, _
+            Sub(sender As Object, e As ComponentModel.CollectionChangeEventArgs) If e.Action = ComponentModel.CollectionChangeAction.Add Then FormatBinding(CType(e.Element, Binding), objFld.FieldFormat)
+    End Sub
+
+    Private Sub FormatBinding(ByVal objBinding As Binding, ByVal strFormat As String)
+        AddHandler objBinding.Format, Sub(sender As Object, e As ConvertEventArgs) If TypeOf e.Value Is IFormattable Then e.Value = CType(e.Value, IFormattable).ToString(strFormat, Nothing)
+        AddHandler objBinding.Parse, Sub(sender As Object, e As ConvertEventArgs) If TypeOf e.Value Is String AndAlso CStr(e.Value) <> String.Empty Then e.Value = Convert.ChangeType(e.Value, e.DesiredType)
+        objBinding.ReadValue()
+    End Sub
 
 #End Region
 

@@ -284,6 +284,28 @@ Public Class Scenarios
         frm.Close()
     End Sub
 
+    ''' <summary>
+    ''' The Order form shows its amounts in the layout's format (N2) on each record it moves to, and
+    ''' an amount typed in that format is saved as its value.
+    ''' </summary>
+    Public Shared Sub AmountsShownInFieldFormat()
+        Dim frm As frmMain = StartMain()
+        Dim f As CXDataForm = CType(frm.LoadForm(frm.TypeFromString("Order")), CXDataForm)
+        Pump()
+        CType(f, IToolbarHost).InvokeToolAction("Next")
+        Pump()
+        For Each name As String In New String() {"Freight", "GrossTotal", "DiscountTotal", "Total"}
+            Assert.Equal(CDec(Prop(f.Current, name)).ToString("N2"), CType(Member(f, "txt" & name), Control).Text)
+        Next
+        CType(f, IToolbarHost).InvokeToolAction("Edit", True)
+        Type(CType(Member(f, "txtFreight"), Control), (1234.5D).ToString("N2"))
+        CType(f, IToolbarHost).InvokeToolAction("Save")
+        Pump()
+        Assert.Empty(ReportedErrors)
+        Assert.Equal(1234.5, CDbl(Scalar("SELECT Freight FROM Orders WHERE OrderID = @p0", Prop(f.Current, "OrderID"))))
+        frm.Close()
+    End Sub
+
     ''' <summary>From the list form, Form opens the current record in its data form.</summary>
     Public Shared Sub ListOpensRecordForm()
         Dim frm As frmMain = StartMain()

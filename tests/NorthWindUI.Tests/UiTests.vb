@@ -61,6 +61,10 @@ Public Class UiTests
         RunScenario("CancelUndoesChange")
     End Sub
 
+    <Fact> Public Sub AmountsShownInFieldFormat()
+        RunScenario("AmountsShownInFieldFormat")
+    End Sub
+
     <Fact> Public Sub ChildRowSavedWithOrder()
         RunScenario("ChildRowSavedWithOrder")
     End Sub
