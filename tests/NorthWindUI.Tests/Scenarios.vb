@@ -659,4 +659,22 @@ Public Class Scenarios
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Save keeps a value still in its editor: the quantity per unit typed, the field not left.
+    ''' </summary>
+    Public Shared Sub SaveKeepsValueStillInEditor()
+        Dim frm As frmMain = StartMain()
+        Dim f As CXDataForm = CType(frm.LoadForm(frm.TypeFromString("Product")), CXDataForm)
+        Pump()
+        Dim id As Object = Prop(f.Current, "ProductID")
+        CType(f, IToolbarHost).InvokeToolAction("Edit", True)
+        f.ActiveControl = CType(Member(f, "txtQuantityPerUnit"), Control)
+        f.ActiveControl.Text = "6 x 2 l bottles"
+        CType(f, IToolbarHost).InvokeToolAction("Save")
+        Pump()
+        Assert.Empty(ReportedErrors)
+        Assert.Equal("6 x 2 l bottles", Scalar("SELECT QuantityPerUnit FROM Products WHERE ProductID = @p0", id))
+        frm.Close()
+    End Sub
+
 End Class

@@ -101,4 +101,8 @@ Public Class UiTests
         RunScenario("WindowAndFormLayoutComeBack")
     End Sub
 
+    <Fact> Public Sub SaveKeepsValueStillInEditor()
+        RunScenario("SaveKeepsValueStillInEditor")
+    End Sub
+
 End Class

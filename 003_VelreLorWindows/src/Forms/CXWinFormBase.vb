@@ -968,10 +968,12 @@ Partial Public Class CXWinFormBase
     End Function
 
     Protected Sub UpdateEditControls()
-        If DataSource Is Nothing Then Exit Sub
-        ' Sending Tab moves focus out of the active control so its pending value is pushed to the
-        ' bound object before OnClosing checks IsDirty.
-        System.Windows.Forms.SendKeys.SendWait(vbTab)
+        If DataSource Is Nothing OrElse Not Me.Editable OrElse Me.ActiveControl Is Nothing Then Exit Sub
+        ' In edit mode, writing the focused control's bindings pushes its pending value to the bound
+        ' object, as leaving the control would, before AcceptChanges saves or OnClosing checks IsDirty.
+        For Each b As Binding In Me.ActiveControl.DataBindings
+            b.WriteValue()
+        Next
     End Sub
 
     'This can be overriden in subclasses for unique navigation implementations
