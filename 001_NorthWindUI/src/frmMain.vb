@@ -684,7 +684,7 @@ Partial Public Class frmMain
 					' second one opening.
 					If TypeInheritsFrom(mdi.GetType, GetType(CXWinFormBase)) Then
 						If CType(mdi, CXWinFormBase).ObjectType.Name = strObjectName Then
-                            mdi.Select()
+                            mdi.Activate()
 							' Exit Sub inside the Try still runs the Finally, so the cursor is
 							' reset.
 							Exit Sub
