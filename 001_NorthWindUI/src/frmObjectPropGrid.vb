@@ -39,11 +39,29 @@ Public Class frmObjectPropGrid
     End Property
 
     ''' <summary>
-    ''' Shows the record at the new position.
+    ''' Shows the record at the new position, its values read anew, and starts an edit level on it,
+    ''' as CXDataForm does, so that Cancel can roll it back.
     ''' </summary>
     Public Overrides Sub DataBind()
         MyBase.DataBind()
         pgObject.SelectedObject = Me.Current
+        pgObject.Refresh()
+        If Not Me.Current Is Nothing Then Me.Current.BeginEdit()
+    End Sub
+
+    ''' <summary>
+    ''' New opens a new record in a property grid of its own, as the list form opens a type that has
+    ''' no data form; saving it there reloads this window.
+    ''' </summary>
+    Public Overrides Sub Insert()
+        Dim frm As New frmObjectPropGrid
+        If frm.Initialize(mobjApp, NewObjectData(DataSource), Nothing, 0) Then
+            frm.Caller = AddressOf RefreshDataHandler
+            frm.MdiParent = Me.MdiParent
+            frm.Show()
+        Else
+            frm.Close()
+        End If
     End Sub
 
     Protected Overrides Sub UpdateControlEditStatus()

@@ -677,4 +677,32 @@ Public Class Scenarios
         frm.Close()
     End Sub
 
+    ''' <summary>
+    ''' In the property grid (Shipper's start-up mode), Cancel after a save brings the changed value
+    ''' back, and New opens a new shipper that is filled in and saved.
+    ''' </summary>
+    Public Shared Sub PropertyGridCancelAndNew()
+        Dim frm As frmMain = StartMain()
+        CType(frm, ISwitchboardHost).LoadObject("Shipper")
+        Pump()
+        Dim f As CXWinFormBase = CType(frm.ActiveMdiChild, CXWinFormBase)
+        CType(f, IToolbarHost).InvokeToolAction("Edit", True)
+        CallByName(f.Current, "Phone", CallType.Let, "555-0001")
+        CType(f, IToolbarHost).InvokeToolAction("Save")
+        CallByName(f.Current, "Phone", CallType.Let, "555-0002")
+        CType(f, IToolbarHost).InvokeToolAction("Cancel")
+        Assert.Equal("555-0001", Prop(f.Current, "Phone"))
+        CType(f, IToolbarHost).InvokeToolAction("New")
+        Pump()
+        Assert.Empty(ReportedErrors)
+        Dim added As CXWinFormBase = frm.MdiChildren.OfType(Of frmObjectPropGrid)().Single(Function(g) g IsNot f)
+        CallByName(added.Current, "CompanyName", CallType.Let, "Rapid Post")
+        CallByName(added.Current, "Phone", CallType.Let, "555-0100")
+        CType(added, IToolbarHost).InvokeToolAction("Save")
+        Pump()
+        Assert.Empty(ReportedErrors)
+        Assert.Equal(1L, CLng(Scalar("SELECT COUNT(*) FROM Shippers WHERE CompanyName = @p0 AND Phone = @p1", "Rapid Post", "555-0100")))
+        frm.Close()
+    End Sub
+
 End Class

@@ -105,4 +105,8 @@ Public Class UiTests
         RunScenario("SaveKeepsValueStillInEditor")
     End Sub
 
+    <Fact> Public Sub PropertyGridCancelAndNew()
+        RunScenario("PropertyGridCancelAndNew")
+    End Sub
+
 End Class
