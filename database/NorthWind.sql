@@ -320,7 +320,9 @@ INSERT INTO [_Privileges] (UserGroupID, ObjectName, ReadOK, WriteOK, DeleteOK, I
     (3, 'Category', 1, 0, 0, 0),
     (3, 'Categories', 1, 0, 0, 0),
     (3, 'Product', 1, 0, 0, 0),
-    (3, 'Products', 1, 0, 0, 0);
+    (3, 'Products', 1, 0, 0, 0),
+    (3, 'OrderDetail', 1, 0, 0, 0),
+    (3, 'OrderDetails', 1, 0, 0, 0);
 
 INSERT INTO [_LogEntry] (UserID, ActionTaken, ActionObject, LogDate) VALUES
     (1, 1, 'Categories', '2025-03-01 08:00:00'),
