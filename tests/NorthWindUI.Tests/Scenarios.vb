@@ -705,4 +705,23 @@ Public Class Scenarios
         frm.Close()
     End Sub
 
+    ''' <summary>
+    ''' An unknown customer ID on an order is refused with the program's message; the order keeps
+    ''' its customer.
+    ''' </summary>
+    Public Shared Sub UnknownCustomerRefused()
+        Dim frm As frmMain = StartMain()
+        Dim f As CXDataForm = CType(frm.LoadForm(frm.TypeFromString("Order")), CXDataForm)
+        Pump()
+        Dim orderID As Object = Prop(f.Current, "OrderID")
+        Dim customer As Object = Scalar("SELECT CustomerID FROM Orders WHERE OrderID = @p0", orderID)
+        CType(f, IToolbarHost).InvokeToolAction("Edit", True)
+        Type(CType(Member(f, "cpfCustomerID"), Control), "ZZZZZ")
+        Assert.False(f.AcceptChanges())
+        Assert.Contains("CustomerID", ReportedErrors.Single())
+        Assert.Equal(customer, Scalar("SELECT CustomerID FROM Orders WHERE OrderID = @p0", orderID))
+        AnswerNextMessageBox(DialogResult.No)
+        frm.Close()
+    End Sub
+
 End Class

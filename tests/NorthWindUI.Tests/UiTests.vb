@@ -109,4 +109,8 @@ Public Class UiTests
         RunScenario("PropertyGridCancelAndNew")
     End Sub
 
+    <Fact> Public Sub UnknownCustomerRefused()
+        RunScenario("UnknownCustomerRefused")
+    End Sub
+
 End Class
