@@ -681,4 +681,69 @@ Public Class Scenarios
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Save keeps a value still in its editor: the quantity per unit typed, the field not left.
+    ''' </summary>
+    Public Shared Sub SaveKeepsValueStillInEditor()
+        Dim frm As frmMain = StartMain()
+        Dim f As CXDataForm = CType(frm.LoadForm(frm.TypeFromString("Product")), CXDataForm)
+        Pump()
+        Dim id As Object = Prop(f.Current, "ProductID")
+        CType(f, IToolbarHost).InvokeToolAction("Edit", True)
+        f.ActiveControl = CType(Member(f, "txtQuantityPerUnit"), Control)
+        f.ActiveControl.Text = "6 x 2 l bottles"
+        CType(f, IToolbarHost).InvokeToolAction("Save")
+        Pump()
+        Assert.Empty(ReportedErrors)
+        Assert.Equal("6 x 2 l bottles", Scalar("SELECT QuantityPerUnit FROM Products WHERE ProductID = @p0", id))
+        frm.Close()
+    End Sub
+
+    ''' <summary>
+    ''' In the property grid (Shipper's start-up mode), Cancel after a save brings the changed value
+    ''' back, and New opens a new shipper that is filled in and saved.
+    ''' </summary>
+    Public Shared Sub PropertyGridCancelAndNew()
+        Dim frm As frmMain = StartMain()
+        CType(frm, ISwitchboardHost).LoadObject("Shipper")
+        Pump()
+        Dim f As CXWinFormBase = CType(frm.ActiveMdiChild, CXWinFormBase)
+        CType(f, IToolbarHost).InvokeToolAction("Edit", True)
+        CallByName(f.Current, "Phone", CallType.Let, "555-0001")
+        CType(f, IToolbarHost).InvokeToolAction("Save")
+        CallByName(f.Current, "Phone", CallType.Let, "555-0002")
+        CType(f, IToolbarHost).InvokeToolAction("Cancel")
+        Assert.Equal("555-0001", Prop(f.Current, "Phone"))
+        CType(f, IToolbarHost).InvokeToolAction("New")
+        Pump()
+        Assert.Empty(ReportedErrors)
+        Dim added As CXWinFormBase = frm.MdiChildren.OfType(Of frmObjectPropGrid)().Single(Function(g) g IsNot f)
+        CallByName(added.Current, "CompanyName", CallType.Let, "Rapid Post")
+        CallByName(added.Current, "Phone", CallType.Let, "555-0100")
+        CType(added, IToolbarHost).InvokeToolAction("Save")
+        Pump()
+        Assert.Empty(ReportedErrors)
+        Assert.Equal(1L, CLng(Scalar("SELECT COUNT(*) FROM Shippers WHERE CompanyName = @p0 AND Phone = @p1", "Rapid Post", "555-0100")))
+        frm.Close()
+    End Sub
+
+    ''' <summary>
+    ''' An unknown customer ID on an order is refused with the program's message; the order keeps
+    ''' its customer.
+    ''' </summary>
+    Public Shared Sub UnknownCustomerRefused()
+        Dim frm As frmMain = StartMain()
+        Dim f As CXDataForm = CType(frm.LoadForm(frm.TypeFromString("Order")), CXDataForm)
+        Pump()
+        Dim orderID As Object = Prop(f.Current, "OrderID")
+        Dim customer As Object = Scalar("SELECT CustomerID FROM Orders WHERE OrderID = @p0", orderID)
+        CType(f, IToolbarHost).InvokeToolAction("Edit", True)
+        Type(CType(Member(f, "cpfCustomerID"), Control), "ZZZZZ")
+        Assert.False(f.AcceptChanges())
+        Assert.Contains("CustomerID", ReportedErrors.Single())
+        Assert.Equal(customer, Scalar("SELECT CustomerID FROM Orders WHERE OrderID = @p0", orderID))
+        AnswerNextMessageBox(DialogResult.No)
+        frm.Close()
+    End Sub
+
 End Class

@@ -105,4 +105,16 @@ Public Class UiTests
         RunScenario("WindowAndFormLayoutComeBack")
     End Sub
 
+    <Fact> Public Sub SaveKeepsValueStillInEditor()
+        RunScenario("SaveKeepsValueStillInEditor")
+    End Sub
+
+    <Fact> Public Sub PropertyGridCancelAndNew()
+        RunScenario("PropertyGridCancelAndNew")
+    End Sub
+
+    <Fact> Public Sub UnknownCustomerRefused()
+        RunScenario("UnknownCustomerRefused")
+    End Sub
+
 End Class
