@@ -295,7 +295,7 @@ INSERT INTO [Order Detail SerialNumbers] (SerialNumber, ProductID, OrderID) VALU
 INSERT INTO [Order Detail Color] (LineID, OrderID, ProductID, Color, Qty) VALUES
     (1, 1, 1, 'Green', 6),
     (2, 1, 1, 'Red', 4),
-    (3, 2, 2, 'Amber', 12);
+    (3, 2, 2, 'Blue', 12);
 
 INSERT INTO [_Users] (UserID, Username, [Password]) VALUES
     (1, 'admin', 'admin'),

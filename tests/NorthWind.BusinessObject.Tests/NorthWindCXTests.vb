@@ -68,7 +68,7 @@ Public Class NorthWindCXTests
         Assert.Equal(2, o.OrderDetails.Count)
         Dim cider As OrderDetail = o.OrderDetails(o.OrderDetails.FindObject("ProductID", 2))
         Assert.Equal(1, cider.OrderDetailColors.Count)
-        Assert.Equal("Amber", cider.OrderDetailColors(0).Color)
+        Assert.Equal("Blue", cider.OrderDetailColors(0).Color)
         Assert.Equal(1, cider.OrderDetailSNs.Count)
     End Sub
 
