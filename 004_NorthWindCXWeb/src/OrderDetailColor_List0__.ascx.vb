@@ -251,9 +251,10 @@ Public Class OrderDetailColorListBase__
 
             Case PageTools.PageToolConstants.ptNew
 
-                ' Server.Transfer hands the request to the form page with the insert and return
-                ' flags, and ends this request, so nothing after it runs.
-                Server.Transfer("OrderDetailColorForm.aspx?__insert=True&ReturnToList=True")
+                ' Response.Redirect sends the browser to the form page with the insert and return
+                ' flags, a request of the site's own (not the portal's), and ends this request, so
+                ' nothing after it runs.
+                Response.Redirect("OrderDetailColorForm.aspx?__insert=True&ReturnToList=True")
 
             Case PageTools.PageToolConstants.ptShow
 

@@ -255,9 +255,9 @@ Public Class OrderDetailListBase__
 
             Case PageTools.PageToolConstants.ptNew
 
-                ' Server.Transfer passes the request to the OrderDetail form in insert mode and
-                ' ends this request.
-                Server.Transfer("OrderDetailForm.aspx?__insert=True&ReturnToList=True")
+                ' Response.Redirect sends the browser to the OrderDetail form in insert mode, a
+                ' request of the site's own (not the portal's), and ends this request.
+                Response.Redirect("OrderDetailForm.aspx?__insert=True&ReturnToList=True")
 
             Case PageTools.PageToolConstants.ptShow
 
