@@ -15,7 +15,10 @@
 -- last_insert_rowid()) returns the new key. Dates are ISO text 'yyyy-MM-dd HH:mm:ss', the form
 -- the provider writes date parameters in, so reads and comparisons agree.
 -- Nearly every property carries a NullValue ("" or 0) that the business layer stores as NULL,
--- so columns outside the keys are nullable.
+-- so columns outside the keys are nullable, but for the names the lookups and lists show.
+-- JetData turns SQLite's foreign-key checks on for each connection, so the REFERENCES hold as
+-- Jet's relationships do; the rows that belong to a parent (an order's lines, a line's colours
+-- and serial numbers) cascade with it.
 -- Categories.Picture and Employees.Photo hold a file path (String) in 007 but image bytes
 -- (byte[]) in 022, so they carry no declared type: each value keeps the kind it was written
 -- with and is read back as that kind. The sample rows leave them NULL, which both read.
@@ -27,14 +30,14 @@ BEGIN TRANSACTION;
 
 CREATE TABLE Categories (
     CategoryID      INTEGER PRIMARY KEY AUTOINCREMENT,
-    CategoryName    NVARCHAR(15),
+    CategoryName    NVARCHAR(15) NOT NULL,
     Description     NTEXT,
     Picture
 );
 
 CREATE TABLE Suppliers (
     SupplierID      INTEGER PRIMARY KEY AUTOINCREMENT,
-    CompanyName     NVARCHAR(40),
+    CompanyName     NVARCHAR(40) NOT NULL,
     ContactName     NVARCHAR(30),
     ContactTitle    NVARCHAR(30),
     Address         NVARCHAR(60),
@@ -49,7 +52,7 @@ CREATE TABLE Suppliers (
 
 CREATE TABLE Products (
     ProductID       INTEGER PRIMARY KEY AUTOINCREMENT,
-    ProductName     NVARCHAR(40),
+    ProductName     NVARCHAR(40) NOT NULL,
     SupplierID      INTEGER REFERENCES Suppliers (SupplierID),
     CategoryID      INTEGER REFERENCES Categories (CategoryID),
     QuantityPerUnit NVARCHAR(20),
@@ -62,8 +65,8 @@ CREATE TABLE Products (
 
 -- CustomerID is entered by the user (not an identity); an update may change it.
 CREATE TABLE Customers (
-    CustomerID      NVARCHAR(5) PRIMARY KEY,
-    CompanyName     NVARCHAR(40),
+    CustomerID      NVARCHAR(5) NOT NULL PRIMARY KEY,
+    CompanyName     NVARCHAR(40) NOT NULL,
     ContactName     NVARCHAR(30),
     ContactTitle    NVARCHAR(30),
     Address         NVARCHAR(60),
@@ -81,14 +84,14 @@ CREATE TABLE Customers (
 
 CREATE TABLE Shippers (
     ShipperID       INTEGER PRIMARY KEY AUTOINCREMENT,
-    CompanyName     NVARCHAR(40),
+    CompanyName     NVARCHAR(40) NOT NULL,
     Phone           NVARCHAR(24)
 );
 
 CREATE TABLE Employees (
     EmployeeID      INTEGER PRIMARY KEY AUTOINCREMENT,
-    LastName        NVARCHAR(20),
-    FirstName       NVARCHAR(10),
+    LastName        NVARCHAR(20) NOT NULL,
+    FirstName       NVARCHAR(10) NOT NULL,
     Title           NVARCHAR(30),
     TitleOfCourtesy NVARCHAR(25),
     BirthDate       DATETIME,
@@ -129,7 +132,7 @@ CREATE TABLE Orders (
 );
 
 CREATE TABLE [Order Details] (
-    OrderID         INTEGER NOT NULL REFERENCES Orders (OrderID),
+    OrderID         INTEGER NOT NULL REFERENCES Orders (OrderID) ON DELETE CASCADE,
     ProductID       INTEGER NOT NULL REFERENCES Products (ProductID),
     UnitPrice       MONEY,
     Quantity        SMALLINT,
@@ -143,6 +146,7 @@ CREATE TABLE [Order Detail SerialNumbers] (
     OrderID         INTEGER NOT NULL,
     PRIMARY KEY (SerialNumber, ProductID, OrderID),
     FOREIGN KEY (OrderID, ProductID) REFERENCES [Order Details] (OrderID, ProductID)
+        ON DELETE CASCADE ON UPDATE CASCADE
 );
 
 -- LineID is the identity; the objects use it together with OrderID and ProductID as the key.
@@ -154,6 +158,7 @@ CREATE TABLE [Order Detail Color] (
     Qty             INTEGER,
     UNIQUE (LineID, ProductID, OrderID),
     FOREIGN KEY (OrderID, ProductID) REFERENCES [Order Details] (OrderID, ProductID)
+        ON DELETE CASCADE ON UPDATE CASCADE
 );
 
 -- Read-only view of the products with their category name (022 Alphabetical_List_of_Products).

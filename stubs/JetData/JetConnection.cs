@@ -48,9 +48,16 @@ namespace JetData
             get { return inner.State; }
         }
 
+        // Jet enforces the relationships the schema declares; SQLite checks foreign keys only on a
+        // connection that asks for it.
         public override void Open()
         {
             inner.Open();
+            using (var cmd = inner.CreateCommand())
+            {
+                cmd.CommandText = "PRAGMA foreign_keys = ON";
+                cmd.ExecuteNonQuery();
+            }
         }
 
         public override void Close()

@@ -23,6 +23,19 @@ Public Class DatabaseFixture
         AppDomain.CurrentDomain.SetData("DataSource", "Data Source=" & FileName & ";Version=3;FailIfMissing=True")
     End Sub
 
+    ''' <summary>Runs sql on the database file with values as @p0, @p1, ...; returns the first value.</summary>
+    Public Function Scalar(ByVal sql As String, ParamArray values() As Object) As Object
+        Using cn As New SqliteConnection("Data Source=" & FileName & ";Version=3")
+            cn.Open()
+            Using cmd As New SqliteCommand(sql, cn)
+                For i As Integer = 0 To values.Length - 1
+                    cmd.Parameters.AddWithValue("@p" & i, values(i))
+                Next
+                Return cmd.ExecuteScalar()
+            End Using
+        End Using
+    End Function
+
     ''' <summary>Signs the administrator in on the calling thread.</summary>
     Public Sub SignIn()
         VelreLor.BusinessObject.Security.CXBusinessPrincipal.Login("admin", "admin")

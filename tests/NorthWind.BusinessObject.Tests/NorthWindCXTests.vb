@@ -73,6 +73,39 @@ Public Class NorthWindCXTests
     End Sub
 
     <Fact>
+    Public Sub EmptiedKeyOrNameIsRefusedAndNothingSaved()
+        ' As in Jet, a key or a name the lists show takes no Null (the "" the object stores as Null).
+        Dim c As Customer = Customer.Load("TIDEW", 0)
+        c.CustomerID = ""
+        Assert.Throws(Of VelreLor.BusinessObject.CXAppException)(Sub() c.Save())
+        Assert.Equal("Tidewater Foods", Customer.Load("TIDEW", 0).CompanyName)
+        Dim cat As Category = Category.Load(2, 0)
+        cat.CategoryName = ""
+        Assert.Throws(Of VelreLor.BusinessObject.CXAppException)(Sub() cat.Save())
+        Assert.Equal("Spreads", Category.Load(2, 0).CategoryName)
+    End Sub
+
+    <Fact>
+    Public Sub ShipperInUseIsNotDeleted()
+        ' Orders ship with shipper 1: the database refuses the delete and keeps the row.
+        Dim ex As Exception = Assert.Throws(Of VelreLor.BusinessObject.CXAppException)(Sub() Shipper.Delete(1, 0))
+        Assert.Contains("FOREIGN KEY", ex.ToString())
+        Assert.Equal("Swift Parcel", Shipper.Load(1, 0).CompanyName)
+    End Sub
+
+    <Fact>
+    Public Sub OrderIsDeletedWithItsLinesColoursAndSerialNumbers()
+        Dim id As Integer = CInt(db.Scalar("INSERT INTO Orders (CustomerID, ShipVia) VALUES (@p0, @p1); SELECT last_insert_rowid()", "TIDEW", 2))
+        db.Scalar("INSERT INTO [Order Details] (OrderID, ProductID) VALUES (@p0, @p1); " &
+                  "INSERT INTO [Order Detail Color] (OrderID, ProductID, Color, Qty) VALUES (@p0, @p1, @p2, @p3); " &
+                  "INSERT INTO [Order Detail SerialNumbers] (OrderID, ProductID, SerialNumber) VALUES (@p0, @p1, @p4)", id, 4, "Red", 2, "PJ-0001")
+        Order.Delete(id, 0)
+        Assert.True(Order.Load(id, 0).IsNew)
+        Assert.Equal(0L, db.Scalar("SELECT (SELECT COUNT(*) FROM [Order Details] WHERE OrderID = @p0) + (SELECT COUNT(*) FROM [Order Detail Color] WHERE OrderID = @p0) + " &
+                                   "(SELECT COUNT(*) FROM [Order Detail SerialNumbers] WHERE OrderID = @p0)", id))
+    End Sub
+
+    <Fact>
     Public Sub EmployeesLookupShowsLastCommaFirst()
         Dim ds As DataSet = New Lookup().GetEmployeeList(VelreLor.BusinessObject.CXLookupCallTypeConstants.ccReset, Nothing)
         Assert.Equal("Okafor, Daniel", ds.Tables(0).Rows(2)("Employee NAME"))

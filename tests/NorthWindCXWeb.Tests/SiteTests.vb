@@ -187,8 +187,8 @@ Public Class SiteTests
 
     <Fact>
     Public Sub OrderRowIsInsertedForAnEmployeeWithoutAFirstName()
-        ' The employee list reads "Last, First"; a missing first name leaves "Quill, ".
-        mSite.Query("INSERT INTO Employees (LastName) VALUES ('Quill')")
+        ' The employee list reads "Last, First"; an empty first name leaves "Quill, ".
+        mSite.Query("INSERT INTO Employees (LastName, FirstName) VALUES ('Quill', '')")
         Dim employee As String = mSite.Query("SELECT EmployeeID FROM Employees WHERE LastName = 'Quill'")(0)
         Dim b As Browser = OpenList("Order.aspx")
         b.PostBack(Regex.Match(b.Html, "__doPostBack\(&#39;([^&]*)&#39;,&#39;&#39;\)"">Add a row").Groups(1).Value)
@@ -196,6 +196,25 @@ Public Class SiteTests
         b.PostBack(update, "", New NameValueCollection From {{"Order___ShipNameE", "Quill Stores"}, {"Order___EmployeeIDE", employee}, {"Order___ShipViaE", "1"}, {"Order___CustomerIDE", "BLUEH"}, {"Order___FreightE", "0"}})
         Assert.Equal(employee, mSite.Query("SELECT EmployeeID FROM Orders WHERE ShipName = 'Quill Stores'")(0))
         Assert.Contains("Quill Stores", b.Text)
+    End Sub
+
+    <Fact>
+    Public Sub CustomerFormRefusesAnEmptiedKeyAndSavesNothing()
+        Dim b As Browser = SignedIn()
+        b.Open(mSite.BaseUrl & "WebModules/NorthWind/CustomerForm.aspx?CustomerID=TIDEW")
+        b.PostBack("MyToolbar", "Save", New NameValueCollection From {{"Customer___CustomerIDX", ""}})
+        Assert.EndsWith("/ShowError.aspx", b.Uri.AbsolutePath)
+        Assert.Contains("NOT NULL constraint failed: Customers.CustomerID", b.Text)
+        Assert.Contains("TIDEW", mSite.Query("SELECT CustomerID FROM Customers"))
+    End Sub
+
+    <Fact>
+    Public Sub SupplierThatProductsUseIsNotDeleted()
+        Dim b As Browser = OpenList("Supplier.aspx")
+        b.PostBack(RowTarget(b, "Supplier___SupplierID___", "3", "Delete"))
+        Assert.EndsWith("/ShowError.aspx", b.Uri.AbsolutePath)
+        Assert.Contains("FOREIGN KEY constraint failed", b.Text)
+        Assert.Contains("Mill Street Bakers", mSite.Query("SELECT CompanyName FROM Suppliers"))
     End Sub
 
     <Fact>

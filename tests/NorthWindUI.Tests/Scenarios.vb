@@ -232,7 +232,7 @@ Public Class Scenarios
 
     ''' <summary>Delete, confirmed, removes the row.</summary>
     Public Shared Sub DeleteRemovesRow()
-        Scalar("INSERT INTO Shippers (CompanyName, Phone) VALUES (@p0, @p1)", "Gone Tomorrow", "555")
+        Scalar("INSERT INTO Suppliers (CompanyName, Phone) VALUES (@p0, @p1)", "Gone Tomorrow", "555")
         Dim frm As frmMain = StartMain()
         Dim f As CXWinFormBase = frm.LoadForm(frm.TypeFromString("Supplier"))
         Dim before As Long = CLng(Scalar("SELECT COUNT(*) FROM Suppliers"))
