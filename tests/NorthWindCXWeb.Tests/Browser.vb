@@ -5,9 +5,9 @@ Imports System.Text
 Imports System.Text.RegularExpressions
 
 ''' <summary>
-''' What a browser does with the site's pages: keeps the cookies, follows redirects, and posts a
-''' page's form back the way its links and buttons do (__EVENTTARGET / __EVENTARGUMENT), with the
-''' form's current input values.
+''' What a browser does with the site's pages: keeps the cookies, names the page it comes from
+''' (Referer), follows redirects, and posts a page's form back the way its links and buttons do
+''' (__EVENTTARGET / __EVENTARGUMENT), with the form's current input values.
 ''' </summary>
 Public Class Browser
 
@@ -97,6 +97,7 @@ Public Class Browser
         Dim request As HttpWebRequest = CType(WebRequest.Create(address), HttpWebRequest)
         request.CookieContainer = mCookies
         request.AllowAutoRedirect = True
+        If Uri IsNot Nothing Then request.Referer = Uri.AbsoluteUri
         If form IsNot Nothing Then
             Dim data As New StringBuilder()
             For Each key As String In form.AllKeys

@@ -218,6 +218,23 @@ Public Class SiteTests
     End Sub
 
     <Fact>
+    Public Sub NewInAPortalModuleOpensItsFormInInsertModeAndSaves()
+        Dim b As Browser = SignedIn()
+        b.Open(mSite.BaseUrl & "WebModules/NorthWind/Host.aspx")
+        b.PostBack("ContentPane$Module$PageTool$lnkNew")
+        Assert.EndsWith("/OrderDetailForm.aspx", b.Uri.AbsolutePath)
+        b.PostBack("MyToolbar", "Save", New NameValueCollection From {{"OrderDetail___OrderIDX", "3"}, {"OrderDetail___ProductIDX", "2"}, {"OrderDetail___UnitPriceX", "21.75"}, {"OrderDetail___QuantityX", "7"}, {"OrderDetail___DiscountX", "0"}})
+        Assert.EndsWith("/Host.aspx", b.Uri.AbsolutePath)
+        Assert.Contains("3|2|7", mSite.Query("SELECT OrderID, ProductID, Quantity FROM [Order Details]"))
+
+        b.PostBack("BottomPane$Module$PageTool$lnkNew")
+        Assert.EndsWith("/OrderDetailColorForm.aspx", b.Uri.AbsolutePath)
+        b.PostBack("MyToolbar", "Save", New NameValueCollection From {{"OrderDetailColor___OrderIDX", "3"}, {"OrderDetailColor___ProductIDX", "6"}, {"OrderDetailColor___ColorX", "Purple"}, {"OrderDetailColor___QtyX", "5"}})
+        Assert.EndsWith("/Host.aspx", b.Uri.AbsolutePath)
+        Assert.Contains("3|6|Purple|5", mSite.Query("SELECT OrderID, ProductID, Color, Qty FROM [Order Detail Color]"))
+    End Sub
+
+    <Fact>
     Public Sub PrintedCategoryListIsAPdfCarryingItsRows()
         Dim b As Browser = OpenList("Category.aspx")
         b.PostBack("PageTool$lnkPrint")
