@@ -30,8 +30,8 @@ Public Class SiteFixture
     End Property
 
     ''' <summary>
-    ''' The first column of each row of a query against the site's database, with the values as
-    ''' parameters @p0, @p1, ...
+    ''' The rows of a query against the site's database, one line per row with its columns joined
+    ''' by "|", with the values as parameters @p0, @p1, ...
     ''' </summary>
     Public Function Query(ByVal sql As String, ParamArray values() As Object) As String()
         Dim rows As New List(Of String)
@@ -43,7 +43,7 @@ Public Class SiteFixture
                 Next
                 Using reader As SqliteDataReader = cmd.ExecuteReader()
                     While reader.Read()
-                        rows.Add(Convert.ToString(reader(0), Globalization.CultureInfo.InvariantCulture))
+                        rows.Add(String.Join("|", Enumerable.Range(0, reader.FieldCount).Select(Function(i) Convert.ToString(reader(i), Globalization.CultureInfo.InvariantCulture))))
                     End While
                 End Using
             End Using
