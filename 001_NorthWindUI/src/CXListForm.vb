@@ -90,14 +90,7 @@ Public Class CXListForm
             If Me.Current Is Nothing Then Exit Sub
             Dim objList As BusinessCollectionBaseDerived = CType(Me.DataSource, BusinessCollectionBaseDerived)
             If GetType(CXListForm).Assembly.GetType("NorthWindUI.frm" & ObjectType.Name) Is Nothing Then
-                Dim frm As New frmObjectPropGrid
-                If frm.Initialize(mobjApp, objList, Me.Filters, Me.Position) Then
-                    frm.Caller = AddressOf RefreshDataHandler
-                    frm.MdiParent = Me.MdiParent
-                    frm.Show()
-                Else
-                    frm.Close()
-                End If
+                frmObjectPropGrid.Open(mobjApp, objList, Me.Filters, Me.Position, AddressOf RefreshDataHandler)
             Else
                 mobjApp.LoadForm(objList, Me.Position, Nothing, AddressOf RefreshDataHandler)
             End If

@@ -54,10 +54,18 @@ Public Class frmObjectPropGrid
     ''' no data form; saving it there reloads this window.
     ''' </summary>
     Public Overrides Sub Insert()
+        Open(mobjApp, NewObjectData(DataSource), Nothing, 0, AddressOf RefreshDataHandler)
+    End Sub
+
+    ''' <summary>
+    ''' Opens a property grid over the records at the position, as a window of the main window;
+    ''' saving there calls caller.
+    ''' </summary>
+    Friend Shared Sub Open(ByVal objApp As IWindowsAppManager, ByVal objList As VelreLor.BusinessObject.BusinessCollectionBaseDerived, ByVal objFilters As VelreLor.BusinessObject.Filters.CXFilters, ByVal intPos As Integer, ByVal caller As RefreshCaller)
         Dim frm As New frmObjectPropGrid
-        If frm.Initialize(mobjApp, NewObjectData(DataSource), Nothing, 0) Then
-            frm.Caller = AddressOf RefreshDataHandler
-            frm.MdiParent = Me.MdiParent
+        If frm.Initialize(objApp, objList, objFilters, intPos) Then
+            frm.Caller = caller
+            frm.MdiParent = CType(objApp, Form)
             frm.Show()
         Else
             frm.Close()
