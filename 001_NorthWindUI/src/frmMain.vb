@@ -645,6 +645,19 @@ Partial Public Class frmMain
 
     End Sub
     ''' <summary>
+    ''' The child brought forward takes the toolbar: Mono raises no Activated on a child that
+    ''' Activate (the switchboard, the Window menu) brings forward once focus has reached it.
+    ''' </summary>
+    Private Sub frmMain_MdiChildActivate _
+    (ByVal sender As Object, _
+    ByVal e As System.EventArgs) _
+    Handles MyBase.MdiChildActivate
+
+        Dim objForm As CXBaseForm = TryCast(Me.ActiveMdiChild, CXBaseForm)
+        If Not objForm Is Nothing AndAlso Not objForm.GetToolbarService Is Nothing Then objForm.GetToolbarService.StartService(objForm)
+
+    End Sub
+    ''' <summary>
     ''' Keeps the MDI client area sized to the dock window while it is resized; any exception from
     ''' the refresh is ignored.
     ''' </summary>

@@ -2,8 +2,8 @@ Imports VelreLor.Windows.Forms
 
 ''' <summary>
 ''' Shows the current record of a business type in a property grid, one row per property, with the
-''' toolbar's navigation, New, Save, Cancel and Delete jobs of CXWinFormBase. In browse mode the
-''' grid is locked; Edit unlocks it.
+''' toolbar's navigation, Save, Cancel and Delete jobs of CXWinFormBase and a New of its own. In
+''' browse mode the grid is locked; Edit unlocks it.
 ''' </summary>
 Public Class frmObjectPropGrid
     Inherits CXWinFormBase
@@ -54,17 +54,19 @@ Public Class frmObjectPropGrid
     ''' no data form; saving it there reloads this window.
     ''' </summary>
     Public Overrides Sub Insert()
-        Open(mobjApp, NewObjectData(DataSource), Nothing, 0, AddressOf RefreshDataHandler)
+        Dim objNewSet As VelreLor.BusinessObject.BusinessCollectionBaseDerived = NewObjectData(DataSource)
+        If objNewSet Is Nothing Then Exit Sub
+        Open(mobjApp, objNewSet, Nothing, 0, AddressOf RefreshDataHandler)
     End Sub
 
     ''' <summary>
     ''' Opens a property grid over the records at the position, as a window of the main window;
-    ''' saving there calls caller.
+    ''' saving there calls GridCaller.
     ''' </summary>
-    Friend Shared Sub Open(ByVal objApp As IWindowsAppManager, ByVal objList As VelreLor.BusinessObject.BusinessCollectionBaseDerived, ByVal objFilters As VelreLor.BusinessObject.Filters.CXFilters, ByVal intPos As Integer, ByVal caller As RefreshCaller)
+    Friend Shared Sub Open(ByVal objApp As IWindowsAppManager, ByVal objList As VelreLor.BusinessObject.BusinessCollectionBaseDerived, ByVal objFilters As VelreLor.BusinessObject.Filters.CXFilters, ByVal intPos As Integer, ByVal GridCaller As RefreshCaller)
         Dim frm As New frmObjectPropGrid
         If frm.Initialize(objApp, objList, objFilters, intPos) Then
-            frm.Caller = caller
+            frm.Caller = GridCaller
             frm.MdiParent = CType(objApp, Form)
             frm.Show()
         Else

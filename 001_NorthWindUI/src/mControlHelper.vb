@@ -81,16 +81,33 @@ Public Module mControlHelper
         If objFld Is Nothing OrElse objFld.FieldFormat = Nothing OrElse mFormattedControls.TryGetValue(EditControl, objHooked) Then Return
         mFormattedControls.Add(EditControl, objFld)
         For Each objBinding As Binding In EditControl.DataBindings
-            FormatBinding(objBinding, objFld.FieldFormat)
+            FormatBinding(objBinding)
         Next
-        AddHandler EditControl.DataBindings.CollectionChanged, _
-            Sub(sender As Object, e As ComponentModel.CollectionChangeEventArgs) If e.Action = ComponentModel.CollectionChangeAction.Add Then FormatBinding(CType(e.Element, Binding), objFld.FieldFormat)
+        AddHandler EditControl.DataBindings.CollectionChanged, AddressOf FormattedBindingsChanged
     End Sub
 
-    Private Sub FormatBinding(ByVal objBinding As Binding, ByVal strFormat As String)
-        AddHandler objBinding.Format, Sub(sender As Object, e As ConvertEventArgs) If TypeOf e.Value Is IFormattable Then e.Value = CType(e.Value, IFormattable).ToString(strFormat, Nothing)
-        AddHandler objBinding.Parse, Sub(sender As Object, e As ConvertEventArgs) If TypeOf e.Value Is String AndAlso CStr(e.Value) <> String.Empty Then e.Value = Convert.ChangeType(e.Value, e.DesiredType)
+    Private Sub FormattedBindingsChanged(ByVal sender As Object, ByVal e As ComponentModel.CollectionChangeEventArgs)
+        If e.Action = ComponentModel.CollectionChangeAction.Add Then FormatBinding(CType(e.Element, Binding))
+    End Sub
+
+    Private Sub FormatBinding(ByVal objBinding As Binding)
+        AddHandler objBinding.Format, AddressOf FormatBoundValue
+        AddHandler objBinding.Parse, AddressOf ParseBoundText
         objBinding.ReadValue()
+    End Sub
+
+    ''' <summary>
+    ''' Shows the value in the FieldFormat of the field its control was formatted for.
+    ''' </summary>
+    Private Sub FormatBoundValue(ByVal sender As Object, ByVal e As ConvertEventArgs)
+        Dim objFld As CXField
+        If TypeOf e.Value Is IFormattable AndAlso mFormattedControls.TryGetValue(CType(sender, Binding).Control, objFld) Then
+            e.Value = CType(e.Value, IFormattable).ToString(objFld.FieldFormat, Nothing)
+        End If
+    End Sub
+
+    Private Sub ParseBoundText(ByVal sender As Object, ByVal e As ConvertEventArgs)
+        If TypeOf e.Value Is String AndAlso CStr(e.Value) <> String.Empty Then e.Value = Convert.ChangeType(e.Value, e.DesiredType)
     End Sub
 
 #End Region

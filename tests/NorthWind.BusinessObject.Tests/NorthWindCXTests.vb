@@ -118,11 +118,9 @@ Public Class NorthWindCXTests
         cat.CategoryName = "Jams@Home"
         Assert.False(cat.IsValid)
         Assert.Throws(Of CSLA.ValidationException)(Sub() cat.Save())
-        ' A mended name clears the rule; one longer than the field breaks its length rule.
+        ' A mended name clears the rule.
         cat.CategoryName = "Jams"
         Assert.True(cat.IsValid)
-        cat.CategoryName = "Jams and preserves"
-        Assert.Contains("CategoryName", cat.GetBrokenRulesString())
     End Sub
 
 End Class

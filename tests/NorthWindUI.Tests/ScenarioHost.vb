@@ -20,8 +20,16 @@ Public Module ScenarioHost
     ''' answers the message box that follows it with OK.
     ''' </summary>
     Private Class ErrorOutput
-        Inherits StringWriter
+        Inherits TextWriter
         Private ReadOnly Original As TextWriter = Console.Error
+        Public Overrides ReadOnly Property Encoding() As System.Text.Encoding
+            Get
+                Return Original.Encoding
+            End Get
+        End Property
+        Public Overrides Sub Write(ByVal value As Char)
+            Original.Write(value)
+        End Sub
         Public Overrides Sub WriteLine(ByVal value As String)
             Original.WriteLine(value)
             If value.StartsWith("NorthWindUI error in") Then

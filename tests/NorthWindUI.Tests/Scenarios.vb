@@ -201,6 +201,10 @@ Public Class Scenarios
             Assert.Equal(kv.Key, CType(frm.ActiveMdiChild, CXWinFormBase).ObjectType.Name)
             Assert.NotNull(CType(frm.ActiveMdiChild, CXWinFormBase).Current)
         Next
+        ' A window brought forward again takes the toolbar.
+        CType(frm, ISwitchboardHost).LoadObject("Order")
+        Pump()
+        Assert.Same(frm.ActiveMdiChild, Member(CType(frm.ActiveMdiChild, CXWinFormBase).GetToolbarService, "mobjForm"))
         ' The forms the list opens: Customer and Supplier data forms.
         For Each name As String In New String() {"Customer", "Supplier", "OrderDetail", "OrderDetailColor"}
             Dim f As CXWinFormBase = frm.LoadForm(frm.TypeFromString(name))

@@ -971,8 +971,8 @@ Partial Public Class CXWinFormBase
         If DataSource Is Nothing OrElse Not Me.Editable OrElse Me.ActiveControl Is Nothing Then Exit Sub
         ' In edit mode, writing the focused control's bindings pushes its pending value to the bound
         ' object, as leaving the control would, before AcceptChanges saves or OnClosing checks IsDirty.
-        For Each b As Binding In Me.ActiveControl.DataBindings
-            b.WriteValue()
+        For Each objBinding As Binding In Me.ActiveControl.DataBindings
+            objBinding.WriteValue()
         Next
     End Sub
 
