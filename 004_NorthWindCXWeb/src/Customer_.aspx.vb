@@ -292,6 +292,8 @@ Public Class CustomerFormBase__
 
         'Save the object to DB
         Customer.Save()
+        ' The page reloads by the saved key, which a changed ID box has changed.
+        ViewState("CustomerID") = Customer.CustomerID
 
         ' Refreshes the cached lookup data tied to Customer so that lists built from it pick up
         ' the saved values.

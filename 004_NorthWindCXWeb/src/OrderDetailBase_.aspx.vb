@@ -249,6 +249,9 @@ Public Class OrderDetailFormBase__
         obj.Quantity = CShort(OrderDetail___QuantityX.Text)
         obj.UnitPrice = CDec(OrderDetail___UnitPriceX.Text)
         obj.Save()
+        ' The page reloads the line by its saved keys, which a changed product or order has changed.
+        ViewState("ProductID") = obj.ProductID
+        ViewState("OrderID") = obj.OrderID
 
         RefreshAssociatedLookups(ObjectType.Name)
         ' A page opened with ReturnToList goes back to the stored return address after saving;

@@ -134,6 +134,9 @@ Public Class OrderDetailColorFormBase__
             .Qty = CInt(OrderDetailColor___QtyX.Text)
             .Color = OrderDetailColor___ColorX.SelectedValue
             .Save()
+            ' The page reloads the colour by its saved keys, which a changed product or order has changed.
+            ViewState("ProductID") = .ProductID
+            ViewState("OrderID") = .OrderID
         End With
         MyBase.RefreshAssociatedLookups(ObjectType.Name)
         If DirectCast(ViewState("__ReturnToList"), Boolean) Then

@@ -209,6 +209,25 @@ Public Class SiteTests
     End Sub
 
     <Fact>
+    Public Sub ChangedKeyIsSavedAndThePageShowsTheSavedRecord()
+        mSite.Query("INSERT INTO Customers (CustomerID, CompanyName) VALUES (@p0, @p1)", "WEBCU", "Web Customer")
+        Dim b As Browser = SignedIn()
+        b.Open(mSite.BaseUrl & "WebModules/NorthWind/CustomerForm.aspx?CustomerID=WEBCU")
+        b.PostBack("MyToolbar", "Save", New NameValueCollection From {{"Customer___CustomerIDX", "WEBC2"}})
+        Assert.EndsWith("/CustomerForm.aspx", b.Uri.AbsolutePath)
+        Assert.Contains("value=""WEBC2""", b.Html)
+        Assert.Equal("Web Customer", mSite.Query("SELECT CompanyName FROM Customers WHERE CustomerID = @p0", "WEBC2")(0))
+
+        ' An order line moved to another product.
+        mSite.Query("INSERT INTO [Order Details] (OrderID, ProductID, UnitPrice, Quantity, Discount) VALUES (@p0, @p1, @p2, @p3, @p4)", 3, 4, 5, 9, 0)
+        b.Open(mSite.BaseUrl & "WebModules/NorthWind/OrderDetailForm.aspx?OrderID=3&ProductID=4")
+        b.PostBack("MyToolbar", "Save", New NameValueCollection From {{"OrderDetail___ProductIDX", "5"}})
+        Assert.EndsWith("/OrderDetailForm.aspx", b.Uri.AbsolutePath)
+        Assert.Contains("selected=""selected"" value=""5""", b.Html)
+        Assert.Equal("9", mSite.Query("SELECT Quantity FROM [Order Details] WHERE OrderID = @p0 AND ProductID = @p1", 3, 5)(0))
+    End Sub
+
+    <Fact>
     Public Sub SupplierThatProductsUseIsNotDeleted()
         Dim b As Browser = OpenList("Supplier.aspx")
         b.PostBack(RowTarget(b, "Supplier___SupplierID___", "3", "Delete"))
