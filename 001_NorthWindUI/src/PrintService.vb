@@ -29,6 +29,7 @@ Public Class PrintService
         End If
 
         objReport = CType(Me.GetType.Assembly.CreateInstance(Me.GetType.Namespace & "." & strReport), XtraReportDerived)
+        If objReport Is Nothing Then Exit Sub
         ' The data source must be set before InitReport and CreateDocument, which build the
         ' preview from it.
         objReport.DataSource = oForm.DataSource
