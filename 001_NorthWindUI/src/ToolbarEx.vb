@@ -60,14 +60,15 @@ Public Class ToolbarEx
             blnStatus = True
         End If
         ' BeforeInvokeToolAction can veto the action; any exception from either host call is
-        ' swallowed here.
+        ' reported through ErrorMsg.
         Try
             With mobjForm
                 If .BeforeInvokeToolAction(objItem.Name, blnStatus, objItem.Tag) Then
                     .InvokeToolAction(objItem.Name, blnStatus, objItem.Tag)
                 End If
             End With
-        Catch
+        Catch objErr As Exception
+            ErrorMsg(objErr, Me.GetType, "mnuMain_ItemClick")
         End Try
 
     End Sub
@@ -200,15 +201,14 @@ Public Class ToolbarEx
                 .Caption = ToolText
             End If
 
-            ' A category is assigned only when a tooltip is given. Without one, the hint falls
-            ' back to the caption, and the item keeps whatever Category it has, which
-            ' StartService then reads.
+            ' The category follows IsMainMenu, and StartService then reads it. Without a
+            ' tooltip, the hint falls back to the caption.
+            If IsMainMenu Then
+                .Category = Manager.Categories("Main")
+            Else
+                .Category = Manager.Categories("Edit")
+            End If
             If ToolTip <> String.Empty Then
-                If IsMainMenu Then
-                    .Category = Manager.Categories("Main")
-                Else
-                    .Category = Manager.Categories("Edit")
-                End If
                 .Hint = ToolTip
             Else
                 .Hint = .Caption
