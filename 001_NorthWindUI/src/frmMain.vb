@@ -571,7 +571,7 @@ Partial Public Class frmMain
 		Dim strPath As String = Path.GetDirectoryName(Application.ExecutablePath)
 		' When Dir returns an empty string, the layout file comes from the folder GetDBDirectory
 		' finds; if that search also fails, the path is just "\NorthWind_lay.xml".
-		If Dir(strPath) <> String.Empty Then
+		If Dir(strPath + "\NorthWind_lay.xml") <> String.Empty Then
             mobjLayout = CXLayoutFile.NewLayoutFile(strPath + "\NorthWind_lay.xml", Me)
 		Else
             mobjLayout = CXLayoutFile.NewLayoutFile(GetDBDirectory + "\NorthWind_lay.xml", Me)
