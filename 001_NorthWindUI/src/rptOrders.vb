@@ -706,7 +706,7 @@ Partial Public Class rptOrders
         'XrlinOrderTime
         '
         Me.XrlinOrderTime.Location = New System.Drawing.Point(2414, 19)
-        Me.XrlinOrderTime.Size = New System.Drawing.Size(66, 1)
+        Me.XrlinOrderTime.Size = New System.Drawing.Size(67, 1)
         Me.XrlinOrderTime.Name = "XrlinOrderTime"
         Me.XrlinOrderTime.LineWidth = 1
         '
