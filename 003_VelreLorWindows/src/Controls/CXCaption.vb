@@ -184,7 +184,7 @@ Public Class CXCaption
   ''' <summary>
   ''' Browsable(True) makes Text show in the property grid, so a caption can be set at design time.
   ''' </summary>
-  <Browsable(True)> _
+  <Browsable(True), DesignerSerializationVisibility(DesignerSerializationVisibility.Visible)> _
     Public Overrides Property Text() As String
     Get
       Return MyBase.Text
