@@ -465,9 +465,9 @@ Namespace Forms
                     If TypeOf EditControl Is TextBox Then
                         DirectCast(EditControl, TextBox).ReadOnly = objectField.FieldReadOnly
                     Else
-                        ' Non-TextBox controls receive the FieldReadOnly value through their
+                        ' Non-TextBox controls receive the inverse of FieldReadOnly through their
                         ' Enabled property by reflection.
-                        args(0) = objectField.FieldReadOnly
+                        args(0) = Not objectField.FieldReadOnly
                         EditControl.GetType().InvokeMember("Enabled", Reflection.BindingFlags.SetProperty, _
                             Nothing, EditControl, args)
                     End If
@@ -591,7 +591,7 @@ Namespace Forms
                     Bo.FillWithParentKeys(Me.Current)
 
                     Dim ChildPosition As Int32
-                    ChildPosition = CType(.DataSource, IBindingList).Count
+                    ChildPosition = CType(.DataSource, IBindingList).Count - 1
                     AddDataFormChild(Me.mobjApp.LoadForm(.DataSource, ChildPosition, Nothing, _
                                                          AddressOf Me.RefreshFromCaller, CXDataFormType.cdfChildForm, Me, True))
                 Else
@@ -651,10 +651,13 @@ Namespace Forms
         '//--------------------------------------------------------------------------------------------------
         Protected Overridable ReadOnly Property NewAfterNew() As Boolean
             Get
-                ' Reads the NewAferNew setting; a value that CBool cannot convert gives True.
+                ' Reads the NewAfterNew setting, or the NewAferNew key when it is absent; a value
+                ' that CBool cannot convert gives True.
                 Dim bln As Boolean
                 Try
-                    bln = CBool(ConfigurationSettings.AppSettings("NewAferNew"))
+                    Dim strSetting As String = ConfigurationSettings.AppSettings("NewAfterNew")
+                    If strSetting Is Nothing Then strSetting = ConfigurationSettings.AppSettings("NewAferNew")
+                    bln = CBool(strSetting)
                 Catch
                     bln = True
                 End Try
