@@ -54,8 +54,9 @@ Public Class CXDialogForm
 
     Protected Overridable Sub OnCancel()
         ' Example: the user clicks Apply and then Cancel. mblnSaved is True, so the dialog closes
-        ' with OK and CancelChanges is skipped.
+        ' with OK after CancelChanges discards any edits made since the Apply.
         If mblnSaved Then
+            CancelChanges()
             DialogResult = System.Windows.Forms.DialogResult.OK
         Else
             CancelChanges()
