@@ -599,6 +599,11 @@ Partial Public Class CXWinFormBase
         ' Applies the loaded list through the DataSource setter, so handlers and CQ are reset,
         ' then restores either row 0 or the position captured when the load started.
         Dim objSL As DataSourceLoader = sender
+        ' A failed load is reported as RefreshData reports it, and the shown data stays.
+        If Not objSL.LoadError Is Nothing Then
+            RaiseEvent OnError(Me, New FormExceptionEventArgs(objSL.LoadError, Me.GetType, "RefreshDataMT"))
+            Return
+        End If
         Me.DataSource = objSL.DataSource
         If objSL.ResetRowPointer Then
             Me.Position = 0

@@ -42,8 +42,20 @@ Public Class DataSourceLoader
             Return mobjData
         End Get
     End Property
+    Private mobjError As Exception
+    Public ReadOnly Property LoadError As Exception
+        Get
+            Return mobjError
+        End Get
+    End Property
     Private Sub LoadData()
-        mobjData = CType(ReflectionHelper.CallStaticMethod(mobjDataForm.ObjectType, "LoadList", mobjDataForm.Filters, 0), CSLA.Core.SortableCollectionBase)
+        mobjError = Nothing
+        Try
+            mobjData = CType(ReflectionHelper.CallStaticMethod(mobjDataForm.ObjectType, "LoadList", mobjDataForm.Filters, 0), CSLA.Core.SortableCollectionBase)
+        Catch ex As Exception
+            mobjData = Nothing
+            mobjError = ex
+        End Try
 
         RaiseEvent Finished(Me, EventArgs.Empty)
     End Sub
