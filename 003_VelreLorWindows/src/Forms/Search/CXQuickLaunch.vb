@@ -82,6 +82,7 @@ Public Class CXQuickLaunch
             Dim objkey As RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(GetPath)
 
             Dim strSavedField As Object = objkey.GetValue(objParent.ObjectType.Name)
+            objkey.Close()
             If Not strSavedField Is Nothing Then
                 Return CType(strSavedField, String)
             Else
@@ -94,6 +95,7 @@ Public Class CXQuickLaunch
             ' Overwrites any earlier choice for the same object type, so only the latest pick is
             ' kept.
             objkey.SetValue(objParent.ObjectType.Name, Value)
+            objkey.Close()
 
             objParent = Nothing
         End Set
@@ -158,9 +160,10 @@ Public Class CXQuickLaunch
         Dim mi As MenuItem
         Dim objFld As CXField
         objParent = ParentForm
-        ' A saved field may no longer be in the layout; the first column is then used instead.
+        ' A saved field may no longer be in the layout; the first column is then used and saved instead.
         If (Not objParent.ObjectLayout.Columns.Contains(strField)) Then
             strField = objParent.ObjectLayout.Columns(0).FieldName
+            LaunchField = strField
         End If
         ' Only searchable columns get a menu item, and mfields is filled in the same order, so a
         ' menu item's Index maps to its field name. Example: columns A, B (not searchable) and C
@@ -173,7 +176,7 @@ Public Class CXQuickLaunch
                     mi.Checked = True
                     ' Records the checked entry so LaunchFieldClick can uncheck it when another
                     ' field is picked.
-                    mintLastCheck = i - 1
+                    mintLastCheck = j
                 End If
                 j = j + 1
                 ' Grows the array by one per searchable column; Preserve keeps the names already
@@ -281,6 +284,7 @@ Public Class CXQuickLaunch
         bBack = New SolidBrush(Color.PeachPuff)
         rectText.Inflate(-1, -1)
         g.FillRectangle(bBack, rectText)
+        bBack.Dispose()
 
         g.DrawString(Text, f, b, intLeft, (Me.Height - sizF.Height) / 2)
 
@@ -322,7 +326,7 @@ Public Class CXQuickLaunch
             g.DrawString(StatusText, StatusFont, b, Me.Width - sizF.Width - 2, (Me.Height - sizF.Height) / 2)
         End If
         b.Dispose()
-        g.Dispose()
+        MyBase.OnPaint(e)
     End Sub
 #End Region
 
@@ -336,8 +340,8 @@ Public Class CXQuickLaunch
         Dim strField As String = mfields(mi.Index)
         LaunchField = strField
         BindSearch(strField)
-        mi.Checked = True
         If (mintLastCheck <> -1) Then cm.MenuItems(mintLastCheck).Checked = False
+        mi.Checked = True
         mintLastCheck = mi.Index
     End Sub
 
@@ -451,6 +455,7 @@ Public Class CXQuickLaunch
         With mRectButton
             If .Contains(New Point(e.X, e.Y)) Then
                 Dim g As Graphics = CreateGraphics()
+                g.Dispose()
 
                 mDrop = True
                 Invalidate()
