@@ -700,10 +700,12 @@ Public Class CXSearchForm
             mobjDS.WriteXml(stm, XmlWriteMode.WriteSchema)
 
             Dim objReg As Microsoft.Win32.RegistryKey = Registry.CurrentUser.CreateSubKey(GetPath)
-            objReg.SetValue(mstrFilterName, stm.GetBuffer)
+            objReg.SetValue(mstrFilterName, stm.ToArray)
+            objReg.Close()
 
             If bDefault Then SetDefault(mstrFilterName)
         End If
+        objFrm.Dispose()
     End Sub
 
     ''' <summary>
@@ -713,6 +715,7 @@ Public Class CXSearchForm
     Private Sub SetDefault(ByVal strFilterName As String)
         Dim objReg As Microsoft.Win32.RegistryKey = Registry.CurrentUser.CreateSubKey(GetPath)
         objReg.SetValue(CON_DEFAULT_FILTER, strFilterName)
+        objReg.Close()
     End Sub
 
     ''' <summary>
@@ -723,6 +726,7 @@ Public Class CXSearchForm
         Dim objReg As Microsoft.Win32.RegistryKey = Registry.CurrentUser.CreateSubKey(GetPath)
         objReg.DeleteValue(strFilterName)
         If GetDefaultFilter.ToLower = strFilterName.ToLower Then objReg.DeleteValue(CON_DEFAULT_FILTER)
+        objReg.Close()
     End Sub
 
     Private Sub DefaultFilter(ByVal strFilterName As String)
@@ -737,7 +741,9 @@ Public Class CXSearchForm
         Dim objReg As Microsoft.Win32.RegistryKey
         Try
             objReg = Registry.CurrentUser.OpenSubKey(GetPath)
-            Return CType(objReg.GetValue(CON_DEFAULT_FILTER, String.Empty), String)
+            Dim strValue As String = CType(objReg.GetValue(CON_DEFAULT_FILTER, String.Empty), String)
+            objReg.Close()
+            Return strValue
         Catch
             Return String.Empty
         End Try
@@ -753,6 +759,7 @@ Public Class CXSearchForm
 
         mstrFilterName = strFilterName
         bytes = CType(objReg.GetValue(mstrFilterName, bytes), Byte())
+        objReg.Close()
 
         Dim stm As New System.IO.MemoryStream(bytes)
         mobjDS = Nothing
@@ -769,8 +776,9 @@ Public Class CXSearchForm
     ''' </summary>
     Private Sub Open()
         Dim objFrm As New frmOpen
+        Dim objReg As Microsoft.Win32.RegistryKey = Nothing
         Try
-            Dim objReg As Microsoft.Win32.RegistryKey = Registry.CurrentUser.OpenSubKey(GetPath)
+            objReg = Registry.CurrentUser.OpenSubKey(GetPath)
             Dim strDefaultFilter As String = CType(objReg.GetValue(CON_DEFAULT_FILTER, String.Empty), String)
             objFrm.Initialize(objReg.GetValueNames, strDefaultFilter)
             AddHandler objFrm.DeleteFilter, AddressOf Me.Delete
@@ -781,9 +789,9 @@ Public Class CXSearchForm
                 bytes = CType(objReg.GetValue(mstrFilterName, bytes), Byte())
 
                 Dim stm As New System.IO.MemoryStream(bytes)
-                mobjDS = Nothing
-                mobjDS = New DataSet()
-                mobjDS.ReadXml(stm, XmlReadMode.Auto)
+                Dim objDS As New DataSet()
+                objDS.ReadXml(stm, XmlReadMode.Auto)
+                mobjDS = objDS
 
                 ' The filters passed in are not empty, so Initialize skips the default filter and
                 ' shows the chosen one.
@@ -793,6 +801,8 @@ Public Class CXSearchForm
         Finally
             RemoveHandler objFrm.DeleteFilter, AddressOf Me.Delete
             RemoveHandler objFrm.DefaultFilter, AddressOf Me.DefaultFilter
+            If Not objReg Is Nothing Then objReg.Close()
+            objFrm.Dispose()
 
         End Try
     End Sub
