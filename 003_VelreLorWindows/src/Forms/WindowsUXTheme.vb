@@ -122,8 +122,11 @@ Public Class WindowsAppSettings
             fs = New FileStream(fileName, FileMode.Open)
 
             Dim data As WindowsAppSettings
-            data = DirectCast(s.Deserialize(fs), WindowsAppSettings)
-            fs.Close()
+            Try
+                data = DirectCast(s.Deserialize(fs), WindowsAppSettings)
+            Finally
+                fs.Close()
+            End Try
             Return data
         Catch ex As FileNotFoundException
             Dim data As WindowsAppSettings
@@ -146,8 +149,11 @@ Public Class WindowsAppSettings
         Dim fs As FileStream
         fs = New FileStream(fileName, FileMode.Create)
 
-        s.Serialize(fs, data)
-        fs.Close()
+        Try
+            s.Serialize(fs, data)
+        Finally
+            fs.Close()
+        End Try
 
     End Sub
 
@@ -195,6 +201,7 @@ Public Class UnManagedAPI
             ' Only the colour buffer is requested, with room for 255 characters. The file name and
             ' size buffers are passed as Nothing with zero length.
             GetCurrentThemeName(Nothing, Nothing, sThemeName, 255, Nothing, Nothing)
+            CloseThemeData(hTheme)
 
             '  If theme name is NormalColor = 1 (blue)
             '  If theme name is Metallic = 2 (silver)
@@ -204,7 +211,7 @@ Public Class UnManagedAPI
                     Return 1
                 Case "Metallic"
                     Return 2
-                Case "Homestead"
+                Case "Homestead", "HomeStead"
                     Return 3
                 Case Else
                     Return 0
