@@ -21,7 +21,7 @@ Module ARHelper
         Catch ex As Exception
             HttpContext.Current.Response.Clear()
             HttpContext.Current.Response.Write("<h1>Error running report:</h1>")
-            HttpContext.Current.Response.Write(ex.ToString())
+            System.Diagnostics.Trace.WriteLine(ex.ToString())
             Return
         End Try
 
@@ -37,7 +37,7 @@ Module ARHelper
 
             out.Seek(0, IO.SeekOrigin.Begin)
 
-            Dim b1(CInt(out.Length)) As Byte
+            Dim b1(CInt(out.Length) - 1) As Byte
 
             out.Read(b1, 0, CInt(out.Length))
 
