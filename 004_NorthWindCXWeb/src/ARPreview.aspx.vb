@@ -64,6 +64,9 @@ Partial Public Class ARPreview
         ' The folder and file name are joined with one backslash, so "C:\Reports" and "Orders.rpx"
         ' give "C:\Reports\Orders.rpx".
         Me.LoadLayout(strRptPath & "\" & strRptName)
+        PageHeader = Me.Sections.Item("PageHeader")
+        Detail = Me.Sections.Item("Detail")
+        PageFooter = Me.Sections("PageFooter")
         mstrReportPath = strRptPath
         ''set rptHeader for report
         Try
@@ -101,6 +104,7 @@ Partial Public Class ARPreview
 
             End With
         Next
+        Return True
     End Function
 
     ''' <summary>
@@ -131,7 +135,7 @@ Partial Public Class ARPreview
         Try
             CType(PageFooter.Controls.Item("lblPrintDate_"), DataDynamics.ActiveReports.Label).Text = "Printed On: " & Format(Now, "Long Date")
         Catch ex As Exception
-            MsgBox(ex.Message)
+            System.Diagnostics.Trace.WriteLine(ex.Message)
         End Try
     End Sub
 
