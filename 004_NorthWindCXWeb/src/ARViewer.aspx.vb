@@ -42,7 +42,9 @@ Public Class ARViewer
             Session.Remove(ARHelper.ACTIVEX_VIEWER_ID) 'remove report from session state
             Response.ClearContent()
             Response.ClearHeaders()
-            Response.BinaryWrite(buffer)
+            If Not buffer Is Nothing Then
+                Response.BinaryWrite(buffer)
+            End If
             Response.End()
         End If
     End Sub
