@@ -145,7 +145,9 @@ Public Class CXGridFormatter
             objGrid.ShowFooter = objPrincipal.InsertOK(strObjectName)
             objPrincipal = Nothing
         Catch
-            objGrid.ShowFooter = True
+            objGrid.ShowFooter = False
+            objGrid.Columns(1).Visible = False
+            objGrid.Columns(2).Visible = False
 
         End Try
     End Sub
