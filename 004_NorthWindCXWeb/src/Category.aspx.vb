@@ -183,7 +183,7 @@ Partial Public Class CategoryFormBase__
         'Without any query string parameter there is no category to show,
         'so go back to the category list
 
-        If Me.Request.Params.Count = 0 Then
+        If Me.Request.QueryString.Count = 0 Then
             Me.Server.Transfer("Category.aspx")
             Exit Sub
         End If
@@ -223,6 +223,10 @@ Partial Public Class CategoryFormBase__
         entitySave.CategoryName = Category___CategoryNameX.Text
         entitySave.Picture_ = Category___Picture_X.Text
         entitySave.Save()
+        If bInsert Then
+            Me.ViewState("__Insert") = False
+            Me.ViewState("CategoryID") = CStr(entitySave.CategoryID)
+        End If
         ' Refreshes lookups that list categories, so other lists see the changed name.
         Me.RefreshAssociatedLookups(ObjectType.Name)
         If DirectCast(Me.ViewState("__ReturnToList"), Boolean) Then
