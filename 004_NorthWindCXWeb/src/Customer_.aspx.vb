@@ -235,11 +235,11 @@ Public Class CustomerFormBase__
     End Sub
 
     ''' <summary>
-    ''' A request whose Params collection is empty is transferred server-side to the list, so the
+    ''' A request whose query string is empty is transferred server-side to the list, so the
     ''' browser's URL doesn't change.
     ''' </summary>
     Protected Overrides Sub DoFormatPage()
-        If Request.Params.Count = 0 Then
+        If Request.QueryString.Count = 0 Then
             Server.Transfer("Customer.aspx")
             Return
         End If
@@ -305,6 +305,7 @@ Public Class CustomerFormBase__
             Response.Redirect(Session(ViewState("MyAbsoluteUri")))
         Else
             'Stay in same form, so, requery ...
+            ViewState("__Insert") = False
             Call DoRefreshPage()
         End If
     End Sub

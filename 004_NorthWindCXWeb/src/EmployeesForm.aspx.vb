@@ -158,6 +158,10 @@ Public Class EmployeesFormBase__
             .Notes = Employees___NotesX.Text
             .ReportsTo = CInt(Employees___ReportsToX.SelectedValue)
             .Save()
+            If CBool(ViewState("__Insert")) Then
+                ViewState("__Insert") = False
+                ViewState("EmployeeID") = CStr(.EmployeeID)
+            End If
         End With
         MyBase.RefreshAssociatedLookups(ObjectType.Name)
         If DirectCast(ViewState("__ReturnToList"), Boolean) Then

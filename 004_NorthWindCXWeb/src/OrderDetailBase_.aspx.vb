@@ -252,6 +252,7 @@ Public Class OrderDetailFormBase__
         ' The page reloads the line by its saved keys, which a changed product or order has changed.
         ViewState("ProductID") = obj.ProductID
         ViewState("OrderID") = obj.OrderID
+        ViewState("__Insert") = False
 
         RefreshAssociatedLookups(ObjectType.Name)
         ' A page opened with ReturnToList goes back to the stored return address after saving;

@@ -135,8 +135,10 @@ Public Class OrderDetailColorFormBase__
             .Color = OrderDetailColor___ColorX.SelectedValue
             .Save()
             ' The page reloads the colour by its saved keys, which a changed product or order has changed.
+            ViewState("LineID") = .LineID
             ViewState("ProductID") = .ProductID
             ViewState("OrderID") = .OrderID
+            ViewState("__Insert") = False
         End With
         MyBase.RefreshAssociatedLookups(ObjectType.Name)
         If DirectCast(ViewState("__ReturnToList"), Boolean) Then

@@ -137,6 +137,10 @@ Public Class ProductFormBase__
             .SupplierID = CInt(Product___SupplierIDX.SelectedValue)
             .Discontinued = Product___DiscontinuedX.Checked
             .Save()
+            If CBool(ViewState("__Insert")) Then
+                ViewState("__Insert") = False
+                ViewState("ProductID") = CStr(.ProductID)
+            End If
         End With
         MyBase.RefreshAssociatedLookups(ObjectType.Name)
         If DirectCast(ViewState("__ReturnToList"), Boolean) Then
