@@ -165,9 +165,14 @@ Partial Public Class EmployeesListBase__
 			.Extension  = Ctype(e.Item.FindControl("Employees___ExtensionE"), TextBox).Text
 			.Photo  = Ctype(e.Item.FindControl("Employees___PhotoE"), TextBox).Text
 			.Notes  = Ctype(e.Item.FindControl("Employees___NotesE"), VelreLor.ASPNet.WebControls.HtmlEditor).Text
-			' The selected value is a string converted to Integer, so an empty selection cannot be
-			' converted and throws.
-			.ReportsTo  = Ctype(Ctype(e.Item.FindControl("Employees___ReportsToE"), DropDownList).SelectedValue, Integer)
+			' The selected value is a string converted to Integer; an empty selection sets the
+			' value to Nothing.
+			Dim strReportsTo As String = Ctype(e.Item.FindControl("Employees___ReportsToE"), DropDownList).SelectedValue
+			If strReportsTo = "" Then
+				.ReportsTo = Nothing
+			Else
+				.ReportsTo  = Ctype(strReportsTo, Integer)
+			End If
 
         End With
 
@@ -206,6 +211,9 @@ Partial Public Class EmployeesListBase__
         NorthWindCX.BusinessObject.Employees.Delete( _
                     CInt(Ctype(e.Item.FindControl("Employees___EmployeeID___"), TextBox).Text), 0)
         dgEmployees.EditItemIndex = -1
+        If dgEmployees.AllowPaging AndAlso dgEmployees.Items.Count = 1 AndAlso dgEmployees.CurrentPageIndex > 0 Then
+            dgEmployees.CurrentPageIndex -= 1
+        End If
         Me.DoRefreshPage()
     End Sub
 
@@ -214,6 +222,7 @@ Partial Public Class EmployeesListBase__
         ' The sort expression is handed over with the grid and the collection type, then the page
         ' is refreshed so the rows are bound in the new order.
         Me.ProcessSortExpression(dgEmployees, GetType(NorthWindCX.BusinessObject.Employeeses), e.SortExpression)
+        dgEmployees.EditItemIndex = -1
         Me.DoRefreshPage()
     End Sub
 
@@ -221,6 +230,7 @@ Partial Public Class EmployeesListBase__
     Private Sub dgEmployees_PageIndexChanged(ByVal source As Object, ByVal e As System.Web.UI.WebControls.DataGridPageChangedEventArgs) Handles dgEmployees.PageIndexChanged
         ' Only the index is stored here, and DoRefreshPage rebinds the data for the new page.
         dgEmployees.CurrentPageIndex = e.NewPageIndex
+        dgEmployees.EditItemIndex = -1
         Me.DoRefreshPage()
     End Sub
 
