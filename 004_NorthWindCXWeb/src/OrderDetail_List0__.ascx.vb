@@ -222,17 +222,22 @@ Public Class OrderDetailListBase__
         ' that Load takes them.
         OrderDetail.Delete(CInt(CType(e.Item.FindControl("OrderDetail___ProductID___"), TextBox).Text), CInt(CType(e.Item.FindControl("OrderDetail___OrderID___"), TextBox).Text), 0)
         dgOrderDetail.EditItemIndex = -1
+        If dgOrderDetail.AllowPaging AndAlso dgOrderDetail.Items.Count = 1 AndAlso dgOrderDetail.CurrentPageIndex > 0 Then
+            dgOrderDetail.CurrentPageIndex -= 1
+        End If
         DoRefreshPage()
     End Sub
 
     Private Sub dgOrderDetail_SortCommand(ByVal source As Object, ByVal e As System.Web.UI.WebControls.DataGridSortCommandEventArgs) Handles dgOrderDetail.SortCommand
         ProcessSortExpression(dgOrderDetail, GetType(OrderDetails), e.SortExpression)
+        dgOrderDetail.EditItemIndex = -1
         DoRefreshPage()
     End Sub
 
     Private Sub dgOrderDetail_PageIndexChanged(ByVal source As Object, ByVal e As System.Web.UI.WebControls.DataGridPageChangedEventArgs) Handles dgOrderDetail.PageIndexChanged
         ' Setting the index is enough; the refresh binds the rows of that page.
         dgOrderDetail.CurrentPageIndex = e.NewPageIndex
+        dgOrderDetail.EditItemIndex = -1
         DoRefreshPage()
     End Sub
 
