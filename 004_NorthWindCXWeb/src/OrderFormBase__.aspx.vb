@@ -153,7 +153,7 @@ Partial Class OrderFormBase__
     End Sub
 
     Protected Overrides Sub DoFormatPage()
-        If Request.Params.Count = 0 Then
+        If Request.QueryString.Count = 0 Then
             ' la pagina è chiamata senza parametro, non so cosa fare e ritorno alla form home
             Server.Transfer( _
             "Order.aspx")
@@ -195,6 +195,11 @@ Partial Class OrderFormBase__
         RecKiff.ShipCountry = Order___ShipCountryX.Text
         RecKiff.ShipAddress = Order___ShipAddressX.Text
         RecKiff.Save()
+
+        If bInserting Then
+            ViewState("OrderID") = RecKiff.OrderID
+            ViewState("__Insert") = False
+        End If
 
         ' aggiorno dati in elenco lookup
         MyBase.RefreshAssociatedLookups(ObjectType.Name)
