@@ -148,16 +148,21 @@ Partial Public Class CategoryListBase__
     Private Sub dgCategory_DeleteCommand(ByVal source As System.Object, ByVal e As System.Web.UI.WebControls.DataGridCommandEventArgs) Handles dgCategory.DeleteCommand
         CategoryBase_.Delete(CInt(CType(e.Item.FindControl("Category___CategoryID___"), TextBox).Text), 0)
         dgCategory.EditItemIndex = -1
+        If dgCategory.AllowPaging AndAlso dgCategory.Items.Count = 1 AndAlso dgCategory.CurrentPageIndex > 0 Then
+            dgCategory.CurrentPageIndex -= 1
+        End If
         DoRefreshPage()
     End Sub
 
     Private Sub dgCategory_SortCommand(ByVal source As System.Object, ByVal e As System.Web.UI.WebControls.DataGridSortCommandEventArgs) Handles dgCategory.SortCommand
         ProcessSortExpression(dgCategory, GetType(Categories), e.SortExpression)
+        dgCategory.EditItemIndex = -1
         DoRefreshPage()
     End Sub
 
     Private Sub dgCategory_PageIndexChanged(ByVal source As System.Object, ByVal e As System.Web.UI.WebControls.DataGridPageChangedEventArgs) Handles dgCategory.PageIndexChanged
         Me.dgCategory.CurrentPageIndex = e.NewPageIndex
+        dgCategory.EditItemIndex = -1
         DoRefreshPage()
     End Sub
 

@@ -204,6 +204,9 @@ Partial Public Class CustomerListBase__
         ' from the grid's key list used by the update handler.
         CustomerBase_.Delete(CType(e.Item.FindControl("Customer___CustomerID___"), TextBox).Text, 0)
         dgCustomer.EditItemIndex = -1
+        If dgCustomer.AllowPaging AndAlso dgCustomer.Items.Count = 1 AndAlso dgCustomer.CurrentPageIndex > 0 Then
+            dgCustomer.CurrentPageIndex -= 1
+        End If
         DoRefreshPage()
     End Sub
 
@@ -213,11 +216,13 @@ Partial Public Class CustomerListBase__
     ''' </summary>
     Private Sub dgCustomer_SortCommand(ByVal source As Object, ByVal e As System.Web.UI.WebControls.DataGridSortCommandEventArgs) Handles dgCustomer.SortCommand
         ProcessSortExpression(dgCustomer, GetType(Customers), e.SortExpression)
+        dgCustomer.EditItemIndex = -1
         DoRefreshPage()
     End Sub
 
     Private Sub dgCustomer_PageIndexChanged(ByVal source As Object, ByVal e As System.Web.UI.WebControls.DataGridPageChangedEventArgs) Handles dgCustomer.PageIndexChanged
         dgCustomer.CurrentPageIndex = e.NewPageIndex
+        dgCustomer.EditItemIndex = -1
         DoRefreshPage()
     End Sub
 

@@ -217,17 +217,22 @@ Public Class OrderDetailColorListBase__
         ' that Load takes them in.
         OrderDetailColor.Delete(CInt(CType(e.Item.FindControl("OrderDetailColor___LineID___"), TextBox).Text), CInt(CType(e.Item.FindControl("OrderDetailColor___ProductID___"), TextBox).Text), CInt(CType(e.Item.FindControl("OrderDetailColor___OrderID___"), TextBox).Text), 0)
         dgOrderDetailColor.EditItemIndex = -1
+        If dgOrderDetailColor.AllowPaging AndAlso dgOrderDetailColor.Items.Count = 1 AndAlso dgOrderDetailColor.CurrentPageIndex > 0 Then
+            dgOrderDetailColor.CurrentPageIndex -= 1
+        End If
         DoRefreshPage()
     End Sub
 
     Private Sub dgOrderDetailColor_SortCommand(ByVal source As Object, ByVal e As System.Web.UI.WebControls.DataGridSortCommandEventArgs) Handles dgOrderDetailColor.SortCommand
         ProcessSortExpression(dgOrderDetailColor, GetType(OrderDetailColors), e.SortExpression)
+        dgOrderDetailColor.EditItemIndex = -1
         DoRefreshPage()
     End Sub
 
     Private Sub dgOrderDetailColor_PageIndexChanged(ByVal source As Object, ByVal e As System.Web.UI.WebControls.DataGridPageChangedEventArgs) Handles dgOrderDetailColor.PageIndexChanged
         ' Only the index changes here; the rows for the new page are bound by the refresh.
         dgOrderDetailColor.CurrentPageIndex = e.NewPageIndex
+        dgOrderDetailColor.EditItemIndex = -1
         DoRefreshPage()
     End Sub
 

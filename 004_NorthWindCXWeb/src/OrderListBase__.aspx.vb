@@ -143,12 +143,22 @@ Partial Public Class OrderListBase__
         With objOrder
             ' Values are read from the row's edit controls by ID. CInt and CDec throw on blank or
             ' non-numeric text, so an empty Freight box stops the update before Save runs.
-            .EmployeeID = CInt(CType(e.Item.FindControl("Order___EmployeeIDE"), DropDownList).SelectedValue)
+            Dim strEmployeeID As String = CType(e.Item.FindControl("Order___EmployeeIDE"), DropDownList).SelectedValue
+            If strEmployeeID = "" Then
+                .EmployeeID = Nothing
+            Else
+                .EmployeeID = CType(strEmployeeID, Integer)
+            End If
             .OrderDate = CType(e.Item.FindControl("Order___OrderDateE"), DatePicker).SelectedDate
             .RequiredDate = CType(e.Item.FindControl("Order___RequiredDateE"), DatePicker).SelectedDate
             .ShipCity = CType(e.Item.FindControl("Order___ShipCityE"), TextBox).Text
             .ShipName = CType(e.Item.FindControl("Order___ShipNameE"), TextBox).Text
-            .ShipVia = CInt(CType(e.Item.FindControl("Order___ShipViaE"), DropDownList).SelectedValue)
+            Dim strShipVia As String = CType(e.Item.FindControl("Order___ShipViaE"), DropDownList).SelectedValue
+            If strShipVia = "" Then
+                .ShipVia = Nothing
+            Else
+                .ShipVia = CType(strShipVia, Integer)
+            End If
             .CustomerID = CType(e.Item.FindControl("Order___CustomerIDE"), DropDownList).SelectedValue
             .ShippedDate = CType(e.Item.FindControl("Order___ShippedDateE"), TextBox).Text
             .Freight = CDec(CType(e.Item.FindControl("Order___FreightE"), TextBox).Text)
@@ -190,6 +200,9 @@ Partial Public Class OrderListBase__
 
         Order.Delete(CInt(CType(e.Item.FindControl("Order___OrderID___"), TextBox).Text), 0)
         dgOrder.EditItemIndex = -1
+        If dgOrder.AllowPaging AndAlso dgOrder.Items.Count = 1 AndAlso dgOrder.CurrentPageIndex > 0 Then
+            dgOrder.CurrentPageIndex -= 1
+        End If
         DoRefreshPage()
     End Sub
 
@@ -201,6 +214,7 @@ Partial Public Class OrderListBase__
         '' Difference 4
         ' Sort expression process
         ProcessSortExpression(dgOrder, GetType(Orders), e.SortExpression)
+        dgOrder.EditItemIndex = -1
         DoRefreshPage()
     End Sub
     ''' <summary>
@@ -210,6 +224,7 @@ Partial Public Class OrderListBase__
         ' Difference 5
         ' Page index changed event handler
         dgOrder.CurrentPageIndex = e.NewPageIndex
+        dgOrder.EditItemIndex = -1
         DoRefreshPage()
     End Sub
 

@@ -177,14 +177,24 @@ Public Class ProductListBase__
 
         ' change the object with details in edit form
 
-        prd.CategoryID = CInt(CType(e.Item.FindControl("Product___CategoryIDE"), System.Web.UI.WebControls.DropDownList).SelectedValue)
+        Dim strCategoryID As String = CType(e.Item.FindControl("Product___CategoryIDE"), System.Web.UI.WebControls.DropDownList).SelectedValue
+        If strCategoryID = "" Then
+            prd.CategoryID = Nothing
+        Else
+            prd.CategoryID = CType(strCategoryID, Integer)
+        End If
         ' The numeric conversions below throw on empty or non-numeric text before Save is reached,
         ' so a bad entry saves nothing.
         prd.Discontinued = CBool(CType(e.Item.FindControl("Product___DiscontinuedE"), System.Web.UI.WebControls.CheckBox).Checked)
         prd.ProductName = CStr(CType(e.Item.FindControl("Product___ProductNameE"), System.Web.UI.WebControls.TextBox).Text)
         prd.QuantityPerUnit = CStr(CType(e.Item.FindControl("Product___QuantityPerUnitE"), System.Web.UI.WebControls.TextBox).Text)
         prd.ReorderLevel = CShort(CType(e.Item.FindControl("Product___ReorderLevelE"), System.Web.UI.WebControls.TextBox).Text)
-        prd.SupplierID = CInt(CType(e.Item.FindControl("Product___SupplierIDE"), System.Web.UI.WebControls.DropDownList).SelectedValue)
+        Dim strSupplierID As String = CType(e.Item.FindControl("Product___SupplierIDE"), System.Web.UI.WebControls.DropDownList).SelectedValue
+        If strSupplierID = "" Then
+            prd.SupplierID = Nothing
+        Else
+            prd.SupplierID = CType(strSupplierID, Integer)
+        End If
         prd.UnitPrice = CDec(CType(e.Item.FindControl("Product___UnitPriceE"), System.Web.UI.WebControls.TextBox).Text)
         prd.UnitsInStock = CShort(CType(e.Item.FindControl("Product___UnitsInStockE"), System.Web.UI.WebControls.TextBox).Text)
         prd.UnitsOnOrder = CShort(CType(e.Item.FindControl("Product___UnitsOnOrderE"), System.Web.UI.WebControls.TextBox).Text)
@@ -243,6 +253,9 @@ Public Class ProductListBase__
 
         ' Any row open for edit is closed, since the list it belonged to has changed.
         dgProduct.EditItemIndex = -1
+        If dgProduct.AllowPaging AndAlso dgProduct.Items.Count = 1 AndAlso dgProduct.CurrentPageIndex > 0 Then
+            dgProduct.CurrentPageIndex -= 1
+        End If
 
         ' and finally rebind grid
         DoRefreshPage()
@@ -258,6 +271,8 @@ Public Class ProductListBase__
         'Process Sort
         ProcessSortExpression(dgProduct, GetType(NorthWindCX.BusinessObject.Products), e.SortExpression)
 
+        dgProduct.EditItemIndex = -1
+
         DoRefreshPage()
 
     End Sub
@@ -267,6 +282,7 @@ Public Class ProductListBase__
         ' DataGrid does not move pages by itself, so the new index must be set here before
         ' rebinding.
         dgProduct.CurrentPageIndex = e.NewPageIndex
+        dgProduct.EditItemIndex = -1
 
         DoRefreshPage()
 

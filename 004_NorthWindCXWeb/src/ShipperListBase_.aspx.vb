@@ -198,6 +198,9 @@ Partial Public Class ShipperListBase__
         ' or not a number.
         ShipperBase_.Delete(CInt(CType(e.Item.FindControl("Shipper___ShipperID___"), TextBox).Text), 0)
         dgShipper.EditItemIndex = -1
+        If dgShipper.AllowPaging AndAlso dgShipper.Items.Count = 1 AndAlso dgShipper.CurrentPageIndex > 0 Then
+            dgShipper.CurrentPageIndex -= 1
+        End If
         DoRefreshPage()
     End Sub
 
@@ -208,12 +211,14 @@ Partial Public Class ShipperListBase__
     Private Sub dgShipper_SortCommand(ByVal source As Object, ByVal e As System.Web.UI.WebControls.DataGridSortCommandEventArgs) Handles dgShipper.SortCommand
         'Sort the grid
         ProcessSortExpression(dgShipper, GetType(Shippers), e.SortExpression)
+        dgShipper.EditItemIndex = -1
         DoRefreshPage()
     End Sub
 
     Private Sub dgShipper_PageIndexChanged(ByVal source As Object, ByVal e As System.Web.UI.WebControls.DataGridPageChangedEventArgs) Handles dgShipper.PageIndexChanged
         ' The refresh rebinds the grid at the page index it requested.
         dgShipper.CurrentPageIndex = e.NewPageIndex
+        dgShipper.EditItemIndex = -1
         DoRefreshPage()
     End Sub
 

@@ -136,6 +136,15 @@ Public Class SiteTests
     End Sub
 
     <Fact>
+    Public Sub SortingClosesTheRowInEditSoItsSaveCannotOverwriteAnotherProduct()
+        Dim b As Browser = OpenList("Product.aspx")
+        b.PostBack(RowTarget(b, "Product___ProductID___", "1", "Edit"))
+        Assert.Contains("Product___ProductNameE", b.Html)
+        b.PostBack(Regex.Match(b.Html, "__doPostBack\(&#39;([^&]*)&#39;,&#39;&#39;\)""><nobr>Product Name").Groups(1).Value)
+        Assert.DoesNotContain("Product___ProductNameE", b.Html)
+    End Sub
+
+    <Fact>
     Public Sub CategoryRowIsInsertedAndDeleted()
         Dim b As Browser = OpenList("Category.aspx")
         b.PostBack(Regex.Match(b.Html, "__doPostBack\(&#39;([^&]*)&#39;,&#39;&#39;\)"">Add a row").Groups(1).Value)
