@@ -150,7 +150,7 @@ Public Class ShipperFormBase__
     Protected Overrides Sub DoFormatPage()
         ' A request that carries no parameters at all is sent on to the shipper list instead of
         ' showing the form.
-        If Me.Request.Params.Count = 0 Then
+        If Me.Request.QueryString.Count = 0 AndAlso Me.Request.Form.Count = 0 Then
             Server.Transfer("Shipper.aspx")
             Return
         End If
@@ -175,6 +175,10 @@ Public Class ShipperFormBase__
             .CompanyName = Shipper___CompanyNameX.Text
             .Phone = Shipper___PhoneX.Text
             .Save()
+            If bInsert Then
+                ViewState("__Insert") = False
+                ViewState("ShipperID") = CStr(.ShipperID)
+            End If
         End With
         ' This runs only if Save returned without throwing, and so does the navigation below.
         MyBase.RefreshAssociatedLookups(ObjectType.Name)
