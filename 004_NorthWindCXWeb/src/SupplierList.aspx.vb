@@ -161,6 +161,9 @@ Public Class SupplierListBase__
         ' The key comes from the row's SupplierID text box, and a non-numeric value makes CInt
         ' throw before anything is deleted.
         NorthWindCX.BusinessObject.SupplierBase_.Delete(CInt(DirectCast(e.Item.FindControl("Supplier___SupplierID___"), TextBox).Text), 0)
+        If dgSupplier.AllowPaging AndAlso dgSupplier.Items.Count = 1 AndAlso dgSupplier.CurrentPageIndex > 0 Then
+            dgSupplier.CurrentPageIndex -= 1
+        End If
         dgSupplier.EditItemIndex = -1
         DoRefreshPage()
     End Sub
@@ -169,11 +172,13 @@ Public Class SupplierListBase__
         ' Sorting is handled by the base form for the Suppliers collection type, the same type
         ' ShowSorted uses when the page is formatted.
         ProcessSortExpression(dgSupplier, GetType(NorthWindCX.BusinessObject.Suppliers), e.SortExpression)
+        dgSupplier.EditItemIndex = -1
         DoRefreshPage()
     End Sub
 
     Private Sub dgSupplier_PageIndexChanged(ByVal source As Object, ByVal e As System.Web.UI.WebControls.DataGridPageChangedEventArgs) Handles dgSupplier.PageIndexChanged
         dgSupplier.CurrentPageIndex = e.NewPageIndex
+        dgSupplier.EditItemIndex = -1
         DoRefreshPage()
     End Sub
 
