@@ -170,7 +170,7 @@ Public Class SupplierFormBase__
     Protected Overrides Sub DoFormatPage()
         ' Number of Paramaters is zero, the Web Form Was load from another page but without chaining all the POJA pararameters
         ' POJA Value lost, we can't find the object
-        If Me.Request.Params.Count = 0 Then
+        If Me.Request.QueryString.Count = 0 AndAlso Me.Request.Form.Count = 0 Then
             ' While opening a page direct url link; the system redirect automaticlay to start page
             Me.Server.Transfer("Supplier.aspx")
         End If
@@ -205,6 +205,11 @@ Public Class SupplierFormBase__
 		MyLine.Region = Supplier___RegionX.Text
   
         MyLine.Save()
+
+        If bInsert Then
+            ViewState("__Insert") = False
+            ViewState("SupplierID") = MyLine.SupplierID.ToString
+        End If
 
         Me.RefreshAssociatedLookups(ObjectType.Name)
 
