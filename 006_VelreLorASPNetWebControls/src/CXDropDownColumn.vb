@@ -109,7 +109,7 @@ Public Class CXDropDownColumn : Inherits DataGridColumn
                 ' For Guid key columns, the value is converted through its string form into a
                 ' Guid before Find compares it with the column.
                 If oSourceView.Table.Columns(Me.DataValueField).DataType Is GetType(System.Guid) Then
-                    index = oLookupView.Find(New System.Guid(CType(oValue, System.String)))
+                    index = oLookupView.Find(New System.Guid(Me.HandleValue(oValue)))
                 Else
                     index = oLookupView.Find(oValue)
                 End If
@@ -129,7 +129,7 @@ Public Class CXDropDownColumn : Inherits DataGridColumn
 
             If Me.IsPrimaryKey Then
                 Dim objSafeValue As TextBox = CType(cell.FindControl(Me.ControlKey + "___"), TextBox)
-                objSafeValue.Text = CType(oValue, String)
+                objSafeValue.Text = Me.HandleValue(oValue)
                 ' Setting Text would replace the child controls, so the cell is cleared and
                 ' rebuilt with a literal for the display text followed by the hidden box.
                 cell.Text = ""
@@ -199,11 +199,11 @@ Public Class CXDropDownColumn : Inherits DataGridColumn
 
             ' Finds the entry whose value equals the row's stored value; if nothing matches,
             ' the blank entry remains selected.
-            li = editDropDownList.Items.FindByValue(item.DataItem(Me.DataField))
+            li = editDropDownList.Items.FindByValue(Me.HandleValue(item.DataItem(Me.DataField)))
 
             If Me.IsPrimaryKey Then
                 Dim objSafeValue As TextBox = CType(cell.FindControl(Me.ControlKey + "___"), TextBox)
-                objSafeValue.Text = item.DataItem(Me.DataField)
+                objSafeValue.Text = Me.HandleValue(item.DataItem(Me.DataField))
             End If
 
         Catch exceptionObj As IndexOutOfRangeException
