@@ -601,7 +601,7 @@ Partial Public Class CXViewStateItemBase : Implements IStateManager
         End Get
     End Property
     Protected Overridable Sub LoadViewState(ByVal state As Object) Implements IStateManager.LoadViewState
-        CType(_viewState, IStateManager).LoadViewState(state)
+        CType(ViewState, IStateManager).LoadViewState(state)
     End Sub
     Protected Overridable Function SaveViewState() As Object Implements IStateManager.SaveViewState
         ' Returns Nothing when no property was ever touched, because the bag was never
