@@ -418,7 +418,7 @@ Partial Public Class CXSearch
 
             output.Write(strOutput)
         Catch Ex As Exception
-            output.Write(Ex.ToString())
+            Throw
         End Try
     End Sub
 
@@ -430,7 +430,7 @@ Partial Public Class CXSearch
     ''' </summary>
     Private Function ValueListHtml(ByVal strColName As String, ByVal value As Object) As String
         Dim dv As System.Data.DataView
-        dv = mobjLayout.Columns.Item(strColName).FieldLookupDomain(Nothing, Nothing)
+        dv = mobjLayout.Columns.ItemByDbFieldName(strColName).FieldLookupDomain(Nothing, Nothing)
         Dim dr As DataRow
         Dim bSelected As Boolean
         Dim strHtml As String
