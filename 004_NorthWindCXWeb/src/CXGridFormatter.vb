@@ -76,7 +76,7 @@ Public Class CXGridFormatter
                 objField = objCXObjectLay.Columns(HEAD.SortExpression)
                 objstl = objField.FormatStyle
                 If Not objstl Is Nothing AndAlso objstl.BMPIconName <> "" Then
-                    HEAD.HeaderText = "<nobr><img align=absmiddle src=""" & strRoot & "\images\" & objstl.BMPIconName & ".gif"" border=""0"" />" & objField.FieldCaptionText & "</nobr>"
+                    HEAD.HeaderText = "<nobr><img align=absmiddle src=""" & strRoot & "/images/" & objstl.BMPIconName & ".gif"" border=""0"" />" & objField.FieldCaptionText & "</nobr>"
                 Else
                     HEAD.HeaderText = "<nobr>" & objField.FieldCaptionText & "</nobr>"
                 End If

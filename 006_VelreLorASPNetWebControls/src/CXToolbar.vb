@@ -234,7 +234,7 @@ Public Class CXToolbar
 					writer.Write("</nobr></td>")
 				End If
 			Next
-			writer.Write("</td></tr></table>")
+			writer.Write("</tr></table>")
 		Else
 			' Each visible button becomes a nested table: an optional 18px icon cell, a text
 			' cell, then a 2px separator cell.
@@ -264,7 +264,7 @@ Public Class CXToolbar
 					writer.Write(button.Text)
 					writer.Write("</td>")
 					writer.Write("<td  Width=""2px"">")
-					writer.Write("<img src=""" & RootPath & "\images\ID_separator.gif"" align=""absmiddle"" border=0>&nbsp;")
+					writer.Write("<img src=""" & RootPath & "/images/ID_separator.gif"" align=""absmiddle"" border=0>&nbsp;")
 					writer.Write("</td>")
 					writer.Write("</tr></table></td>")
 				End If

@@ -285,9 +285,9 @@ Public Class CXToolbar
                 writer.Write(">")
                 If Not (oBtn.Image = String.Empty) Then
                     ' Example: with Root "/portal" and Image "save.gif", the src becomes
-                    ' "/portal\images\save.gif", and a non-breaking space separates the icon
+                    ' "/portal/images/save.gif", and a non-breaking space separates the icon
                     ' from the text.
-                    writer.Write("<img src=""" & strAppPath & "\images\" & oBtn.Image & """ align=""absmiddle"" border=0>&nbsp;")
+                    writer.Write("<img src=""" & strAppPath & "/images/" & oBtn.Image & """ align=""absmiddle"" border=0>&nbsp;")
                 End If
                 ' Button text is written as it is, so any markup in Text is sent to the
                 ' browser unchanged.
