@@ -189,6 +189,7 @@ Public MustInherit Class CXWebMenuBase
     ''' new WebMenu(Menu1_Items_0,null,true,"White","Blue");
     ''' </summary>
     Protected Overrides Sub OnPreRender(ByVal e As EventArgs)
+        MyBase.OnPreRender(e)
         ' Prepares the menu items html and the menu items client objects. 
         If Not Page.IsClientScriptBlockRegistered(WEBMENU_SCRIPT_ID) Then
             Page.RegisterClientScriptBlock(WEBMENU_SCRIPT_ID, WEBMENU_SCRIPT)
