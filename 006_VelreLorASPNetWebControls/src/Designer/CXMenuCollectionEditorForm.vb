@@ -62,10 +62,10 @@ Namespace Designer
 		Private Sub RemoveNode(ByVal node As MenuItemNode)
 			' For each TreeNode child of the node, we will remove all  
 			' its children and then itself.
-			Dim f1 As Integer = 0
-			While f1 < node.Nodes.Count
+			Dim f1 As Integer = node.Nodes.Count - 1
+			While f1 >= 0
 				Me.RemoveNode(CType(node.Nodes(f1), MenuItemNode))
-				f1 += 1
+				f1 -= 1
 			End While 'f1
 			' The item is detached from its parent item's Items, or from the root collection when
 			' the node is top level. This happens before the tree node is removed, while
