@@ -92,6 +92,7 @@ Namespace Designer
 					Catch
 						ok = False
 					End Try
+					editor.Dispose()
 
 					'end the transaction 
 					If Not changesvc Is Nothing Then
