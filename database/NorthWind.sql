@@ -110,8 +110,8 @@ CREATE TABLE Employees (
 
 -- Orders ---------------------------------------------------------------------------------------
 
--- The business objects read orders through an INNER JOIN on Shippers (ShipVia), so an order
--- shows up in their lists only with a shipper. OrderTime (022 only) holds a time of day on the
+-- The business objects read orders through a LEFT JOIN on Shippers (ShipVia), so an order
+-- without a shipper shows up in their lists too. OrderTime (022 only) holds a time of day on the
 -- base day 1800-01-01.
 CREATE TABLE Orders (
     OrderID         INTEGER PRIMARY KEY AUTOINCREMENT,

@@ -7,7 +7,7 @@ Imports VelreLor.BusinessObject
 Imports VelreLor.BusinessObject.CustomAttribute
 
 'Begin Custom Attributes
-<CXDBTable(TableName:="Orders", SelectFromClause:="(Orders  LEFT JOIN Employees AS Employees_EmployeeID  ON Orders.EmployeeID = Employees_EmployeeID.EmployeeID) INNER JOIN Shippers AS Shippers_ShipVia  ON Orders.ShipVia = Shippers_ShipVia.ShipperID")> _
+<CXDBTable(TableName:="Orders", SelectFromClause:="(Orders  LEFT JOIN Employees AS Employees_EmployeeID  ON Orders.EmployeeID = Employees_EmployeeID.EmployeeID) LEFT JOIN Shippers AS Shippers_ShipVia  ON Orders.ShipVia = Shippers_ShipVia.ShipperID")> _
 <Serializable()> _
 Public MustInherit Class OrderBase_
     Inherits BusinessBaseDerived

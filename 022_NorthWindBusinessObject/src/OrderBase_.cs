@@ -25,11 +25,10 @@ namespace NorthWind.BusinessObject
 
     /// <summary>
     /// SelectFromClause gives the aliases that the FirstName, LastName and ShipperName fields name.
-    /// Because of the LEFT JOIN, an order with no matching employee still comes back with empty
-    /// names. Because of the INNER JOIN, an order whose ShipVia matches no ShipperID is left out of
-    /// any select built on this clause.
+    /// Because of the LEFT JOINs, an order with no matching employee or shipper still comes back
+    /// with empty names.
     /// </summary>
-    [CXDBTable(TableName="Orders", SelectFromClause="(Orders  LEFT JOIN Employees AS Employees_EmployeeID  ON Orders.EmployeeID = Employees_EmployeeID.EmployeeID) INNER JOIN Shippers AS Shippers_ShipVia  ON Orders.ShipVia = Shippers_ShipVia.ShipperID"), Serializable]
+    [CXDBTable(TableName="Orders", SelectFromClause="(Orders  LEFT JOIN Employees AS Employees_EmployeeID  ON Orders.EmployeeID = Employees_EmployeeID.EmployeeID) LEFT JOIN Shippers AS Shippers_ShipVia  ON Orders.ShipVia = Shippers_ShipVia.ShipperID"), Serializable]
     public abstract class OrderBase_ : BusinessBaseDerived
     {
         /// <summary>
