@@ -19,16 +19,17 @@ Public Class ConfigurationSettings
                 LocalAppSettings = CType(System.Configuration.ConfigurationSettings.GetConfig(_configName), Collections.Specialized.NameValueCollection)
             Catch
             End Try
+            Dim Result As Collections.Specialized.NameValueCollection
             If LocalAppSettings Is Nothing Then
-                _AppSettings = System.Configuration.ConfigurationSettings.AppSettings
+                Result = System.Configuration.ConfigurationSettings.AppSettings
             Else
-                _AppSettings = New Collections.Specialized.NameValueCollection
+                Result = New Collections.Specialized.NameValueCollection
                 ' Indexes are zero-based, hence i - 1.
                 For i As Integer = 1 To LocalAppSettings.Count
                     Try
                         ' NameValueCollection.Add keeps both values when a key repeats, so a key
                         ' "x" set to "a" here and "b" in appSettings reads back as "a,b".
-                        _AppSettings.Add(LocalAppSettings.Keys.Item(i - 1), CType(LocalAppSettings.Item(i - 1), String))
+                        Result.Add(LocalAppSettings.Keys.Item(i - 1), CType(LocalAppSettings.Item(i - 1), String))
                     Catch
                     End Try
                 Next
@@ -36,12 +37,13 @@ Public Class ConfigurationSettings
                 LocalAppSettings = System.Configuration.ConfigurationSettings.AppSettings
                 For i As Integer = 1 To LocalAppSettings.Count
                     Try
-                        _AppSettings.Add(LocalAppSettings.Keys.Item(i - 1), CType(LocalAppSettings.Item(i - 1), String))
+                        Result.Add(LocalAppSettings.Keys.Item(i - 1), CType(LocalAppSettings.Item(i - 1), String))
                     Catch
                     End Try
                 Next
             End If
-            Return _AppSettings
+            _AppSettings = Result
+            Return Result
         End Get
     End Property
 
