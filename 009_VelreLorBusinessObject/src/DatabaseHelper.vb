@@ -95,6 +95,8 @@ Public Class DatabaseHelper
             Catch ex As System.Exception
                 Throw New CXAppException("Executing SQL string failed:""" & strSQL & """", ex)
             Finally
+                objCmd.Dispose()
+                If TypeOf objDataAdapter Is IDisposable Then CType(objDataAdapter, IDisposable).Dispose()
                 objConn.Close()
             End Try
 
@@ -122,6 +124,8 @@ Public Class DatabaseHelper
         Catch ex As System.Exception
             Throw New CXAppException("Executing SQL string failed:""" & strSQL & """", ex)
         Finally
+            objCmd.Dispose()
+            If TypeOf objDataAdapter Is IDisposable Then CType(objDataAdapter, IDisposable).Dispose()
             objConn.Close()
         End Try
 
@@ -182,7 +186,7 @@ Public Class DatabaseHelper
             IsoLevel = IsolationLevel.ReadCommitted
         End Try
 
-        idbt = CType(Activator.CreateInstance(it, CType(IsoLevel, Boolean)), IDbTransaction)
+        idbt = CType(Activator.CreateInstance(it, IsoLevel), IDbTransaction)
 
         CreateDbTransaction = idbt
     End Function
