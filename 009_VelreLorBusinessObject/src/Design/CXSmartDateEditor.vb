@@ -38,11 +38,11 @@ Public Class CXSmartDateEditor
                 Dim selectedDate As DateTime
 
                 ' The incoming value is treated as text and converted to a date; anything that
-                ' fails that conversion falls back to DateTime.MinValue.
+                ' fails that conversion falls back to the calendar's MinDate.
                 Try
                     selectedDate = CType(value, String)
                 Catch
-                    selectedDate = DateTime.MinValue
+                    selectedDate = mCalendar.MinDate
                 End Try
 
                 mCalendar.SelectionStart = selectedDate
@@ -59,6 +59,8 @@ Public Class CXSmartDateEditor
                     ' DateTime.ToString in the current culture.
                     value = mCalendar.SelectionStart.ToString
                 End If
+
+                mCalendar.Dispose()
             End If
         End If
 
