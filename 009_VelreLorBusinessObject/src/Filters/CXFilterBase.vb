@@ -260,6 +260,7 @@ Public Class CXRangeFilter
             ' ignore value 1, might be
             result = ColumnSQL(strSrcTable) + " = " + "@" + CStr(FilterIndex) + SafeColumnName()
             InitSelectCmdParams(cmd, False, FilterIndex)
+            If cmd IsNot Nothing Then CType(cmd.Parameters(cmd.Parameters.Count - 1), IDataParameter).Value = Value2
         Else
             ' Neither bound is given, so the text is empty: CXFilters.WhereClause drops this
             ' filter, and no parameter is added.
