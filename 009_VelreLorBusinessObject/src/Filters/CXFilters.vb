@@ -101,7 +101,7 @@ Public Class CXFilters
                     End If
                     strWhere &= "(" & whr & ")"
                 End If
-            Catch
+            Catch When TypeOf Me.InnerList(i) Is CXFilters
                 Dim fs As CXFilters
                 fs = CType(Me.InnerList(i), CXFilters)
                 whr = fs.WhereClause(strSrcTable, cmd)
@@ -148,6 +148,19 @@ Public Class CXFilters
         If TypeOf value Is CXFilters Then
             CType(value, CXFilters).Index = index
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Keeps each remaining group's Index equal to its position after a removal, so a group
+    ''' added later does not share an Index with a sibling.
+    ''' </summary>
+    Protected Overrides Sub OnRemoveComplete(ByVal index As Integer, ByVal value As Object)
+        Dim i As Integer
+        For i = index To Me.Count - 1
+            If TypeOf Me.InnerList(i) Is CXFilters Then
+                CType(Me.InnerList(i), CXFilters).Index = i
+            End If
+        Next
     End Sub
 
 #End Region
