@@ -285,6 +285,8 @@ Public Class CXWebDataForm
         iDirection = CType(GetValueFromSession(GetType(ComponentModel.ListSortDirection), False, CON_PREFIX & curType.Name & strSortField), ComponentModel.ListSortDirection)
         For i = 0 To objGrid.Columns.Count - 1
             objCol = objGrid.Columns(i)
+            ' The marker of an earlier sort, kept in view state, is taken off first.
+            objCol.HeaderText = System.Text.RegularExpressions.Regex.Replace(objCol.HeaderText, "<span style=""font-family:webdings;[^<]*</span>", "")
             If objCol.SortExpression = strSortField Then
                 strHeader = objCol.HeaderText
                 ' For headers wrapped in a nobr element, the marker goes inside that element so it

@@ -193,8 +193,12 @@ Public Class CXWebDataForm
 
         For intCol = 0 To objGrid.Columns.Count - 1
             objColumn = objGrid.Columns(intCol)
+            strHeaderText = objColumn.HeaderText
+            If strHeaderText.IndexOf("<span style=""font-family:webdings;") >= 0 Then
+                strHeaderText = strHeaderText.Substring(0, strHeaderText.IndexOf("<span style=""font-family:webdings;"))
+                objColumn.HeaderText = strHeaderText
+            End If
             If objColumn.SortExpression = strSortExpr Then
-                strHeaderText = objColumn.HeaderText
                 If objSortDirection = ListSortDirection.Ascending Then
                     objColumn.HeaderText = strHeaderText & "<span style=""font-family:webdings;font-size:X-Small;""> 5</span>"
                 Else
@@ -306,9 +310,9 @@ Public Class CXWebDataForm
                 "information." & _
                 "</B></TD></TR><TR><TD>" & _
                 "Unauthorized page:</b><pre>" & _
-                Context.Request.Url.ToString() & _
+                Server.HtmlEncode(Context.Request.Url.ToString()) & _
             "</pre></TD></TR><TR><TD><b>Error Message:</b><pre>" & _
-                caughtEx.Message.ToString() & _
+                Server.HtmlEncode(caughtEx.Message.ToString()) & _
                 "</pre></TD></TR>"
         Else
             Session("Last_ASPNet_Error") = "<TABLE width=""90%""><TR><TD><B>" & _
@@ -316,12 +320,12 @@ Public Class CXWebDataForm
                     "The system administrators have been notified." & _
                     "</B></TD></TR><TR><TD>" & _
                         "The error occurred in:</b><pre>" & _
-                        Context.Request.Url.ToString() & _
+                        Server.HtmlEncode(Context.Request.Url.ToString()) & _
                         "</pre></TD></TR><TR><TD>" & _
                         "<b>Error Message:</b><pre>" & _
-                        caughtEx.Message.ToString() & _
+                        Server.HtmlEncode(caughtEx.Message.ToString()) & _
                         "</pre></TD></TR><TR><TD><b>Error Stack:</b><pre>" & _
-                        caughtEx.ToString() & _
+                        CStr(IIf(Context.IsDebuggingEnabled, Server.HtmlEncode(caughtEx.ToString()), String.Empty)) & _
                         "</pre></TD></TR></TABLE>"
 
         End If

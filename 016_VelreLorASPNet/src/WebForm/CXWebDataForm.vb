@@ -258,8 +258,9 @@ Namespace WebForm
 			For i As Integer = 0 To objGrid.Columns.Count - 1
 				Dim col As DataGridColumn = objGrid.Columns(i)
 
-				' Compared case-sensitively, unlike SortCol. The header is appended to, so
-				' processing the same column object twice adds a second marker.
+				' The marker of an earlier sort, kept in view state, is taken off first.
+				col.HeaderText = System.Text.RegularExpressions.Regex.Replace(col.HeaderText, "<span style=""font-family:webdings;[^<]*</span>", "")
+				' Compared case-sensitively, unlike SortCol.
 				If col.SortExpression = SortCol Then
 					Dim s As String = col.HeaderText
 					If SortDir = System.ComponentModel.ListSortDirection.Ascending Then
@@ -298,7 +299,7 @@ Namespace WebForm
 			If TypeOf ex Is BusinessObject.CXAppSecurityException Then
 				Session("Last_ASPNet_Error") = "<TABLE width=""90%""><TR><TD><B>You are not authorized to view this page properly. Please contact the system administrators for more information.</B></TD></TR><TR><TD>Unauthorized page:</b><pre>" + Server.HtmlEncode(Context.Request.Url.ToString()) + "</pre></TD></TR><TR><TD><b>Error Message:</b><pre>" + Server.HtmlEncode(ex.Message.ToString()) + "</pre></TD></TR>"
 			Else
-				Session("Last_ASPNet_Error") = "<TABLE width=""90%""><TR><TD><B>An unexpected error has occurred on this page. The system administrators have been notified.</B></TD></TR><TR><TD>The error occurred in:</b><pre>" + Server.HtmlEncode(Context.Request.Url.ToString()) + "</pre></TD></TR><TR><TD><b>Error Message:</b><pre>" + Server.HtmlEncode(ex.Message.ToString()) + "</pre></TD></TR><TR><TD><b>Error Stack:</b><pre>" + Server.HtmlEncode(ex.ToString()) + "</pre></TD></TR></TABLE>"
+				Session("Last_ASPNet_Error") = "<TABLE width=""90%""><TR><TD><B>An unexpected error has occurred on this page. The system administrators have been notified.</B></TD></TR><TR><TD>The error occurred in:</b><pre>" + Server.HtmlEncode(Context.Request.Url.ToString()) + "</pre></TD></TR><TR><TD><b>Error Message:</b><pre>" + Server.HtmlEncode(ex.Message.ToString()) + "</pre></TD></TR><TR><TD><b>Error Stack:</b><pre>" + If(Context.IsDebuggingEnabled, Server.HtmlEncode(ex.ToString()), String.Empty) + "</pre></TD></TR></TABLE>"
 			End If
 			' error page 
 			Response.Redirect(ConfigurationSettings.AppSettings("Root") & ConfigurationSettings.AppSettings("ErrorPage"))
