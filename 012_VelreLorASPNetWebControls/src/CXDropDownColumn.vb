@@ -29,9 +29,13 @@ Public Class CXDropDownColumn
 				' ItemDataBinding.
 				AddHandler cell.DataBinding, AddressOf ItemDataBinding
 				If IsPrimaryKey Then
-					Dim hidIdentity As TextBox
+					' The literal holds the shown text, as the cell's own text is not rendered
+					' once the cell has child controls.
+					cell.Controls.Add(New Literal())
+					Dim hidIdentity As New TextBox
 					hidIdentity.ID = ControlKey & "___"
 					hidIdentity.Visible = False
+					cell.Controls.Add(hidIdentity)
 				End If
 			Case ListItemType.EditItem
 				AddHandler cell.DataBinding, AddressOf EditItemDataBinding
@@ -41,9 +45,10 @@ Public Class CXDropDownColumn
 				list.ID = ControlKey & "E"
 				cell.Controls.Add(list)
 				If IsPrimaryKey Then
-					Dim hidIdentity As TextBox
+					Dim hidIdentity As New TextBox
 					hidIdentity.ID = ControlKey & "___"
 					hidIdentity.Visible = False
+					cell.Controls.Add(hidIdentity)
 				End If
 		End Select
 	End Sub
@@ -64,17 +69,28 @@ Public Class CXDropDownColumn
 					If i = -1 Then
 						cell.Text = item_value
 					Else
-						cell.Text = view.Table.Rows.Item(i)(DataTextField)
+						cell.Text = view(i)(DataTextField)
 					End If
 				End With
 			Else
 				cell.Text = item_value
 			End If
-			If IsPrimaryKey Then CType(cell.FindControl(ControlKey & "___"), TextBox).Text = item_value
+			If IsPrimaryKey Then
+				' Setting cell.Text cleared the cell's controls, so they are built again in
+				' the order InitializeCell uses.
+				Dim shown As New Literal()
+				Dim hidIdentity As New TextBox
+				hidIdentity.ID = ControlKey & "___"
+				hidIdentity.Visible = False
+				cell.Controls.Add(shown)
+				cell.Controls.Add(hidIdentity)
+				shown.Text = cell.Text
+				CType(cell.FindControl(ControlKey & "___"), TextBox).Text = item_value
+			End If
 		Catch ex As IndexOutOfRangeException
 			Throw New Exception("Specified DataField was not found.")
 		Catch ex As Exception
-			Throw New Exception(ex.InnerException.ToString)
+			Throw New Exception(If(ex.InnerException, ex).ToString, ex)
 		End Try
 	End Sub
 	Private Sub EditItemDataBinding(ByVal sender As Object, ByVal e As EventArgs)
@@ -111,7 +127,7 @@ Public Class CXDropDownColumn
 		Catch ex As IndexOutOfRangeException
 			Throw New Exception("Specified DataField was not found.")
 		Catch ex As Exception
-			Throw New Exception(ex.InnerException.ToString)
+			Throw New Exception(If(ex.InnerException, ex).ToString, ex)
 		End Try
 	End Sub
 End Class
