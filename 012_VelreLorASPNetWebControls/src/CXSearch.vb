@@ -102,6 +102,7 @@ Public Class CXSearch
         Dim i As Integer
         Dim strSelect As String
         Dim objRangeFilter As CXRangeFilter
+        Dim objField As CXField
         Dim eOddEven As CssTypeEnum
 
         Dim strDataGrid As String = "<table width=100%>"
@@ -123,18 +124,20 @@ Public Class CXSearch
                 eOddEven = CssTypeEnum.cteEvenRow
             End If
 
+            objField = GetLayoutColumn(objRangeFilter)
+
             strDataGrid = strDataGrid & "<tr>" _
                 & GetTDTagWithCss(eOddEven) & "<INPUT name=" & objRangeFilter.ColumnName _
                 & NAMETAG_DB & " style=""VISIBILITY: hidden;"" type=""text"" value=""" _
-                & mobjLayout.Columns(objRangeFilter.ColumnName).DBNameIncludeTableName _
-                & """>" & mobjLayout.Columns(objRangeFilter.ColumnName).FieldCaptionText _
+                & objField.DBNameIncludeTableName _
+                & """>" & objField.FieldCaptionText _
                 & "</td>" & GetTDTagWithCss(eOddEven) & OperatorHtml(objRangeFilter.ColumnName & NAMETAG_Oper, objRangeFilter.Operator) & "</td>"
 
-            If mobjLayout.Columns(objRangeFilter.ColumnName).FieldControlCategory = FieldControlCategoryEnum.Lookup Then
-                strSelect = ValueListHtml(objRangeFilter.ColumnName, objRangeFilter.Value1)
+            If objField.FieldControlCategory = FieldControlCategoryEnum.Lookup Then
+                strSelect = ValueListHtml(objField.FieldName, objRangeFilter.Value1)
                 strDataGrid = strDataGrid & GetTDTagWithCss(eOddEven) & strSelect.Replace("Value%%", NAMETAG_Value1) & "</td>"
 
-                strSelect = ValueListHtml(objRangeFilter.ColumnName, objRangeFilter.Value2)
+                strSelect = ValueListHtml(objField.FieldName, objRangeFilter.Value2)
                 strDataGrid = strDataGrid & GetTDTagWithCss(eOddEven) & strSelect.Replace("Value%%", NAMETAG_Value2) & "</td>"
             Else
                 If Not objRangeFilter.Value1 Is Nothing Then
@@ -204,6 +207,20 @@ Public Class CXSearch
 
     End Function
 
+    Private Function GetLayoutColumn(ByVal objRangeFilter As CXRangeFilter) As CXField
+        Dim objField As CXField
+
+        If objRangeFilter.ColumnNameIncludeTableName Then
+            For Each objField In mobjLayout.Columns
+                If objField.DBNameIncludeTableName = objRangeFilter.ColumnName Then
+                    Return objField
+                End If
+            Next
+        End If
+
+        Return mobjLayout.Columns(objRangeFilter.ColumnName)
+    End Function
+
     Private Function SelectedString(ByVal Value As Boolean) As String
         If Value Then
             Return " Selected"
@@ -252,26 +269,28 @@ Public Class CXSearch
 
     Public Overloads Sub RaisePostBackEvent(ByVal eventArgument As String) Implements System.Web.UI.IPostBackEventHandler.RaisePostBackEvent
         Dim objRangeFilter As CXRangeFilter
+        Dim objField As CXField
 
         InitializeFilters()
 
         For Each objRangeFilter In mobjFilters
+            objField = GetLayoutColumn(objRangeFilter)
             'Read value from UI
             objRangeFilter.Operator = CType(CInt(Page.Request.Form(objRangeFilter.ColumnName & NAMETAG_Oper)), ConditionOperator)
-            If mobjLayout.Columns(objRangeFilter.ColumnName).FieldControlCategory = FieldControlCategoryEnum.Lookup Then
-                If Page.Request.Form(objRangeFilter.ColumnName & NAMETAG_Value1) <> NO_SELECT Then
-                    objRangeFilter.Value1 = Page.Request.Form(objRangeFilter.ColumnName & NAMETAG_Value1)
+            If objField.FieldControlCategory = FieldControlCategoryEnum.Lookup Then
+                If Page.Request.Form(objField.FieldName & NAMETAG_Value1) <> NO_SELECT Then
+                    objRangeFilter.Value1 = Page.Request.Form(objField.FieldName & NAMETAG_Value1)
                 End If
 
-                If Page.Request.Form(objRangeFilter.ColumnName & NAMETAG_Value2) <> NO_SELECT Then
-                    objRangeFilter.Value2 = Page.Request.Form(objRangeFilter.ColumnName & NAMETAG_Value2)
+                If Page.Request.Form(objField.FieldName & NAMETAG_Value2) <> NO_SELECT Then
+                    objRangeFilter.Value2 = Page.Request.Form(objField.FieldName & NAMETAG_Value2)
                 End If
             Else
                 objRangeFilter.Value1 = Page.Request.Form(objRangeFilter.ColumnName & NAMETAG_Value1)
                 objRangeFilter.Value2 = Page.Request.Form(objRangeFilter.ColumnName & NAMETAG_Value2)
             End If
 
-            objRangeFilter.ColumnName = mobjLayout.Columns(objRangeFilter.ColumnName).DBNameIncludeTableName
+            objRangeFilter.ColumnName = objField.DBNameIncludeTableName
             objRangeFilter.ColumnNameIncludeTableName = True
         Next
 
@@ -280,6 +299,7 @@ Public Class CXSearch
     End Sub
 
     Protected Overrides Sub OnInit(ByVal e As System.EventArgs)
+        MyBase.OnInit(e)
         Dim objDataForm As CXWebDataForm
         objDataForm = CType(Page, CXWebDataForm)
         mobjApp = objDataForm.Proxy
