@@ -58,6 +58,7 @@ Public Class DropdownListEx : Inherits DropDownList
         MyBase.Render(writer)
     End Sub
     Private Sub DropdownListEx_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.SelectedIndexChanged
+        ViewState(ID & "SelectedValueEx") = SelectedValue
     End Sub
 End Class
 ''' <summary>
@@ -112,16 +113,13 @@ Public Class CXTabControl : Inherits ListControl
         ' string to the integer index.
         SelectedIndex = eventArgument
         Dim objItems As ListItem
-        ' Each item's Value must be the ID of a control that the page can find. If a lookup
-        ' returns Nothing, the resulting exception is swallowed and the remaining items keep
-        ' their current visibility.
+        ' Each item's Value is the ID of a control that the page, or else this control's naming
+        ' container, can find; an item whose control is not found is skipped.
         Try
             For Each objItems In Items
-                If objItems.Selected = True Then
-                    Me.Page.FindControl(objItems.Value).Visible = True
-                Else
-                    Me.Page.FindControl(objItems.Value).Visible = False
-                End If
+                Dim ctl As Control = Me.Page.FindControl(objItems.Value)
+                If ctl Is Nothing AndAlso Not Me.NamingContainer Is Nothing Then ctl = Me.NamingContainer.FindControl(objItems.Value)
+                If Not ctl Is Nothing Then ctl.Visible = objItems.Selected
             Next
         Catch
         End Try

@@ -16,11 +16,18 @@ Public Class CXTabControl
 
         Try
             Dim li As ListItem
+            Dim ctl As Control
             For Each li In Items
-                If li.Selected Then
-                    CType(Me.Page.FindControl(li.Value), Control).Visible = True
-                Else
-                    CType(Me.Page.FindControl(li.Value), Control).Visible = False
+                ctl = Me.Page.FindControl(li.Value)
+                If ctl Is Nothing AndAlso Not Me.NamingContainer Is Nothing Then
+                    ctl = Me.NamingContainer.FindControl(li.Value)
+                End If
+                If Not ctl Is Nothing Then
+                    If li.Selected Then
+                        ctl.Visible = True
+                    Else
+                        ctl.Visible = False
+                    End If
                 End If
             Next
 
