@@ -284,6 +284,18 @@ Public Class CXToolbar
 	''' The argument is the button ID that Render placed in the postback reference.
 	''' </summary>
 	Public Sub RaisePostBackEvent(ByVal eventArgument As String) Implements IPostBackEventHandler.RaisePostBackEvent
+		' A click is ignored when every button with the posted ID is disabled.
+		Dim bDisabled As Boolean = False
+		For Each oBtn As CXToolbarButton In Buttons
+			If oBtn.ID = eventArgument Then
+				If oBtn.Enabled Then
+					bDisabled = False
+					Exit For
+				End If
+				bDisabled = True
+			End If
+		Next
+		If bDisabled Then Return
 		OnButtonClick(New CXToolbarEventArgs(eventArgument))
 	End Sub
 

@@ -310,6 +310,18 @@ Public Class CXToolbar
 
     ''' <summary>Handle the IPostBackEventHandler interface.</summary>
     Public Sub RaisePostBackEvent(ByVal eventArgument As String) Implements System.Web.UI.IPostBackEventHandler.RaisePostBackEvent
+        ' A click is ignored when every button with the posted ID is disabled.
+        Dim bDisabled As Boolean = False
+        For Each oBtn As CXToolbarButton In Buttons
+            If oBtn.ID = eventArgument Then
+                If oBtn.Enabled Then
+                    bDisabled = False
+                    Exit For
+                End If
+                bDisabled = True
+            End If
+        Next
+        If bDisabled Then Return
         ' Wraps the posted button ID in event args and raises ButtonClick.
         OnButtonClick(New CXToolbarEventArgs(eventArgument))
     End Sub
