@@ -51,6 +51,7 @@ Public Class DropdownListEx
     End Sub
 
     Private Sub DropdownListEx_SelectedIndexChanged(ByVal Sender As Object, ByVal e As EventArgs) Handles MyBase.SelectedIndexChanged
+        ViewState(ID & "SelectedValueEx") = SelectedValue
 
     End Sub
 
