@@ -273,17 +273,23 @@ Public Class SwitchboardGroup
     End Sub
 
     ''' <summary>
-    ''' Restores each stored entry by name through reflection, like SwitchboardItem. Entries
-    ''' missing from the stored data keep their initializers.
+    ''' Restores each stored entry by name through reflection, like SwitchboardItem, except
+    ''' Items, which is assigned to its field. Entries missing from the stored data keep their
+    ''' initializers, and Items starts as an empty list.
     ''' </summary>
     Private Sub New(ByVal info As System.Runtime.Serialization.SerializationInfo, ByVal context As System.Runtime.Serialization.StreamingContext)
         Dim item As System.Runtime.Serialization.SerializationEntry
 
+        mItems = New SwitchboardItems(Me)
         Dim iter As System.Runtime.Serialization.SerializationInfoEnumerator
         iter = info.GetEnumerator
         While (iter.MoveNext)
             item = iter.Current
-            Util.GetProperty(Me, item.Name).SetValue(Me, item.Value, Nothing)
+            If item.Name = "Items" Then
+                If Not item.Value Is Nothing Then mItems = CType(item.Value, SwitchboardItems)
+            Else
+                Util.GetProperty(Me, item.Name).SetValue(Me, item.Value, Nothing)
+            End If
         End While
     End Sub
 
