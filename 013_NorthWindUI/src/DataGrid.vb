@@ -245,7 +245,8 @@ Public Class DataGrid
     ''' handlers can receive the same row index more than once.
     ''' </summary>
     Protected Overrides Sub OnCurrentCellChanged(ByVal e As System.EventArgs)
-        ' No event is raised while the grid is unbound.
+        MyBase.OnCurrentCellChanged(e)
+        ' No SelectedRowChanged event is raised while the grid is unbound.
         If MyBase.DataSource Is Nothing Then Return
         RaiseEvent SelectedRowChanged(Me, New CurrentGridRowIndexEventArgs(Me.CurrentRowIndex))
     End Sub
