@@ -258,14 +258,14 @@ Partial Public Class frmOrderBase__
         '
         'dtpShippedDate
         '
-        Me.dtpShippedDate.Format = System.Windows.Forms.DateTimePickerFormat.Time
+        Me.dtpShippedDate.Format = System.Windows.Forms.DateTimePickerFormat.Short
         Me.dtpShippedDate.Location = New System.Drawing.Point(160, 23)
         Me.dtpShippedDate.Name = "dtpShippedDate"
         Me.dtpShippedDate.Size = New System.Drawing.Size(166, 21)
         Me.dtpShippedDate.ShowCheckBox = True
-        Me.dtpShippedDate.ShowUpDown = True
+        Me.dtpShippedDate.ShowUpDown = False
         Me.dtpShippedDate.TabIndex = 15
-        Me.dtpShippedDate.Format = System.Windows.Forms.DateTimePickerFormat.Time
+        Me.dtpShippedDate.Format = System.Windows.Forms.DateTimePickerFormat.Short
         '
         'lblShippedDate
         '
