@@ -164,7 +164,9 @@ Partial Public Class frmMain
                 objFrmLogin = New frmLogin()
                 ' A cancelled login dialog returns early, leaving the menus in the logged-off
                 ' state and the switchboard empty.
-                If objFrmLogin.ShowDialog() <> DialogResult.OK Then
+                Dim dlgResult As DialogResult = objFrmLogin.ShowDialog()
+                objFrmLogin.Dispose()
+                If dlgResult <> DialogResult.OK Then
                     Exit Sub
                 End If
                 ' The name is read from the thread's principal after the dialog returns OK, and it
@@ -329,6 +331,8 @@ Partial Public Class frmMain
             ' After the error is reported, control falls off the end of the function, which
             ' returns the Boolean default, False.
             ErrorMsg(ex, Me.GetType, "CallPromptForm")
+        Finally
+            objPromptForm.Dispose()
         End Try
     End Function
     Public Function GetLookup() As Object Implements IWindowsAppManager.GetLookup
@@ -492,6 +496,7 @@ Partial Public Class frmMain
             Case "mnuFileChangePwd"
                 frm = New frmChangePwd
                 frm.ShowDialog()
+                frm.Dispose()
             Case "mnuFileClose"
                 CloseMdi()
             Case "mnuFileCloseAll"

@@ -137,7 +137,9 @@ Public Class frmMain
         Select Case ConfigurationSettings.AppSettings("Authentication")
             Case "VelreLor"
                 objLogin = New frmLogin()
-                If objLogin.ShowDialog = Windows.Forms.DialogResult.OK Then
+                Dim dlgResult As System.Windows.Forms.DialogResult = objLogin.ShowDialog
+                objLogin.Dispose()
+                If dlgResult = Windows.Forms.DialogResult.OK Then
                     ' After a successful dialog the thread principal carries the signed-in
                     ' identity, and its name is shown through Status.
                     Status(Thread.CurrentPrincipal.Identity.Name, 1)
@@ -329,6 +331,8 @@ Public Class frmMain
             ' After an error is reported, the function ends without a Return, so VB gives the
             ' caller False.
             ErrorMsg(ex, Me.GetType, "CallPromptForm")
+        Finally
+            f.Dispose()
         End Try
 
     End Function
@@ -547,6 +551,7 @@ Public Class frmMain
                 Dim f As frmChangePwd
                 f = New frmChangePwd
                 f.ShowDialog()
+                f.Dispose()
             Case "mnuFileClose"
                 CloseMdi()
             Case "mnuFileCloseAll"
@@ -628,9 +633,9 @@ Public Class frmMain
 
         Dim strExecDirectory As String = Path.GetDirectoryName(Application.ExecutablePath)
         ' Picks where the layout XML is loaded from. If Dir returns a non-empty string for the
-        ' executable's folder, the file is read from that folder. Otherwise it is read from
-        ' the UI folder found by GetDBDirectory.
-        If Dir(strExecDirectory) <> String.Empty Then
+        ' layout file in the executable's folder, the file is read from that folder. Otherwise
+        ' it is read from the UI folder found by GetDBDirectory.
+        If Dir(strExecDirectory & "\NorthWind_lay.xml") <> String.Empty Then
             Me.mobjLayout = CXLayoutFile.NewLayoutFile(strExecDirectory & "\NorthWind_lay.xml", Me)
         Else
             Me.mobjLayout = CXLayoutFile.NewLayoutFile(GetDBDirectory() & "\NorthWind_lay.xml", Me)
