@@ -301,8 +301,7 @@ Public Class CXLayoutFile
         End Try
 
         ' Layouts are addressed in the XPath by element name while .Name comes from the Name
-        ' attribute. TranslateColumns builds its paths from that attribute, so column cell styles
-        ' and fmtConditions are found only where the two match.
+        ' attribute. TranslateColumns builds its paths from the element name as well.
         xmlEl = xmlDoc.SelectSingleNode("//" & strSearchText & "/cObjects")
 
         For Each xmlLay In xmlEl.ChildNodes
@@ -431,7 +430,7 @@ Public Class CXLayoutFile
     ''' <summary>
     ''' Builds one field per child of the Columns element, keyed by element name, with all listed
     ''' attributes required. The cell style and fmtConditions paths are rebuilt from the root name
-    ''' and objLay.Name rather than derived from xmlEl.
+    ''' and the element name of the layout that holds xmlEl.
     ''' </summary>
     Private Function TranslateColumns(ByVal xmlDoc As XmlDocument, ByVal xmlEl As XmlElement, ByVal objLay As CXObjectLay) As CXFields
 
@@ -491,11 +490,11 @@ Public Class CXLayoutFile
                 .CSColumnSetRow = CInt(xmlEl2.GetAttribute("CSColumnSetRow"))
                 .CSRowSpan = CInt(xmlEl2.GetAttribute("CSRowSpan"))
                 .CSUseColumnSet = CInt(xmlEl2.GetAttribute("CSUseColumnSet"))
-                .FormatStyleInternal = Me.GetInternalFormatStyle(xmlDoc, "//" & xmlDoc.DocumentElement.Name & "/cObjects/" & objLay.Name & "/Columns/" & xmlEl2.Name & "/CellStyle")
+                .FormatStyleInternal = Me.GetInternalFormatStyle(xmlDoc, "//" & xmlDoc.DocumentElement.Name & "/cObjects/" & xmlEl.ParentNode.Name & "/Columns/" & xmlEl2.Name & "/CellStyle")
                 ' fmtConditions is optional. A missing element makes TranslatePKFields throw,
                 ' which is swallowed here and leaves fmtConditions unassigned.
                 Try
-                    xmlEl3 = xmlDoc.SelectSingleNode("//" & xmlDoc.DocumentElement.Name & "/cObjects/" & objLay.Name & "/Columns/" & xmlEl2.Name & "/fmtConditions")
+                    xmlEl3 = xmlDoc.SelectSingleNode("//" & xmlDoc.DocumentElement.Name & "/cObjects/" & xmlEl.ParentNode.Name & "/Columns/" & xmlEl2.Name & "/fmtConditions")
                     .fmtConditions = TranslatePKFields(xmlEl3)
                 Catch
                 End Try
