@@ -305,9 +305,10 @@ Public Class DataGridDateTimePickerColumn
         ' Each search starts one past the previous hit, so hits ends one above the number of
         ' matches, since the final failed search is counted too.
         Do While (nRet <> -1)
-            nRet = Text.IndexOf("r\n", nRet + 1)
+            nRet = Text.IndexOf(ControlChars.CrLf, Math.Min(nRet + 1, Text.Length))
             hits += 1
         Loop
+        Return DataGridTableStyle.DataGrid.Font.Height * hits + yMargin
     End Function
 
     ' *************************************************************************
@@ -369,9 +370,8 @@ Public Class DataGridDateTimePickerColumn
         mobjDTP.ValueEx = OldVal
 
         ' A character that started the editing replaces the value
-        If Not instantText Is Nothing Then
-            ' A typed character that is not a date makes CType throw InvalidCastException;
-            ' Edit has no handler, so the exception leaves Edit before InEdit is set.
+        If Not instantText Is Nothing AndAlso IsDate(instantText) Then
+            ' A typed character that is not a date leaves the value loaded from the row.
             mobjDTP.ValueEx = CType(instantText, DateTime)
         End If
 
@@ -543,6 +543,8 @@ Public Class DataGridDateTimePickerColumn
         Dim backBrush As New SolidBrush(MyBase.DataGridTableStyle.BackColor)
         Dim foreBrush As New SolidBrush(MyBase.DataGridTableStyle.ForeColor)
         PaintText(g, Bounds, [Text], backBrush, foreBrush, AlignToRight)
+        backBrush.Dispose()
+        foreBrush.Dispose()
     End Sub
 
 End Class
