@@ -174,6 +174,7 @@ Public Class DataGridImageColumn
                     Dim ms As IO.MemoryStream = New IO.MemoryStream(CType(value, Byte()))
                     Dim objImg = New Bitmap(ms)
                     Result = objImg.Size
+                    objImg.Dispose()
                 Catch
                     ' do nothing
                 End Try
@@ -276,6 +277,7 @@ Public Class DataGridImageColumn
                 ' DrawImage with a rectangle stretches the picture to fill the whole cell,
                 ' whatever its own aspect ratio.
                 g.DrawImage(objImg, Bounds)
+                objImg.Dispose()
             Catch
                 ' do nothing
             End Try
@@ -340,16 +342,18 @@ Public Class DataGridImageColumn
         ' Mirrors GetPreferredSize: ImageSize counts as unset when its Width is 0.
         If ImageSize.Width = 0 Then
             If Not IsDBNull(value) Then
-                ' If decoding fails, the Catch swallows the error and control falls out of the
-                ' function, which then returns Integer's default of 0.
+                ' If decoding fails, the Catch gives the fallback height.
                 Try
                     Dim ms As IO.MemoryStream = New IO.MemoryStream(CType(value, Byte()))
                     Dim objImg = New Bitmap(ms)
                     ' Example: a decoded picture 64 pixels high with yMargin 0 asks for a
                     ' 64-pixel row.
-                    Return objImg.Size.Height + yMargin
+                    Dim intHeight As Integer = objImg.Size.Height
+                    objImg.Dispose()
+                    Return intHeight + yMargin
                 Catch
-                    ' do nothing
+                    ' Bytes that cannot be decoded get the same fallback height as a DBNull cell.
+                    Return 12 + yMargin
                 End Try
             Else
                 ' A DBNull cell gets the same fallback height as GetMinimumHeight.
@@ -535,9 +539,10 @@ Public Class DataGridImageColumn
                 ' Saving with RawFormat re-encodes the picture in the format it was loaded
                 ' from, so the stored bytes keep the file's own format.
                 bmp.Save(ms, bmp.RawFormat)
+                bmp.Dispose()
                 ' The picture is only held here; it reaches the row when the grid next calls
                 ' Commit while InEdit is True.
-                NewVal = ms.GetBuffer
+                NewVal = ms.ToArray
                 mblnChanged = True
             Catch ex As Exception
                 MsgBox(ex.GetBaseException.Message, MsgBoxStyle.Critical)

@@ -637,7 +637,7 @@ Public MustInherit Class BusinessBaseDerived
 #Region "Other General Functions"
        ''' <summary>
        ''' The image must actually be a Bitmap or the cast throws; it is saved in its original
-       ''' format. GetBuffer returns the stream's internal array.
+       ''' format. ToArray returns only the bytes written, without the stream's spare capacity.
        ''' </summary>
        Protected Function ImageToByteArray(ByVal value As System.Drawing.Image) As Byte()
            Dim oBitmap As Bitmap
@@ -646,7 +646,7 @@ Public MustInherit Class BusinessBaseDerived
            oBitmap = CType(value, Bitmap)
            stm = New System.IO.MemoryStream
            oBitmap.Save(stm, oBitmap.RawFormat)
-           Return stm.GetBuffer
+           Return stm.ToArray
        End Function
 
        Protected Function ByteArrayToImage(ByVal value() As Byte) As System.Drawing.Image
