@@ -154,9 +154,9 @@ Public Class DataGridComboBoxColumn
         ' Mono's combo refuses Nothing as a selected value (a new row has none): it then selects nothing.
         If Me.OldVal Is Nothing Then Me.mobjCombo.SelectedIndex = -1 Else Me.mobjCombo.SelectedValue = Me.OldVal
 
-        ' Text typed to start the edit replaces the stored value as the selected value.
+        ' Text typed to start the edit replaces the combo text.
         If Not InstantText Is Nothing Then
-            Me.mobjCombo.SelectedValue = InstantText
+            Me.mobjCombo.Text = InstantText
         End If
 
         Me.mobjCombo.RightToLeft = Me.DataGridTableStyle.DataGrid.RightToLeft
@@ -302,6 +302,9 @@ Public Class DataGridComboBoxColumn
             ElseIf TypeOf Me.mobjCombo.DataSource Is DataViewManager Then
                 LookupTable = CType(Me.mobjCombo.DataSource, DataViewManager).DataSet.Tables(0)
             End If
+            If LookupTable Is Nothing Then
+                Return Me.GetText(Value)
+            End If
 
             ' The primary key of the lookup table itself is reassigned to the ValueMember column
             ' on every call, which is every cell paint, so Rows.Find can search by key.
@@ -344,6 +347,8 @@ Public Class DataGridComboBoxColumn
         End If
         Dim ForeBrush As Brush = New SolidBrush(Me.DataGridTableStyle.ForeColor)
         Me.PaintText(g, Bounds, Text, BackBrush, ForeBrush, AlignToRight)
+        BackBrush.Dispose()
+        ForeBrush.Dispose()
     End Sub
 
     Private Overloads Sub PaintText(ByVal g As Graphics, ByVal TextBounds As Rectangle, ByVal Text As String, ByVal BackBrush As Brush, ByVal ForeBrush As Brush, ByVal AlignToRight As Boolean)
