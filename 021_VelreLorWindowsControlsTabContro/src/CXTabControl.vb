@@ -311,6 +311,8 @@ Partial Public Class CXTabControl
     ''' state.
     ''' </summary>
     Private Sub mTabs_Cleared() Handles mTabs.Cleared
+        mSelected = -1
+        mScrollValue = 0
         OnResize(New System.EventArgs)
     End Sub
 
@@ -338,18 +340,17 @@ Partial Public Class CXTabControl
     End Sub
 
     ''' <summary>
-    ''' After removal the previous position is selected when index &gt; 0. For index 0 the check
-    ''' uses the new count: removing the first of three pages leaves two, 0 &lt; 1 holds and
-    ''' SelectTab(1) runs; if only one page remains, no call is made and mSelected keeps its old
-    ''' value.
+    ''' After removal the previous position is selected when index &gt; 0. For index 0 the new
+    ''' first page is selected whenever any page remains.
     ''' </summary>
     Private Sub mTabs_Removed(ByVal index As Integer, ByVal value As Object) Handles mTabs.Removed
         RemoveTabPage(index, value)
         OnResize(New System.EventArgs)
         If index > 0 Then
             SelectTab(index - 1)
-        ElseIf index < (TabPages.Count - 1) Then
-            SelectTab(index + 1)
+        ElseIf index < TabPages.Count Then
+            mSelected = -1
+            SelectTab(index)
         End If
     End Sub
 
@@ -381,6 +382,7 @@ Partial Public Class CXTabControl
     ''' </summary>
     Protected Overridable Sub RemoveTabPage(ByVal index As Integer, ByVal tabPage As CXTabPage)
         Panel1.Controls.Remove(tabPage)
+        RemoveHandler tabPage.PropertyChanged, AddressOf TabPagePropertyChanged
 
         If Not (mTabStripFormatter Is Nothing) Then
             mTabStripFormatter(TabStripFormatTypeConstants.tfRemoveTab, Me, tabPage)
@@ -415,7 +417,7 @@ Partial Public Class CXTabControl
         ' The formatter call and repaint come before the event, so SelectedIndexChanged
         ' handlers already see the new mSelected and a pending repaint.
         If Not (mTabStripFormatter Is Nothing) Then
-            mTabStripFormatter(TabStripFormatTypeConstants.tfSelectTab, Me, page)
+            mTabStripFormatter(TabStripFormatTypeConstants.tfSelectTab, Me, TabPages(index))
         End If
         Invalidate()
         OnSelectedIndexChanged()
@@ -489,13 +491,13 @@ Partial Public Class CXTabControl
             Panel1.Size = New System.Drawing.Size(remainingX, remainingY - TabHeight)
 
             If Not (mTabStrip Is Nothing) Then
-                mTabStrip.Location = New System.Drawing.Point(PageOffsetLeft + border, Panel1.Height)
+                mTabStrip.Location = New System.Drawing.Point(PageOffsetLeft + border, Panel1.Bottom)
                 mTabStrip.Size = New System.Drawing.Size(remainingX, TabHeight)
             End If
         Else
             ' With the example numbers, top tabs put the panel at (1, 33) and the strip at (1,
             ' 0), 246 by 32.
-            Panel1.Location = New System.Drawing.Point(PageOffsetLeft + border, TabHeight + border)
+            Panel1.Location = New System.Drawing.Point(PageOffsetLeft + border, PageOffsetTop + TabHeight + border)
             Panel1.Size = New System.Drawing.Size(remainingX, remainingY - TabHeight)
 
             If Not (mTabStrip Is Nothing) Then
@@ -866,8 +868,9 @@ Partial Public Class CXTabControl
     End Sub
 
     ''' <summary>
-    ''' A rectangle's position plus mScrollValue gives the TabPages index; with mScrollValue 2,
-    ''' a hit in the second rectangle returns 3. Returns -1 on a miss or before the first paint.
+    ''' Rectangles map to TabPages from mScrollValue on, skipping hidden pages; with mScrollValue
+    ''' 2 and none hidden, a hit in the second rectangle returns 3. Returns -1 on a miss or
+    ''' before the first paint.
     ''' </summary>
     Private Function IsInTab(ByVal pi As PointF) As Integer
         If mDrawRects Is Nothing Then
@@ -875,11 +878,19 @@ Partial Public Class CXTabControl
         End If
 
         Dim i As Integer
+        Dim pageIndex As Integer = mScrollValue
         For i = 0 To mDrawRects.Count - 1
+            While pageIndex < TabPages.Count AndAlso TabPages(pageIndex).Hidden
+                pageIndex = pageIndex + 1
+            End While
+            If pageIndex >= TabPages.Count Then
+                Exit For
+            End If
             Dim r As System.Drawing.RectangleF = mDrawRects(i)
             If r.Contains(pi) Then
-                Return i + mScrollValue
+                Return pageIndex
             End If
+            pageIndex = pageIndex + 1
         Next
         Return -1
     End Function
@@ -952,6 +963,11 @@ Partial Public Class CXTabControl
                 g.DrawLine(clrDarkDark, rc.Right, rc.Top - 1, rc.Right, rc.Bottom)
                 g.DrawLine(clrBG, rc.Left + 1, rc.Top - 1, rc.Right - 1, rc.Top - 1)
             End If
+            remainingSpace.Dispose()
+            clr.Dispose()
+            clrBG.Dispose()
+            clrDark.Dispose()
+            clrDarkDark.Dispose()
         Else
             ' Not selected
             Dim remainingSpace = New SolidBrush(BackColorTabArea)
@@ -959,6 +975,7 @@ Partial Public Class CXTabControl
             rc.Height = rc.Height - 2
 
             g.FillRectangle(remainingSpace, rc)
+            remainingSpace.Dispose()
 
             ' Draw the right edge line unless the next tab is the selected one
             Dim pos As Integer = tabPage.Index
@@ -969,6 +986,7 @@ Partial Public Class CXTabControl
             If bDraw Then
                 Dim clrDark As Pen = New Pen(SystemColors.ControlDark)
                 g.DrawLine(clrDark, rc.Right, rc.Top + 2, rc.Right, rc.Bottom - 4)
+                clrDark.Dispose()
             End If
         End If
     End Sub
@@ -1059,6 +1077,7 @@ Partial Public Class CXTabControl
                 g.DrawString("r", f, brush, backRc, StringFormat.GenericDefault)
         End Select
         brush.Dispose()
+        f.Dispose()
     End Sub
 
 #Region "Tab Control Host Page class"
