@@ -62,11 +62,11 @@ Public Class CXTabControlDesigner
             ' 512, 513 and 514 are the Windows mouse-move, left-button-down and left-button-up
             ' messages; the message id is passed on so the control can tell them apart.
             Case 512, 513, 514
-                ' The hit test goes to the current primary selection; when nothing is selected
-                ' or the selection is not a CXTabControl, the resulting exception is swallowed
-                ' and the message still reaches the base designer.
+                ' The hit test goes to the control this designer is attached to; if it is not
+                ' a CXTabControl, the resulting exception is swallowed and the message still
+                ' reaches the base designer.
                 Try
-                    With CType(SelectionService.PrimarySelection, CXTabControl)
+                    With CType(Control, CXTabControl)
                         .InternalHitTest(New PointF(Me.LoWord(m.LParam.ToInt32), Me.HiWord(m.LParam.ToInt32)), m.Msg)
                     End With
                 Catch ex As Exception
@@ -140,7 +140,7 @@ Public Class CXIntegerConverter
     Inherits Int16Converter
 
     Public Overrides Function GetStandardValues(ByVal context As ITypeDescriptorContext) As StandardValuesCollection
-        Dim inst As CXTabControl = CType(context.Instance, CXTabControl)
+        Dim inst As CXTabControl = TryCast(context.Instance, CXTabControl)
         If inst Is Nothing Then
             Return New StandardValuesCollection(New Integer() {})
         End If
