@@ -55,7 +55,7 @@
     Public ReadOnly Property Selected() As Boolean
         Get
             If TabControl Is Nothing Then Return False
-            ' Compares positions, so the result follows Index and its lookup by caption.
+            ' Compares positions, so the result follows Index and its lookup by reference.
             Return TabControl.SelectedIndex = Index
         End Get
     End Property
@@ -72,12 +72,13 @@
      Public ReadOnly Property Index() As Integer
         Get
             If Owner Is Nothing Then Return -1
-            ' Pages are matched by Text, not by reference, so two pages with the same caption
-            ' both report the position of the first one.
-            For i As Integer = 0 To Owner.Count
+            ' Pages are matched by reference, so two pages with the same caption each report
+            ' their own position.
+            For i As Integer = 0 To Owner.Count - 1
                 Dim tp As CXTabPage = Owner.Item(i)
-                If Text = tp.Text Then Return i
+                If tp Is Me Then Return i
             Next
+            Return -1
         End Get
     End Property
 
