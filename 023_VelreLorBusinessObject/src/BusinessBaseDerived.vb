@@ -797,7 +797,7 @@ Public MustInherit Class BusinessBaseDerived
            Dim lmethodInfo As MethodInfo
            Dim args(1) As Object
 
-           args(0) = CXLookupCallTypeConstants.ccCache
+           args(0) = callType
            args(1) = FeedParameters(PropertyName)
 
            lmethodInfo = oLookup.GetType.GetMethod(strMethodName, BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Static Or BindingFlags.Instance)
@@ -1072,9 +1072,12 @@ Public MustInherit Class BusinessBaseDerived
        End Sub
 
        Sub New(ByVal message As String, ByVal innerException As System.Exception)
-           ' The stored text joins the message and the inner message with CRLF; together with the
-           ' chained constructors this logs three entries.
-           Me.New(message & vbCrLf & innerException.Message)
+           ' The inner exception is kept as InnerException, and Message joins the message and the
+           ' inner message with CRLF; this logs three entries.
+           MyBase.New(message, innerException)
+           CXEventLog.WriteEntry("An unexpected error occurred.")
+           mstrMessage = message
+           CXEventLog.WriteEntry(message)
 
            If Not innerException Is Nothing Then
                CXEventLog.WriteEntry(CType(innerException.Message, String).ToString)
