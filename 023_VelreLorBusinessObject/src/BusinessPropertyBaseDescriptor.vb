@@ -153,11 +153,12 @@ Public MustInherit Class BusinessPropertyBaseDescriptor
     End Function
 
     Public Overrides Sub SetValue(ByVal component As Object, ByVal value As Object)
-        ' Any exception from the wrapped setter is swallowed, so the grid gets no error and the
+        ' Any exception from the wrapped setter is passed on, so the grid gets the error and the
         ' property keeps whatever value the wrapped descriptor left.
         Try
             Me.basePropertyDescriptor.SetValue(component, value)
         Catch
+            Throw
         End Try
 
     End Sub
@@ -168,5 +169,9 @@ Public MustInherit Class BusinessPropertyBaseDescriptor
     ''' </summary>
     Public Overrides Sub AddValueChanged(ByVal component As Object, ByVal handler As System.EventHandler)
         Me.basePropertyDescriptor.AddValueChanged(component, handler)
+    End Sub
+
+    Public Overrides Sub RemoveValueChanged(ByVal component As Object, ByVal handler As System.EventHandler)
+        Me.basePropertyDescriptor.RemoveValueChanged(component, handler)
     End Sub
 End Class
