@@ -12,9 +12,9 @@ Public Class ValidationRulesBase
         ' CallByName does a late-bound property get, so the target must expose a readable property
         ' with the name given in e.PropertyName.
         Dim Value As Object = CallByName(target, e.PropertyName, CallType.Get)
-        ' A string fails only when it has zero length; a value of any other type fails only when
-        ' it holds DBNull, so a zero number passes.
-        If TypeOf Value Is String Then
+        ' A string fails only when it has zero length and a missing value (Nothing) fails; a value
+        ' of any other type fails only when it holds DBNull, so a zero number passes.
+        If Value Is Nothing OrElse TypeOf Value Is String Then
             Return Len(Value) > 0
         Else
             Return Not IsDBNull(Value)
