@@ -26,7 +26,9 @@ Namespace CustomAttribute
         End Function
 
         Public Shared Function IsDateType(ByVal curType As System.Type, ByVal PropName As String) As Boolean
-            Return IsDateTypeAttribute.IsDateType(GetLinkedProperty(curType, PropName))
+            Dim pi As System.Reflection.PropertyInfo = GetLinkedProperty(curType, PropName)
+            If pi Is Nothing Then Return False
+            Return IsDateTypeAttribute.IsDateType(pi)
         End Function
 
         ''' <summary>
