@@ -453,6 +453,7 @@ Friend Class DBFunctions
         AddWithValue = CType(Configuration.ConfigurationSettings.AppSettings("MTSTransaction"), Boolean)
 
         sqlConn.Open()
+        Try
         sqlComd.Connection = sqlConn
 
         If Not AddWithValue Then
@@ -561,7 +562,6 @@ Friend Class DBFunctions
             sqlComd.CommandText = "DELETE FROM " & strSrcTable & "  " & DBFunctions.WhereClause(ObjectToFilters(objType, crit), DBTable.TableName, sqlComd)
         End If
 
-        Try
             ' Log entries are written only after the commit succeeds. The criteria text and
             ' the type name identify the deleted row.
             sqlComd.ExecuteNonQuery()
@@ -571,7 +571,7 @@ Friend Class DBFunctions
             CXEventLog.WriteEntry(crit.ToString & " has been deleted.")
             CXEventLog.WriteLogEntry(CXEventLog.UserActionConstants.uaDelete, objType.Name)
         Catch ex As Exception
-            If Not AddWithValue Then
+            If Not AddWithValue AndAlso sqlTrans IsNot Nothing Then
                 sqlTrans.Rollback()
             End If
             ' When this method owns the transaction, a failure rolls it back. The original
@@ -801,7 +801,7 @@ Friend Class DBFunctions
         cmd.ExecuteNonQuery()
 
         CXEventLog.WriteEntry(objBO.ToString & " has been deleted.")
-        CXEventLog.WriteLogEntry(CXEventLog.UserActionConstants.uaDelete, BusinessBase.Name)
+        CXEventLog.WriteLogEntry(CXEventLog.UserActionConstants.uaDelete, objBO.GetType.Name)
         objBO.MarkNew()
     End Sub
 
@@ -1030,7 +1030,7 @@ Friend Class DBFunctions
         MarkOld(objBO)
 
         CXEventLog.WriteEntry(objBO.ToString & " has been inserted.")
-        CXEventLog.WriteLogEntry(CXEventLog.UserActionConstants.uaInsert, BusinessBase.Name)
+        CXEventLog.WriteLogEntry(CXEventLog.UserActionConstants.uaInsert, objBO.GetType.Name)
 
     End Sub
 
@@ -1300,12 +1300,12 @@ Friend Class DBFunctions
 
         End If
 
-        ' Only parameters whose Direction is exactly Output are copied back, using the same
+        ' Parameters whose Direction is Output or InputOutput are copied back, using the same
         ' one-character-mark name rule as DBInsert.
         If UseStoredProcedure Then
             'set output value
             For Each prmUpdate In cmd.Parameters
-                If prmUpdate.Direction = ParameterDirection.Output Then
+                If prmUpdate.Direction = ParameterDirection.Output OrElse prmUpdate.Direction = ParameterDirection.InputOutput Then
                     PropertyToField(GetProperty(objBO.GetType, prmUpdate.ParameterName.Substring(1)), objBO).SetValue(objBO, prmUpdate.Value)
                 End If
             Next
@@ -1327,7 +1327,7 @@ Friend Class DBFunctions
         MarkOld(objBO)
 
         CXEventLog.WriteEntry(objBO.ToString & " has been updated.")
-        CXEventLog.WriteLogEntry(CXEventLog.UserActionConstants.uaUpdate, BusinessBase.Name)
+        CXEventLog.WriteLogEntry(CXEventLog.UserActionConstants.uaUpdate, objBO.GetType.Name)
 
     End Sub
 
@@ -1578,7 +1578,7 @@ Friend Class DBFunctions
 
                                 attpDate = CustomAttribute.IsDateTypeAttribute.GetIsDateTypeAttribute(objPInfo)
                                 If attpDate IsNot Nothing Then
-                                    .Value = GetSmartDateDBValue(objPInfo, objBO, attpDate.TimeOnly)
+                                    .Value = GetSmartDateDBValue(objPKPInfo, objBO, attpDate.TimeOnly)
                                 Else
                                     .Value = objPKPInfo.GetValue((objBO), Nothing)
                                 End If
@@ -1646,7 +1646,7 @@ Friend Class DBFunctions
 
         CXEventLog.WriteEntry(objBO.ToString & " has been updated.")
 
-        CXEventLog.WriteLogEntry(CXEventLog.UserActionConstants.uaUpdate, objType.Name)
+        CXEventLog.WriteLogEntry(CXEventLog.UserActionConstants.uaUpdate, objBO.GetType.Name)
 
     End Sub
 
@@ -3084,6 +3084,7 @@ Friend Class DBFunctions
                                 ' top of the stack.
                                 parents.Push(curType)
                                 LoadDataSet(ds, objChildType, Filters, nLevel - 1, parents, False)
+                                parents.Pop()
                             ElseIf objPInfo.PropertyType.IsSubclassOf(GetType(CSLA.BusinessBase)) Then
                                 objType = objPInfo.PropertyType
                                 If parents Is Nothing Then
@@ -3091,6 +3092,7 @@ Friend Class DBFunctions
                                 End If
                                 parents.Push(curType)
                                 LoadDataSet(ds, objType, Filters, nLevel - 1, parents, False)
+                                parents.Pop()
                             End If
                         End If
                     End If
@@ -3238,7 +3240,7 @@ Friend Class DBFunctions
 
                             linkProps = CustomAttribute.CXLinkPropertyAttribute.GetLinkProperties(objPInfo)
 
-                            strSql.Insert(0, "( ", 2)
+                            strSql.Insert(0, "( ")
                             strSql.Append(" )")
                             strSql.Append(" INNER JOIN " & leftM & strParentTable & RightM & _
                                           " ON ")
