@@ -83,6 +83,8 @@ Public Class DatabaseHelper
         Catch ex As Exception
             Throw New CXAppException("Executing SQL string failed:""" & strSQL & """", ex)
         Finally
+            cmd.Dispose()
+            If TypeOf da Is IDisposable Then CType(da, IDisposable).Dispose()
             cnn.Close()
         End Try
 
@@ -107,6 +109,8 @@ Public Class DatabaseHelper
         Catch ex As Exception
             Throw New CXAppException("Executing SQL string failed:""" & strSQL & """", ex)
         Finally
+            cmd.Dispose()
+            If TypeOf da Is IDisposable Then CType(da, IDisposable).Dispose()
             cnn.Close()
         End Try
 
@@ -142,7 +146,7 @@ Public Class DatabaseHelper
         Catch ex As Exception
             isoLevel = IsolationLevel.ReadCommitted
         End Try
-        Return CType(Activator.CreateInstance(dbTransType, CBool(isoLevel)), IDbTransaction)
+        Return CType(Activator.CreateInstance(dbTransType, New Object() {isoLevel}), IDbTransaction)
     End Function
 
     Public Shared Function CreateDbCommand() As IDbCommand
