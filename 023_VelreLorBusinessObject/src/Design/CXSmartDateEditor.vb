@@ -20,7 +20,7 @@ Namespace Design
                     Try
                         CancelValue = CDate(CStr(value))
                     Catch
-                        CancelValue = Nothing
+                        CancelValue = mCalendar.MinDate
                     End Try
                     mCalendar.SelectionStart = CancelValue
                     mCalendar.SelectionEnd = CancelValue
@@ -28,6 +28,7 @@ Namespace Design
                     If CancelValue <> mCalendar.SelectionStart Then
                         value = mCalendar.SelectionStart.ToString()
                     End If
+                    mCalendar.Dispose()
                 End If
             End If
             Return value
