@@ -23,7 +23,8 @@ Namespace Filters
         End Enum
 
         ''' <summary>
-        ''' Position of this collection within its parent, set by OnInsert; every leaf filter here
+        ''' Position of this collection within its parent, set by OnInsert and renumbered by
+        ''' OnRemoveComplete; every leaf filter here
         ''' receives it as FilterIndex, so parameter names within one group differ only by column
         ''' name.
         ''' </summary>
@@ -133,7 +134,7 @@ Namespace Filters
                         End If
                         a = a & "( " & strCriteria & " )"
                     End If
-                Catch
+                Catch When TypeOf Me.InnerList.Item(i) Is CXFilters
                     fs = CType(Me.InnerList.Item(i), CXFilters)
                     strCriteria = fs.WhereClause(strSrcTable, cmd)
                     If strCriteria <> "" Then
@@ -182,6 +183,15 @@ Namespace Filters
             If TypeOf value Is CXFilters Then
                 CType(value, CXFilters).Index = index
             End If
+        End Sub
+
+        Protected Overrides Sub OnRemoveComplete(ByVal index As Integer, ByVal value As Object)
+            Dim i As Integer
+            For i = index To Me.Count - 1
+                If TypeOf Me.InnerList.Item(i) Is CXFilters Then
+                    CType(Me.InnerList.Item(i), CXFilters).Index = i
+                End If
+            Next
         End Sub
     End Class
 End Namespace
