@@ -106,6 +106,13 @@ Public Class NorthWindCXTests
     End Sub
 
     <Fact>
+    Public Sub OrdersAreFoundOutsideAFreightRange()
+        Dim filters As New CXFilters
+        filters.Add(New CXRangeFilter("Freight", ConditionOperator.NotBetween, 10D, 20D, False))
+        Assert.Equal({2, 3}, Order.LoadList(filters, 0).Cast(Of Order).Select(Function(o) o.OrderID).OrderBy(Function(i) i))
+    End Sub
+
+    <Fact>
     Public Sub EmployeesLookupShowsLastCommaFirst()
         Dim ds As DataSet = New Lookup().GetEmployeeList(VelreLor.BusinessObject.CXLookupCallTypeConstants.ccReset, Nothing)
         Assert.Equal("Okafor, Daniel", ds.Tables(0).Rows(2)("Employee NAME"))

@@ -226,8 +226,8 @@ Namespace Filters
                 ' The negated range is written as two comparisons on the same two parameters, not
                 ' as NOT BETWEEN.
                 If [IsNot] Then
-                    strCriteria = ColumnSQL(strSrcTable) & " < " & pNM1 & _
-                    " AND " & ColumnSQL(strSrcTable) & " > " & pNM2
+                    strCriteria = "(" & ColumnSQL(strSrcTable) & " < " & pNM1 & _
+                    " OR " & ColumnSQL(strSrcTable) & " > " & pNM2 & ")"
                 Else
                     strCriteria = ColumnSQL(strSrcTable) & " Between " _
                         & pNM1 & " AND " & _
@@ -243,7 +243,13 @@ Namespace Filters
             ElseIf bOK2 Then
                 strCriteria = ColumnSQL(strSrcTable) & " = " & pMark & _
                 SafeColumnName() & FilterIndex.ToString()
-                InitSelectCmdParams(cmd, False, FilterIndex)
+                If Not cmd Is Nothing Then
+                    Dim param2 As IDbDataParameter = cmd.CreateParameter
+                    param2.ParameterName = pMark & SafeColumnName() & FilterIndex.ToString()
+                    param2.Value = Value2
+                    If IsDateType = True Then param2.DbType = DbType.DateTime
+                    cmd.Parameters.Add(param2)
+                End If
 
             Else
 
@@ -293,7 +299,7 @@ Namespace Filters
                 With param
                     .ParameterName = pMark & SafeColumnName() & FilterIndex.ToString()
                     'Don't require user to add the wildcard chars
-                    If Me.Operator = ConditionOperator.LikeWise Then
+                    If Me.Operator = ConditionOperator.LikeWise OrElse Me.Operator = ConditionOperator.NotContains Then
                         If InStr(CStr(Value1), "%") <= 0 Then
                             .Value = "%" & Value1 & "%"
                         Else
