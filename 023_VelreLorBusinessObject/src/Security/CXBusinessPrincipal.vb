@@ -47,7 +47,7 @@ Namespace Security
                 If ReadOK(curType.Name) = False Then Return False
                 'test if there is specific row for this Property
                 With .Privileges.Item(curType.Name)
-                    If .Children.Count = 0 Then Return True
+                    If .Children Is Nothing OrElse .Children.Count = 0 Then Return True
                     Try
                         Return (.Children.Item(PropertyName).ObjectPrivilege And IdentityPrivilegeConstant.ipRead) <> 0
                     Catch
@@ -65,7 +65,7 @@ Namespace Security
 
                     'identify the common pivilege for the object (remember the insert must be >= write)
                     With .Privileges.Item(curType.Name)
-                        If .Children.Count = 0 Then Return True
+                        If .Children Is Nothing OrElse .Children.Count = 0 Then Return True
 
                         Try
                             Return (.Children.Item(PropertyName).ObjectPrivilege And IdentityPrivilegeConstant.ipInsert) <> 0
@@ -78,7 +78,7 @@ Namespace Security
 
                     'test if there is specific row for this Property
                     With .Privileges.Item(curType.Name)
-                        If .Children.Count = 0 Then Return True
+                        If .Children Is Nothing OrElse .Children.Count = 0 Then Return True
 
                         Try
                             Return (.Children.Item(PropertyName).ObjectPrivilege And IdentityPrivilegeConstant.ipWrite) <> 0
@@ -199,7 +199,12 @@ Namespace Security
             End Try
 
             ' load the identity
-            mIdentity = CXBusinessIdentity.LoadIdentity(Username, Password)
+            Try
+                mIdentity = CXBusinessIdentity.LoadIdentity(Username, Password)
+            Catch
+                Threading.Thread.CurrentPrincipal = tmpPrincipal
+                Throw
+            End Try
 
         End Sub
 
