@@ -51,10 +51,11 @@ Public Class StoredProcBase
         Catch ex As Exception
             ' Every failure is rethrown as CXAppException naming the procedure, with the original
             ' exception kept as the inner exception.
+            cnDatabase.Close()
             Throw New CXAppException("Executing stored procedure """ & cmd.CommandText & """ failed", ex)
 
         Finally
-            If ReturnType <> CXStoredProcReturnTypeConstants.cpDataReader Then
+            If ReturnType <> CXStoredProcReturnTypeConstants.cpDataReader AndAlso ReturnType <> CXStoredProcReturnTypeConstants.cpXmlReader Then
                 cnDatabase.Close()
             End If
         End Try
