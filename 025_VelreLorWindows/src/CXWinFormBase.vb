@@ -299,7 +299,7 @@ Public Class CXWinFormBase
         Get
             ' Current reads the binding position and indexes the list through Item, so it needs a
             ' data source and a valid position.
-            If DataSource Is Nothing Then
+            If DataSource Is Nothing OrElse Me.BindingContext(DataSource).Position < 0 Then
                 Return Nothing
             End If
 
@@ -384,6 +384,8 @@ Public Class CXWinFormBase
     ''' style bitmap wins over StyleIcon, and its magenta pixels are made transparent before it is
     ''' turned into an icon handle.
     ''' </summary>
+    Private Declare Function DestroyIcon Lib "user32.dll" (ByVal hIcon As IntPtr) As Boolean
+
     Public Overridable Sub Format()
         Dim lay As VelreLor.UserInterface.Layout.CXLayoutFile = mobjApp.GetLayout
         Dim objLay As VelreLor.UserInterface.Layout.CXObjectLay = lay.CXObjectLays(Me.ObjectType.Name)
@@ -398,7 +400,11 @@ Public Class CXWinFormBase
 
             If Not bmp Is Nothing Then
                 bmp.MakeTransparent(Color.Magenta)
-                Me.Icon = Icon.FromHandle(bmp.GetHicon)
+                Dim hIcon As IntPtr = bmp.GetHicon
+                Dim ico As Icon = Icon.FromHandle(hIcon)
+                Me.Icon = CType(ico.Clone(), Icon)
+                ico.Dispose()
+                DestroyIcon(hIcon)
             Else
                 If Not s.StyleIcon Is Nothing Then
                     Me.Icon = s.StyleIcon
@@ -563,8 +569,10 @@ Public Class CXWinFormBase
             ' Activate this handler again, not possible without changing data or canceling
             ' changes
             For Each objBO In mobjDataSource
+                RemoveHandler objBO.CustomObjectError, AddressOf BusinessObjectCustomError
                 AddHandler objBO.CustomObjectError, AddressOf BusinessObjectCustomError
 
+                RemoveHandler objBO.IsDirtyChanged, AddressOf BusinessObjectDirtyChanged
                 AddHandler objBO.IsDirtyChanged, AddressOf BusinessObjectDirtyChanged
 
             Next
@@ -1332,6 +1340,10 @@ Public Class CXWinFormBase
             Select Case MsgBox(CType(mobjApp, IResourceReader).LoadResString("ID_msg_RecordChanged"), MsgBoxStyle.YesNoCancel, mobjApp.GetLayout.ApplicationTitle)
                 Case MsgBoxResult.Yes
                     Me.AcceptChanges()
+                    If Me.IsDirty Then
+                        e.Cancel = True
+                        Exit Sub
+                    End If
                 Case MsgBoxResult.No
                     Me.CancelChanges()
                 Case MsgBoxResult.Cancel
