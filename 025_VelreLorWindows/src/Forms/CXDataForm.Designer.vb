@@ -22,7 +22,8 @@ Partial Public Class CXDataForm
     'the contents of this method with the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.ErrorPrvd = New System.Windows.Forms.ErrorProvider
+        Me.components = New System.ComponentModel.Container
+        Me.ErrorPrvd = New System.Windows.Forms.ErrorProvider(Me.components)
         Me.chkIsDirty = New System.Windows.Forms.CheckBox
         Me.SuspendLayout()
         '
