@@ -444,7 +444,7 @@ Partial Public Class CXDataForm
                 newBuss = CType(.DataSource, IBindingList).AddNew
                 newBuss.FillWithParentKeys(Current)
 
-                intRowNo = CType(.DataSource, ICollection).Count
+                intRowNo = CType(.DataSource, ICollection).Count - 1
                 AddDataFormChild(mobjApp.LoadForm(.DataSource, intRowNo, Nothing, AddressOf RefreshFromCaller, CXDataForm.CXDataFormType.cdfChildForm, Me, True))
             Else
                 mobjApp.LoadForm( _
@@ -899,6 +899,7 @@ Partial Public Class CXDataForm
             myEnumerator.MoveNext()
             aDictory = myEnumerator.Current
             objCXControlData = CType(aDictory.Value, CXControlData)
+            If objCXControlData.StatusFormatter Is Nothing Then Continue For
             If EditControl Is Nothing Then
                 If Editable Then
                     objCXControlData.StatusFormatter.Invoke(objCXControlData.EditControl, ControlReadOnly(objCXControlData.EditControl))
