@@ -93,8 +93,9 @@ Public Class CXDialogForm
     Protected Overridable Sub OnCancel()
         ' Abbrechen-Aktion
         If mblnSaved Then
-            ' After an earlier Apply the dialog reports OK and CancelChanges is skipped, so edits
-            ' made after that Apply are not rolled back.
+            ' After an earlier Apply the dialog reports OK, while edits made after that Apply are
+            ' still rolled back.
+            CancelChanges()
             DialogResult = DialogResult.OK
         Else
             CancelChanges()
