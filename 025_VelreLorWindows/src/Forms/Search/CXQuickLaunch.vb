@@ -97,6 +97,7 @@ Partial Public Class CXQuickLaunch
 				' first read leaves the key in the registry.
 				oReg = Registry.CurrentUser.CreateSubKey(GetPath)
 				objValue = oReg.GetValue(objForm.ObjectType.Name)
+				oReg.Close()
 
 				If Not (objValue Is Nothing) Then
 					Return CStr(objValue)
@@ -111,6 +112,7 @@ Partial Public Class CXQuickLaunch
 				Dim objForm As CXWinFormBase = Me.ParentForm
 				Dim oReg As RegistryKey = Registry.CurrentUser.CreateSubKey(GetPath)
 				oReg.SetValue(objForm.ObjectType.Name, Value)
+				oReg.Close()
 				objForm = Nothing
 			End Set
 		End Property
@@ -155,6 +157,7 @@ Partial Public Class CXQuickLaunch
 
 			If Not (mctlValue1 Is Nothing) Then
 				Me.Controls.Remove(mctlValue1)
+				mctlValue1.Dispose()
 				mctlValue1 = Nothing
 			End If
 
@@ -202,6 +205,11 @@ Partial Public Class CXQuickLaunch
 
 			Dim objForm As CXWinFormBase = Me.ParentForm
 			Dim objCol As CXColumns = objForm.ObjectLayout.Columns
+			' A saved field no longer in the layout gives way to the first column, which is saved.
+			If objCol.Item(strValue) Is Nothing Then
+				strValue = objCol.Item(0).FieldName
+				LaunchField = strValue
+			End If
 
 			' Fields marked NotSearchable get no menu item, so menu positions and mfields indexes
 			' count searchable fields only.
@@ -291,6 +299,7 @@ Partial Public Class CXQuickLaunch
 			' border.
 			r.Inflate(-1, -1)
 			g.FillRectangle(bb, r)
+			bb.Dispose()
 
 			g.DrawString(Me.Text, f, bname, xpos, (Me.Height - textSize.Height) / 2)
 			xpos += (textSize.Width + 4)
@@ -330,7 +339,7 @@ Partial Public Class CXQuickLaunch
 				g.DrawString(StatusText, StatusFont, bname, (Me.Width - textSize.Width - 2), ((Me.Height - textSize.Height) / 2))
 			End If
 			bname.Dispose()
-			g.Dispose()
+			MyBase.OnPaint(e)
 
 		End Sub
 
@@ -464,6 +473,7 @@ Partial Public Class CXQuickLaunch
 
 			If mRectButton.Contains(New Point(e.X, e.Y)) Then
 				Dim g As Graphics = Me.CreateGraphics()
+				g.Dispose()
 				mDrop = True
 				Me.Invalidate()
 				Me.Update()
