@@ -354,7 +354,7 @@ namespace NorthWindUI
             this.dtpOrderTime.ShowCheckBox = true;
             this.dtpOrderTime.Size = new System.Drawing.Size(171, 21);
             this.dtpOrderTime.TabIndex = 24;
-            this.dtpOrderTime.Format = System.Windows.Forms.DateTimePickerFormat.Long;
+            this.dtpOrderTime.Format = System.Windows.Forms.DateTimePickerFormat.Time;
             // 
             // lblOrderTime
             // 
