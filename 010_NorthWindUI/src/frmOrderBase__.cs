@@ -516,6 +516,7 @@ namespace NorthWindUI
             this.tabGrid.Size = new System.Drawing.Size(392, 290);
             this.tabGrid.TabIndex = 35;
             this.tabGrid.Alignment = System.Windows.Forms.TabAlignment.Left;
+            this.tabGrid.SelectedIndexChanged += new System.EventHandler(this.tabGrid_SelectedIndexChanged);
             // 
             // frmOrderBase__
             // 

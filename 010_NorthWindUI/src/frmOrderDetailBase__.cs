@@ -301,6 +301,7 @@ namespace NorthWindUI
             this.tabGrid.Size = new System.Drawing.Size(520, 228);
             this.tabGrid.TabIndex = 2097185;
             this.tabGrid.Alignment = System.Windows.Forms.TabAlignment.Bottom;
+            this.tabGrid.SelectedIndexChanged += new System.EventHandler(this.tabGrid_SelectedIndexChanged);
             // 
             // OrderDetail
             // 

@@ -298,6 +298,7 @@ namespace NorthWindUI
 			this.tabGrid.Size = new Size(392, 264);
 			this.tabGrid.TabIndex = 20;
 			this.tabGrid.Alignment = TabAlignment.Bottom;
+			this.tabGrid.SelectedIndexChanged += new System.EventHandler(this.tabGrid_SelectedIndexChanged);
 			base.AutoScaleBaseSize = new Size(5, 14);
 			this.AutoScroll = true;
 			base.WindowState = FormWindowState.Maximized;
