@@ -807,6 +807,8 @@ Public MustInherit Class BusinessBaseDerived
                Throw New CXAppException("Error occurred when running lookup """ & strMethodName & """.", CType(ex, Exception).GetBaseException())
            End Try
            ldataReturn = CType(objDataReturn, DataSet)
+           ' A lookup asked for its cache only gives Nothing while that cache is empty.
+           If ldataReturn Is Nothing Then Return Nothing
            ' The view is created over the first table only; any other tables in the DataSet are
            ' ignored.
            dvRet = ldataReturn.DefaultViewManager.CreateDataView(ldataReturn.Tables(0))
