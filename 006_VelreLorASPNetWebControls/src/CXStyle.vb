@@ -35,7 +35,7 @@ Public Class CXStyle
         Get
             ' A value counts as set only when its view-state entry exists, so an unset
             ' property reads as an empty string rather than Nothing.
-            If (IsSet(&H1)) Then
+            If (IsSet(PROP_BACKIMAGEURL)) Then
                 Return CStr(ViewState("BackImageUrl"))
             End If
             Return String.Empty
@@ -49,8 +49,7 @@ Public Class CXStyle
 
 
     ''' <summary>
-    ''' Property number for BackImageUrl; IsSet and the other members pass the literal &amp;H1,
-    ''' which equals it.
+    ''' Property number for BackImageUrl, which IsSet and the other members pass.
     ''' </summary>
     Friend Const PROP_BACKIMAGEURL As Integer = &H1
 
@@ -66,7 +65,7 @@ Public Class CXStyle
             ' Because this shadows rather than overrides, code holding the object as a plain
             ' Style still gets only the base check; the members of this class use this
             ' version.
-            Return (MyBase.IsEmpty AndAlso Not IsSet(&H1))
+            Return (MyBase.IsEmpty AndAlso Not IsSet(PROP_BACKIMAGEURL))
         End Get
     End Property
 
@@ -79,7 +78,7 @@ Public Class CXStyle
         ' Base attributes are added first, so the background-image style follows the standard
         ' ones.
         MyBase.AddAttributesToRender(writer, owner)
-        If (IsSet(&H1)) Then
+        If (IsSet(PROP_BACKIMAGEURL)) Then
             str = Me.BackImageUrl
             ' A set but empty URL adds no attribute. For example, "~/img/bg.gif" with an owner
             ' is resolved to an application-rooted path and written as
@@ -106,7 +105,7 @@ Public Class CXStyle
                 ' IsSet on the source already implies that it is not empty, so the URL is
                 ' copied whenever the source has one set, replacing this style's value; a
                 ' source that is not a CXStyle supplies only base properties.
-                If ((Not self.IsEmpty AndAlso self.IsSet(&H1))) Then
+                If ((Not self.IsEmpty AndAlso self.IsSet(PROP_BACKIMAGEURL))) Then
                     Me.BackImageUrl = self.BackImageUrl
                 End If
             End If
@@ -117,10 +116,10 @@ Public Class CXStyle
     Friend Function IsSet(ByVal propNumber As Integer) As Boolean
         Dim key As String
         key = Nothing
-        ' Maps a property number to its view-state key; any number other than &H1 leaves the
+        ' Maps a property number to its view-state key; any number other than PROP_BACKIMAGEURL leaves the
         ' key Nothing and returns False.
         Select Case propNumber
-            Case &H1
+            Case PROP_BACKIMAGEURL
                 key = "BackImageUrl"
                 Exit Select
         End Select
@@ -143,8 +142,8 @@ Public Class CXStyle
                     Dim self As CXStyle = CType(s, CXStyle)
                     ' Merging never overwrites: the source URL is taken only when this style
                     ' has none set.
-                    If ((Not self.IsEmpty AndAlso self.IsSet(&H1) _
-                         AndAlso Not IsSet(&H1))) Then
+                    If ((Not self.IsEmpty AndAlso self.IsSet(PROP_BACKIMAGEURL) _
+                         AndAlso Not IsSet(PROP_BACKIMAGEURL))) Then
                         Me.BackImageUrl = self.BackImageUrl
                     End If
                 End If
@@ -162,7 +161,7 @@ Public Class CXStyle
         ' then removed from view state when it is present.
         MyBase.Reset()
         If (Not IsEmpty) Then
-            If (IsSet(&H1)) Then
+            If (IsSet(PROP_BACKIMAGEURL)) Then
                 ViewState.Remove("BackImageUrl")
             End If
 
@@ -193,7 +192,7 @@ Public Class CXStyle
         strokeStyle = Nothing
 
 
-        If (IsSet(&H1)) Then
+        If (IsSet(PROP_BACKIMAGEURL)) Then
             str = (str + "background-image:")
             ' Unlike AddAttributesToRender, this writes the URL as stored, without ResolveUrl,
             ' so a "~" path stays unresolved.

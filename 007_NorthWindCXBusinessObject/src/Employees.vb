@@ -463,7 +463,7 @@ Public MustInherit Class EmployeesBase_
 				' own Lookup.
 				If Not LookupObject Is Nothing Then
 					' Passes call type 3 rather than the method's default of 0.
-					Dim oDV As DataView = Me.GetReportsToLookupList(CType(3, CXLookupCallTypeConstants))
+					Dim oDV As DataView = Me.GetReportsToLookupList(CXLookupCallTypeConstants.ccCacheOnly)
 
 					If Not oDV Is Nothing Then
 						Dim iRow As Integer

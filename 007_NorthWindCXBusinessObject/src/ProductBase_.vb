@@ -88,7 +88,7 @@ Public MustInherit Class ProductBase_
                     ' The lookup check runs only when a LookupObject is attached; without one
                     ' blnLookupValueOK stays False and the value is flagged invalid below.
                     If Not LookupObject Is Nothing Then
-                        Dim objList As DataView = GetCategoryIDLookupList(CType(3, CXLookupCallTypeConstants))
+                        Dim objList As DataView = GetCategoryIDLookupList(CXLookupCallTypeConstants.ccCacheOnly)
                         If Not objList Is Nothing Then
                             Dim lngPos As Integer
                             With objList
@@ -246,7 +246,7 @@ Public MustInherit Class ProductBase_
                 If Not Equals(mlngSupplierID, value) Then
                     mlngSupplierID = value
                     If Not LookupObject Is Nothing Then
-                        Dim objList As DataView = GetSupplierIDLookupList(CType(3, CXLookupCallTypeConstants))
+                        Dim objList As DataView = GetSupplierIDLookupList(CXLookupCallTypeConstants.ccCacheOnly)
                         If Not objList Is Nothing Then
                             Dim lngPos As Integer
                             With objList
@@ -490,7 +490,7 @@ Public MustInherit Class ProductBase_
     ''' Uses the attached LookupObject if there is one, otherwise a fresh Lookup, then asks
     ''' GetPropertyLookupList for "GetCategoriesList" on behalf of CategoryID.
     ''' </summary>
-    Public Overridable Function GetCategoryIDLookupList(Optional ByVal callType As CXLookupCallTypeConstants = CType(0, CXLookupCallTypeConstants)) As DataView
+    Public Overridable Function GetCategoryIDLookupList(Optional ByVal callType As CXLookupCallTypeConstants = CXLookupCallTypeConstants.ccCache) As DataView
         Dim objLookupList As LookupBase
         If LookupObject Is Nothing Then
             objLookupList = New Lookup
@@ -502,7 +502,7 @@ Public MustInherit Class ProductBase_
     ''' <summary>
     ''' Works like the category list but asks for "GetSupplierList" on behalf of SupplierID.
     ''' </summary>
-    Public Overridable Function GetSupplierIDLookupList(Optional ByVal callType As CXLookupCallTypeConstants = CType(0, CXLookupCallTypeConstants)) As DataView
+    Public Overridable Function GetSupplierIDLookupList(Optional ByVal callType As CXLookupCallTypeConstants = CXLookupCallTypeConstants.ccCache) As DataView
         Dim objLookupList As LookupBase
         If LookupObject Is Nothing Then
             objLookupList = New Lookup

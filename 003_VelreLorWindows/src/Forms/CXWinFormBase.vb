@@ -516,9 +516,9 @@ Partial Public Class CXWinFormBase
             ' refresh the related layouts that could need additional data
             Dim objParam(1) As Object
             ' Each lookup named in the layout's RelatedLookupNames is called by name on the lookup
-            ' object through reflection, with the value 2 as a CXLookupCallTypeConstants and
+            ' object through reflection, with ccResetOnly and
             ' Nothing as arguments.
-            objParam(0) = CType(2, CXLookupCallTypeConstants)
+            objParam(0) = CXLookupCallTypeConstants.ccResetOnly
             objParam(1) = Nothing
             For Each key As String In Me.ObjectLayout.RelatedLookupNames
                 ReflectionHelper.CallMethod(mobjApp.GetLookup, key, objParam)
