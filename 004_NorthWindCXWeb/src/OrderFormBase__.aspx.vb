@@ -120,8 +120,8 @@ Partial Class OrderFormBase__
             MyBase.RefreshData(1)
 
             ' ordine dei record
-            Dim RecKiff As Order = CType(DataSource(0), Order)
-            SortCol(RecKiff.OrderDetails)
+            Dim objOrder As Order = CType(DataSource(0), Order)
+            SortCol(objOrder.OrderDetails)
         Else
             ' inserting
             DataSource = NewObjectData(GetType(NorthWindCX.BusinessObject.Order))
@@ -129,26 +129,26 @@ Partial Class OrderFormBase__
     End Sub
 
     Protected Overrides Sub DoDataBind()
-        Dim RecKiff As Order = CType(DataSource(0), Order)
+        Dim objOrder As Order = CType(DataSource(0), Order)
 
-        Order___EmployeeIDX.SelectedValue = RecKiff.EmployeeID
-        Order___OrderDateX.SelectedDate = RecKiff.OrderDate
-        Order___RequiredDateX.SelectedDate = RecKiff.RequiredDate
-        Order___ShipCityX.Text = RecKiff.ShipCity
-        Order___ShipNameX.Text = RecKiff.ShipName
-        Order___ShipViaX.SelectedValue = RecKiff.ShipVia
-        Order___ShipRegionX.Text = RecKiff.ShipRegion
-        Order___OrderIDX.Text = RecKiff.OrderID
-        Order___CustomerIDX.SelectedValue = RecKiff.CustomerID
-        Order___ShippedDateX.Text = RecKiff.ShippedDateText
-        Order___FreightX.Text = RecKiff.Freight
-        Order___ShipPostalCodeX.Text = RecKiff.ShipPostalCode
-        Order___ShipCountryX.Text = RecKiff.ShipCountry
-        Order___ShipAddressX.Text = RecKiff.ShipAddress
+        Order___EmployeeIDX.SelectedValue = objOrder.EmployeeID
+        Order___OrderDateX.SelectedDate = objOrder.OrderDate
+        Order___RequiredDateX.SelectedDate = objOrder.RequiredDate
+        Order___ShipCityX.Text = objOrder.ShipCity
+        Order___ShipNameX.Text = objOrder.ShipName
+        Order___ShipViaX.SelectedValue = objOrder.ShipVia
+        Order___ShipRegionX.Text = objOrder.ShipRegion
+        Order___OrderIDX.Text = objOrder.OrderID
+        Order___CustomerIDX.SelectedValue = objOrder.CustomerID
+        Order___ShippedDateX.Text = objOrder.ShippedDateText
+        Order___FreightX.Text = objOrder.Freight
+        Order___ShipPostalCodeX.Text = objOrder.ShipPostalCode
+        Order___ShipCountryX.Text = objOrder.ShipCountry
+        Order___ShipAddressX.Text = objOrder.ShipAddress
 
         'datagrid
         dgOrderDetail.AllowPaging = False
-        dgOrderDetail.DataSource = RecKiff.OrderDetails
+        dgOrderDetail.DataSource = objOrder.OrderDetails
         dgOrderDetail.DataBind()
     End Sub
 
@@ -175,29 +175,29 @@ Partial Class OrderFormBase__
     ' save data - modify or insert
     Private Sub SaveData()
         Dim bInserting As Boolean = CBool(ViewState("__Insert"))
-        Dim RecKiff As Order
+        Dim objOrder As Order
         If bInserting Then
-            RecKiff = NorthWindCX.BusinessObject.Order.NewOrder
+            objOrder = NorthWindCX.BusinessObject.Order.NewOrder
         Else
-            RecKiff = NorthWindCX.BusinessObject.Order.Load(CType(ViewState("OrderID"), Integer), 0)
+            objOrder = NorthWindCX.BusinessObject.Order.Load(CType(ViewState("OrderID"), Integer), 0)
         End If
 
-        RecKiff.EmployeeID = CInt(Order___EmployeeIDX.SelectedValue)
-        RecKiff.OrderDate = Order___OrderDateX.SelectedDate
-        RecKiff.RequiredDate = Order___RequiredDateX.SelectedDate
-        RecKiff.ShipCity = Order___ShipCityX.Text
-        RecKiff.ShipName = Order___ShipNameX.Text
-        RecKiff.ShipVia = CInt(Order___ShipViaX.SelectedValue)
-        RecKiff.CustomerID = Order___CustomerIDX.SelectedValue
-        RecKiff.ShippedDate = Order___ShippedDateX.Text
-        RecKiff.Freight = CDec(Order___FreightX.Text)
-        RecKiff.ShipPostalCode = Order___ShipPostalCodeX.Text
-        RecKiff.ShipCountry = Order___ShipCountryX.Text
-        RecKiff.ShipAddress = Order___ShipAddressX.Text
-        RecKiff.Save()
+        objOrder.EmployeeID = CInt(Order___EmployeeIDX.SelectedValue)
+        objOrder.OrderDate = Order___OrderDateX.SelectedDate
+        objOrder.RequiredDate = Order___RequiredDateX.SelectedDate
+        objOrder.ShipCity = Order___ShipCityX.Text
+        objOrder.ShipName = Order___ShipNameX.Text
+        objOrder.ShipVia = CInt(Order___ShipViaX.SelectedValue)
+        objOrder.CustomerID = Order___CustomerIDX.SelectedValue
+        objOrder.ShippedDate = Order___ShippedDateX.Text
+        objOrder.Freight = CDec(Order___FreightX.Text)
+        objOrder.ShipPostalCode = Order___ShipPostalCodeX.Text
+        objOrder.ShipCountry = Order___ShipCountryX.Text
+        objOrder.ShipAddress = Order___ShipAddressX.Text
+        objOrder.Save()
 
         If bInserting Then
-            ViewState("OrderID") = RecKiff.OrderID
+            ViewState("OrderID") = objOrder.OrderID
             ViewState("__Insert") = False
         End If
 
@@ -231,23 +231,23 @@ Partial Class OrderFormBase__
 
     Private Sub dgOrderDetail_UpdateCommand(ByVal source As System.Object, ByVal e As System.Web.UI.WebControls.DataGridCommandEventArgs) Handles dgOrderDetail.UpdateCommand
         Dim ValoriChiave As Hashtable = LoadGridKeys(dgOrderDetail)
-        Dim RecKiff As OrderDetail
+        Dim objOrderDetail As OrderDetail
         If ValoriChiave Is Nothing Then
             ' inserting
-            RecKiff = OrderDetail.NewOrderDetail
+            objOrderDetail = OrderDetail.NewOrderDetail
         Else
             ' provo a caricare il record
-            RecKiff = OrderDetail.Load(CType(ValoriChiave("ProductID"), Integer), _
+            objOrderDetail = OrderDetail.Load(CType(ValoriChiave("ProductID"), Integer), _
                         CType(ValoriChiave("OrderID"), Integer), 0)
 
         End If
 
-        RecKiff.OrderID = CInt(ViewState("OrderID"))
-        RecKiff.Discount = CSng(CType(e.Item.FindControl("OrderDetail___DiscountE"), TextBox).Text)
-        RecKiff.ProductID = CInt(CType(e.Item.FindControl("OrderDetail___ProductIDE"), System.Web.UI.WebControls.DropDownList).SelectedValue)
-        RecKiff.Quantity = CShort(CType(e.Item.FindControl("OrderDetail___QuantityE"), TextBox).Text)
-        RecKiff.UnitPrice = CDec(CType(e.Item.FindControl("OrderDetail___UnitPriceE"), TextBox).Text)
-        RecKiff.Save()
+        objOrderDetail.OrderID = CInt(ViewState("OrderID"))
+        objOrderDetail.Discount = CSng(CType(e.Item.FindControl("OrderDetail___DiscountE"), TextBox).Text)
+        objOrderDetail.ProductID = CInt(CType(e.Item.FindControl("OrderDetail___ProductIDE"), System.Web.UI.WebControls.DropDownList).SelectedValue)
+        objOrderDetail.Quantity = CShort(CType(e.Item.FindControl("OrderDetail___QuantityE"), TextBox).Text)
+        objOrderDetail.UnitPrice = CDec(CType(e.Item.FindControl("OrderDetail___UnitPriceE"), TextBox).Text)
+        objOrderDetail.Save()
 
         ' termino modalità editazione
         dgOrderDetail.EditItemIndex = -1
