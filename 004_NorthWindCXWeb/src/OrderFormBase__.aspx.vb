@@ -60,14 +60,14 @@ Partial Class OrderFormBase__
             End If
 
             Dim app As IApplicationManager = Proxy
-            Dim layKiff As CXObjectLay = Proxy.GetLayout.CXObjectLays(ObjectType.Name)
-            PageTitle.Text = layKiff.CaptionText
+            Dim objLay As CXObjectLay = Proxy.GetLayout.CXObjectLays(ObjectType.Name)
+            PageTitle.Text = objLay.CaptionText
 
             Header.Caption = PageTitle.Text & GetGlobalResourceString("Form")
 
             'imposto l'icona del titolo della pagina
-            If Proxy.GetLayout.GetObjectIcon(layKiff) <> "" Then
-                Header.ImageURL = "<img src=""../images/" & Proxy.GetLayout.GetObjectIcon(layKiff) & ".gif"" />"
+            If Proxy.GetLayout.GetObjectIcon(objLay) <> "" Then
+                Header.ImageURL = "<img src=""../images/" & Proxy.GetLayout.GetObjectIcon(objLay) & ".gif"" />"
             Else
                 Header.ImageURL = ""
             End If
@@ -111,11 +111,11 @@ Partial Class OrderFormBase__
         If Not CBool(ViewState("__Insert")) Then
             ' in Query mode
             Filters = New CXFilters
-            Dim filtroKiff As New CXRangeFilter
-            filtroKiff.ColumnName = "OrderID"
-            filtroKiff.Operator = ConditionOperator.Equals
-            filtroKiff.Value1 = ViewState("OrderID")
-            Filters.Add(filtroKiff)
+            Dim objFilter As New CXRangeFilter
+            objFilter.ColumnName = "OrderID"
+            objFilter.Operator = ConditionOperator.Equals
+            objFilter.Value1 = ViewState("OrderID")
+            Filters.Add(objFilter)
 
             MyBase.RefreshData(1)
 
