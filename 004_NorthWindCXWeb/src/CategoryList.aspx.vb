@@ -110,20 +110,20 @@ Partial Public Class CategoryListBase__
     Private Sub dgCategory_UpdateCommand(ByVal source As System.Object, ByVal e As System.Web.UI.WebControls.DataGridCommandEventArgs) Handles dgCategory.UpdateCommand
         Dim hshKeys As Hashtable
         hshKeys = LoadGridKeys(dgCategory)
-        Dim CX_______CX As Category
+        Dim objCategory As Category
         If hshKeys Is Nothing Then
-            CX_______CX = CategoryBase_.NewCategory()
+            objCategory = CategoryBase_.NewCategory()
         Else
-            CX_______CX = CategoryBase_.Load(CInt(hshKeys("CategoryID")), 0)
+            objCategory = CategoryBase_.Load(CInt(hshKeys("CategoryID")), 0)
         End If
 
 
-        CX_______CX.Description = CType(e.Item.FindControl("Category___DescriptionE"), TextBox).Text
-        CX_______CX.CategoryName = CType(e.Item.FindControl("Category___CategoryNameE"), TextBox).Text
-        CX_______CX.Picture_ = CType(e.Item.FindControl("Category___Picture_E"), TextBox).Text
+        objCategory.Description = CType(e.Item.FindControl("Category___DescriptionE"), TextBox).Text
+        objCategory.CategoryName = CType(e.Item.FindControl("Category___CategoryNameE"), TextBox).Text
+        objCategory.Picture_ = CType(e.Item.FindControl("Category___Picture_E"), TextBox).Text
 
 
-        CX_______CX.Save()
+        objCategory.Save()
         Me.dgCategory.EditItemIndex = -1
         'REFRESH ASSOCIATED LOOKUPS   : 
         RefreshAssociatedLookups("Category")
