@@ -140,17 +140,17 @@ namespace NorthWind.BusinessObject
 					// check is skipped and the property is reported with true further down.
 					if ( LookupObject != null)
 					{
-						DataView oMyPicture = GetCategoryIDLookupList(CXLookupCallTypeConstants.READ_ONLY);
+						DataView oLookupView = GetCategoryIDLookupList(CXLookupCallTypeConstants.READ_ONLY);
 
-						if(oMyPicture != null)
+						if(oLookupView != null)
 						{
 							// DataView.Find searches on the current Sort key, so the view is
 							// sorted on its first column, taken here as the key column. For
 							// CategoryID 3, Find returns the index of the row keyed 3, or -1 when
 							// no row has that key.
-							oMyPicture.Sort = oMyPicture.Table.Columns[0].ColumnName;
+							oLookupView.Sort = oLookupView.Table.Columns[0].ColumnName;
 
-							int intMyIndex = oMyPicture.Find(this.mlngCategoryID);	
+							int intMyIndex = oLookupView.Find(this.mlngCategoryID);	
 							if (intMyIndex != -1)
 							{
 								// A found key sets the local flag and calls
@@ -161,7 +161,7 @@ namespace NorthWind.BusinessObject
 							}
 							// Clears the sort so the view does not keep the ordering applied
 							// above.
-							oMyPicture.Sort = string.Empty;
+							oLookupView.Sort = string.Empty;
 						}
 					}					
 					if (  blnHasInvalidLookupValue == false)
@@ -319,21 +319,21 @@ namespace NorthWind.BusinessObject
 					blnHasInvalidLookupValue = false;					
 					if ( LookupObject != null)
 					{
-						DataView oMyPicture = GetSupplierIDLookupList(CXLookupCallTypeConstants.READ_ONLY);
+						DataView oLookupView = GetSupplierIDLookupList(CXLookupCallTypeConstants.READ_ONLY);
 
-						if(oMyPicture != null)
+						if(oLookupView != null)
 						{
-							oMyPicture.Sort = oMyPicture.Table.Columns[0].ColumnName;
+							oLookupView.Sort = oLookupView.Table.Columns[0].ColumnName;
 
 							// For example, a SupplierID of 7 that is missing from the sorted view
 							// gives -1, so PropertyHasInvalidLookupValue later receives true.
-							int intMyIndex = oMyPicture.Find(this.mlngSupplierID);	
+							int intMyIndex = oLookupView.Find(this.mlngSupplierID);	
 							if (intMyIndex != -1)
 							{
 								blnHasInvalidLookupValue = true;
 								PropertyHasInvalidLookupValue("SupplierID", false);
 							}
-							oMyPicture.Sort = string.Empty;
+							oLookupView.Sort = string.Empty;
 						}
 					}					
 					if (  blnHasInvalidLookupValue == false)
