@@ -134,8 +134,8 @@ namespace NorthWind.BusinessObject
 					// still kept and is only flagged.
 					this.mlngCategoryID = value;
 					//I-11h Begin Custom VelreLor COde
-					bool blnHasInvalidLookupValue;
-					blnHasInvalidLookupValue = false;					
+					bool blnLookupValueFound;
+					blnLookupValueFound = false;					
 					// The list is consulted only when a LookupObject is set. Without one, the
 					// check is skipped and the property is reported with true further down.
 					if ( LookupObject != null)
@@ -156,7 +156,7 @@ namespace NorthWind.BusinessObject
 								// A found key sets the local flag and calls
 								// PropertyHasInvalidLookupValue with false. The flag then stops
 								// the call with true below from running.
-								blnHasInvalidLookupValue = true;
+								blnLookupValueFound = true;
 								PropertyHasInvalidLookupValue("CategoryID", false);
 							}
 							// Clears the sort so the view does not keep the ordering applied
@@ -164,7 +164,7 @@ namespace NorthWind.BusinessObject
 							oLookupView.Sort = string.Empty;
 						}
 					}					
-					if (  blnHasInvalidLookupValue == false)
+					if (  blnLookupValueFound == false)
 					{
 						// Reached when no LookupObject is set, the view is null, or the key was
 						// not found; in each case the property is reported with true.
@@ -315,8 +315,8 @@ namespace NorthWind.BusinessObject
 					// is stored first, then flagged false when found and true otherwise.
 					this.mlngSupplierID = value;
 					//I-11h Begin Custom VelreLor COde
-					bool blnHasInvalidLookupValue;
-					blnHasInvalidLookupValue = false;					
+					bool blnLookupValueFound;
+					blnLookupValueFound = false;					
 					if ( LookupObject != null)
 					{
 						DataView oLookupView = GetSupplierIDLookupList(CXLookupCallTypeConstants.READ_ONLY);
@@ -330,13 +330,13 @@ namespace NorthWind.BusinessObject
 							int intMyIndex = oLookupView.Find(this.mlngSupplierID);	
 							if (intMyIndex != -1)
 							{
-								blnHasInvalidLookupValue = true;
+								blnLookupValueFound = true;
 								PropertyHasInvalidLookupValue("SupplierID", false);
 							}
 							oLookupView.Sort = string.Empty;
 						}
 					}					
-					if (  blnHasInvalidLookupValue == false)
+					if (  blnLookupValueFound == false)
 					{
 						PropertyHasInvalidLookupValue("SupplierID", true);
 					}
