@@ -398,15 +398,15 @@ Namespace Forms
                             Label.Image = img
                             Label.TextAlign = ContentAlignment.MiddleLeft
                             If Not img Is Nothing Then
-                                Dim grPhso As System.Drawing.Graphics
-                                grPhso = Label.CreateGraphics
+                                Dim gfx As System.Drawing.Graphics
+                                gfx = Label.CreateGraphics
                                 Dim szf As SizeF
-                                szf = grPhso.MeasureString(" ", Label.Font)
+                                szf = gfx.MeasureString(" ", Label.Font)
                                 ' Pads the caption with enough spaces to clear the image on its
                                 ' left. With a 16 pixel image and a space 4 pixels wide, CInt(4) +
                                 ' 1 gives 5 spaces; CInt rounds to even, so 4.5 gives 4 + 1.
                                 intLeadingspace = CInt(Label.Image.Width / szf.Width) + 1
-                                grPhso.Dispose()
+                                gfx.Dispose()
                             End If
                             Label = Nothing
                         End If
