@@ -188,7 +188,7 @@ Public Overridable Property OrderID() As Int32
 				' The ID is stored before it is validated; an unknown ID is kept and only
 				' flagged invalid.
 				mlngProductID = Value
-				Dim igotItDone As Boolean
+				Dim blnLookupFound As Boolean
 				' First attempt: find the ID in the lookup view, which is only consulted when
 				' a LookupObject is set.
 				If Not LookupObject Is Nothing Then
@@ -210,7 +210,7 @@ Public Overridable Property OrderID() As Int32
 							Else
 								mstrProductName = CType(DV.Item(i)("ProductName"), String)
 							End If
-							igotItDone = True
+							blnLookupFound = True
 							PropertyHasInvalidLookupValue("ProductID", False)
 						End If
 						' Clears the sort so the view is not left sorted for other users of
@@ -221,7 +221,7 @@ Public Overridable Property OrderID() As Int32
 				End If
 				' Second attempt, reached only when the view did not resolve the ID or no
 				' LookupObject was set.
-				If Not igotItDone Then
+				If Not blnLookupFound Then
 					' With no lookup filter for ProductID, Products is queried directly so an
 					' ID missing from the view can still be accepted; with a filter in force
 					' the miss is final and the ID is flagged invalid with an empty name.

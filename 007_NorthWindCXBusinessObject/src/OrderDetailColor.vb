@@ -137,8 +137,8 @@ Imports CSLA.Core
 				' The value is stored before it is validated, so an unknown colour is still
 				' kept; it is only flagged through PropertyHasInvalidLookupValue.
 				mstrColor = Value
-				Dim igotItDone As Boolean
-				' Without a LookupObject the lookup is skipped and igotItDone stays False, so
+				Dim blnLookupFound As Boolean
+				' Without a LookupObject the lookup is skipped and blnLookupFound stays False, so
 				' the colour is flagged invalid whatever its value.
 				If Not LookupObject Is Nothing Then
 					Dim DV As DataView
@@ -154,7 +154,7 @@ Imports CSLA.Core
 						DV.Sort = DV.Table.Columns(0).ColumnName
 						i = DV.Find(mstrColor)
 						If i <> -1 Then
-							igotItDone = True
+							blnLookupFound = True
 							PropertyHasInvalidLookupValue("Color", False)
 						End If
 						' Clears the sort afterwards so the view is not left sorted for other
@@ -163,7 +163,7 @@ Imports CSLA.Core
 						DV = Nothing
 					End If
 				End If
-				If Not igotItDone Then
+				If Not blnLookupFound Then
 					PropertyHasInvalidLookupValue("Color", True)
 				End If
 				' Rules for Color, such as the 50-character limit added in AddBusinessRules,
