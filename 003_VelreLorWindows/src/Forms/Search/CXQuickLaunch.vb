@@ -223,27 +223,27 @@ Public Class CXQuickLaunch
         Dim g As Graphics = e.Graphics
         Dim rect As New Rectangle(0, 0, Me.Width, Me.Height)
 
-        Dim gStar, gEnd As Color
+        Dim gStart, gEnd As Color
         ' The theme id read in Load picks the gradient pair; any value other than 1 uses the same
         ' pair as 2, and a disabled control overrides both with system colours.
         Select Case m_iTheme
             Case 1
-                gStar = Color.FromArgb(209, 227, 251)
+                gStart = Color.FromArgb(209, 227, 251)
                 gEnd = Color.FromArgb(129, 169, 226)
             Case 2
-                gStar = Color.FromArgb(249, 249, 255)
+                gStart = Color.FromArgb(249, 249, 255)
                 gEnd = Color.FromArgb(159, 157, 185)
             Case Else
-                gStar = Color.FromArgb(249, 249, 255)
+                gStart = Color.FromArgb(249, 249, 255)
                 gEnd = Color.FromArgb(159, 157, 185)
         End Select
 
         If Me.Enabled = False Then
-            gStar = System.Drawing.SystemColors.Control
+            gStart = System.Drawing.SystemColors.Control
             gEnd = System.Drawing.SystemColors.ControlDark
         End If
         Dim _rect As Rectangle = rect
-        Dim gb As New System.Drawing.Drawing2D.LinearGradientBrush(_rect, gStar, gEnd, System.Drawing.Drawing2D.LinearGradientMode.Vertical)
+        Dim gb As New System.Drawing.Drawing2D.LinearGradientBrush(_rect, gStart, gEnd, System.Drawing.Drawing2D.LinearGradientMode.Vertical)
         g.FillRectangle(gb, _rect)
 
 
