@@ -148,8 +148,8 @@ Partial Public Class ARPreview
         Dim objControl As DataDynamics.ActiveReports.ARControl
         Dim objTemp As Section
         For Each objTemp In Me.Sections
-            If CType(objTemp, Section).Controls.Count > 0 Then
-                For Each objControl In CType(objTemp, Section).Controls
+            If objTemp.Controls.Count > 0 Then
+                For Each objControl In objTemp.Controls
 
                     If Not objControl.DataField = "" And Not objControl.DataField = String.Empty Then
                         Me.Fields.Add(objControl.DataField)

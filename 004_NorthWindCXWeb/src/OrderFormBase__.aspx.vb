@@ -169,7 +169,7 @@ Partial Class OrderFormBase__
         dgOrderDetail.Visible = (nTabIndex = 0)
         AddHandler dgOrderDetail.ItemCreated, AddressOf Me.GridItemCreated
         CXGridFormatter.FormatGrid(dgOrderDetail, "OrderDetail", Proxy, "OrderDetail_Order")
-        ShowSorted(CType(dgOrderDetail, DataGrid), GetType(NorthWindCX.BusinessObject.OrderDetails))
+        ShowSorted(dgOrderDetail, GetType(NorthWindCX.BusinessObject.OrderDetails))
     End Sub
 
     ' save data - modify or insert
@@ -277,7 +277,7 @@ Partial Class OrderFormBase__
     End Sub
 
     Private Sub dgOrderDetail_SortCommand(ByVal source As System.Object, ByVal e As System.Web.UI.WebControls.DataGridSortCommandEventArgs) Handles dgOrderDetail.SortCommand
-        ProcessSortExpression(CType(dgOrderDetail, System.Web.UI.WebControls.DataGrid), GetType(NorthWindCX.BusinessObject.OrderDetails), e.SortExpression)
+        ProcessSortExpression(dgOrderDetail, GetType(NorthWindCX.BusinessObject.OrderDetails), e.SortExpression)
 
         DoRefreshPage()
     End Sub

@@ -36,7 +36,7 @@ Public Class CXSWItems
                 ' Linear search with the = operator that returns the first item whose ItemKey
                 ' matches, or Nothing; Contains(CXSWItem) compares keys ignoring case instead.
                 If objFld.ItemKey = vData Then
-                    Item = CType(objFld, CXSWItem)
+                    Item = objFld
                     Exit Property
                 End If
             Next

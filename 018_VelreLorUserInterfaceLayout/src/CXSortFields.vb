@@ -35,7 +35,7 @@ Public Class CXSortFields
                 'compare the keys in a case sensitive way
                 If objFld.FieldName = vData Then
                     'return the correct item
-                    Item = CType(objFld, CXSortField)
+                    Item = objFld
                     Exit Property
                 End If
             Next

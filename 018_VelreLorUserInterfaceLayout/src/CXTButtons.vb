@@ -115,7 +115,7 @@ Public Class CXTButtons
             ' cannot be reached by key.
             For Each objFld In List
                 If objFld.Key = vData Then
-                    Item = CType(objFld, CXTButton)
+                    Item = objFld
                     Exit Property
                 End If
             Next
