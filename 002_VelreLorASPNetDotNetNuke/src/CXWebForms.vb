@@ -268,6 +268,8 @@ Public Class CXWebDataForm
         ' Direction is kept per field, so going back to an earlier column toggles from the
         ' direction it last had.
         SetValueToSession(iDirection, False, CON_PREFIX & curType.Name & strNewSortExpr)
+        ' A row open for edit is closed, since another record takes its place in the new order.
+        objGrid.EditItemIndex = -1
     End Sub
 
     ''' <summary>

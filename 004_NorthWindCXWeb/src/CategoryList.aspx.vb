@@ -156,7 +156,6 @@ Partial Public Class CategoryListBase__
 
     Private Sub dgCategory_SortCommand(ByVal source As System.Object, ByVal e As System.Web.UI.WebControls.DataGridSortCommandEventArgs) Handles dgCategory.SortCommand
         ProcessSortExpression(dgCategory, GetType(Categories), e.SortExpression)
-        dgCategory.EditItemIndex = -1
         DoRefreshPage()
     End Sub
 

@@ -216,7 +216,6 @@ Partial Public Class CustomerListBase__
     ''' </summary>
     Private Sub dgCustomer_SortCommand(ByVal source As Object, ByVal e As System.Web.UI.WebControls.DataGridSortCommandEventArgs) Handles dgCustomer.SortCommand
         ProcessSortExpression(dgCustomer, GetType(Customers), e.SortExpression)
-        dgCustomer.EditItemIndex = -1
         DoRefreshPage()
     End Sub
 

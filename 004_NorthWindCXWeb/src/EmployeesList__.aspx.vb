@@ -222,7 +222,6 @@ Partial Public Class EmployeesListBase__
         ' The sort expression is handed over with the grid and the collection type, then the page
         ' is refreshed so the rows are bound in the new order.
         Me.ProcessSortExpression(dgEmployees, GetType(NorthWindCX.BusinessObject.Employeeses), e.SortExpression)
-        dgEmployees.EditItemIndex = -1
         Me.DoRefreshPage()
     End Sub
 

@@ -225,7 +225,6 @@ Public Class OrderDetailColorListBase__
 
     Private Sub dgOrderDetailColor_SortCommand(ByVal source As Object, ByVal e As System.Web.UI.WebControls.DataGridSortCommandEventArgs) Handles dgOrderDetailColor.SortCommand
         ProcessSortExpression(dgOrderDetailColor, GetType(OrderDetailColors), e.SortExpression)
-        dgOrderDetailColor.EditItemIndex = -1
         DoRefreshPage()
     End Sub
 

@@ -230,7 +230,6 @@ Public Class OrderDetailListBase__
 
     Private Sub dgOrderDetail_SortCommand(ByVal source As Object, ByVal e As System.Web.UI.WebControls.DataGridSortCommandEventArgs) Handles dgOrderDetail.SortCommand
         ProcessSortExpression(dgOrderDetail, GetType(OrderDetails), e.SortExpression)
-        dgOrderDetail.EditItemIndex = -1
         DoRefreshPage()
     End Sub
 

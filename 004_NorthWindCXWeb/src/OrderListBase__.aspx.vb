@@ -214,7 +214,6 @@ Partial Public Class OrderListBase__
         '' Difference 4
         ' Sort expression process
         ProcessSortExpression(dgOrder, GetType(Orders), e.SortExpression)
-        dgOrder.EditItemIndex = -1
         DoRefreshPage()
     End Sub
     ''' <summary>

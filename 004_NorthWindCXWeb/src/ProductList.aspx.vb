@@ -271,8 +271,6 @@ Public Class ProductListBase__
         'Process Sort
         ProcessSortExpression(dgProduct, GetType(NorthWindCX.BusinessObject.Products), e.SortExpression)
 
-        dgProduct.EditItemIndex = -1
-
         DoRefreshPage()
 
     End Sub

@@ -211,7 +211,6 @@ Partial Public Class ShipperListBase__
     Private Sub dgShipper_SortCommand(ByVal source As Object, ByVal e As System.Web.UI.WebControls.DataGridSortCommandEventArgs) Handles dgShipper.SortCommand
         'Sort the grid
         ProcessSortExpression(dgShipper, GetType(Shippers), e.SortExpression)
-        dgShipper.EditItemIndex = -1
         DoRefreshPage()
     End Sub
 

@@ -172,7 +172,6 @@ Public Class SupplierListBase__
         ' Sorting is handled by the base form for the Suppliers collection type, the same type
         ' ShowSorted uses when the page is formatted.
         ProcessSortExpression(dgSupplier, GetType(NorthWindCX.BusinessObject.Suppliers), e.SortExpression)
-        dgSupplier.EditItemIndex = -1
         DoRefreshPage()
     End Sub
 

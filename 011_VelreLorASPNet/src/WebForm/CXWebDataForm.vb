@@ -170,6 +170,8 @@ Public Class CXWebDataForm
         strSortExpr = CStr(GetValueFromSession(GetType(String), False, CON_PREFIX & curType.Name & CON_SORT_FIELD))
         SetValueToSession(strNewSortExpr, False, CON_PREFIX & curType.Name & CON_SORT_FIELD)
         SetValueToSession(objSortDirection, False, CON_PREFIX & curType.Name & strNewSortExpr)
+        ' A row open for edit is closed, since another record takes its place in the new order.
+        objGrid.EditItemIndex = -1
 
     End Sub
 
