@@ -106,10 +106,15 @@ Public Class NorthWindCXTests
     End Sub
 
     <Fact>
-    Public Sub OrdersAreFoundOutsideAFreightRange()
+    Public Sub OrdersAreFoundOutsideAndInsideAFreightRange()
         Dim filters As New CXFilters
         filters.Add(New CXRangeFilter("Freight", ConditionOperator.NotBetween, 10D, 20D, False))
         Assert.Equal({2, 3}, Order.LoadList(filters, 0).Cast(Of Order).Select(Function(o) o.OrderID).OrderBy(Function(i) i))
+        ' The same range as two conditions on the one column.
+        filters = New CXFilters
+        filters.Add(New CXRangeFilter("Freight", ConditionOperator.GreaterThan, 10D, Nothing, False))
+        filters.Add(New CXRangeFilter("Freight", ConditionOperator.LessThan, 20D, Nothing, False))
+        Assert.Equal({1}, Order.LoadList(filters, 0).Cast(Of Order).Select(Function(o) o.OrderID))
     End Sub
 
     <Fact>

@@ -13,10 +13,10 @@ Public Class BusinessObjectTests
 
         Dim where As String = filters.WhereClause("Orders", cmd)
 
-        Assert.Equal(" WHERE ( Orders.[CustomerID] = @CustomerID0 ) AND ( Orders.[Freight] Between @Freight01 AND @Freight02 )", where)
+        Assert.Equal(" WHERE ( Orders.[CustomerID] = @CustomerID0 ) AND ( Orders.[Freight] Between @Freight11 AND @Freight12 )", where)
         Assert.Equal(3, cmd.Parameters.Count)
         Assert.Equal("ALFKI", CType(cmd.Parameters("@CustomerID0"), IDataParameter).Value)
-        Assert.Equal(20D, CType(cmd.Parameters("@Freight02"), IDataParameter).Value)
+        Assert.Equal(20D, CType(cmd.Parameters("@Freight12"), IDataParameter).Value)
     End Sub
 
 End Class

@@ -28,8 +28,9 @@ Public Class CXFilters
 
 
     ''' <summary>
-    ''' Prefix given to every parameter of this collection's leaf filters; OnInsert sets it to the
-    ''' group's position in its parent, so sibling groups produce distinct parameter names.
+    ''' The group's position in its parent, set by OnInsert. Leaf filters take it as their
+    ''' parameter index when there is no command; with one, they take the command's parameter
+    ''' count, so every parameter name is distinct.
     ''' </summary>
     Public Property Index() As Integer
         ' The same filter may appear in different filters
@@ -94,7 +95,7 @@ Public Class CXFilters
             Dim f As CXFilterBase
             Try
                 f = CType(Me.InnerList(i), CXFilterBase)
-                whr = f.WhereClause(strSrcTable, cmd, Me.Index)
+                whr = f.WhereClause(strSrcTable, cmd, If(cmd Is Nothing, Me.Index, cmd.Parameters.Count))
                 If whr <> "" Then
                     If strWhere <> "" Then
                         strWhere &= " AND "

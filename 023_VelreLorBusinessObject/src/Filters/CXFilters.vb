@@ -24,9 +24,9 @@ Namespace Filters
 
         ''' <summary>
         ''' Position of this collection within its parent, set by OnInsert and renumbered by
-        ''' OnRemoveComplete; every leaf filter here
-        ''' receives it as FilterIndex, so parameter names within one group differ only by column
-        ''' name.
+        ''' OnRemoveComplete. A leaf filter receives it as FilterIndex when there is no command;
+        ''' with one, it receives the command's parameter count, so two conditions on one column
+        ''' get parameters of their own.
         ''' </summary>
         Private mintIndex As Integer
         Private mintAndOrOper As AndOrTypeConstants = AndOrTypeConstants.atAND
@@ -126,7 +126,7 @@ Namespace Filters
                 ' handles that item as a sub-collection.
                 Try
                     f = CType(Me.InnerList.Item(i), CXFilterBase)
-                    strCriteria = f.WhereClause(strSrcTable, cmd, Index)
+                    strCriteria = f.WhereClause(strSrcTable, cmd, If(cmd Is Nothing, Index, cmd.Parameters.Count))
 
                     If strCriteria <> "" Then
                         If a <> "" Then
