@@ -157,6 +157,7 @@ Partial Public Class FormDesigner
             ms = New System.IO.MemoryStream(System.Convert.FromBase64String(xmlElement.InnerText))
             ms.Position = 0
             stream = New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter()
+            stream.Binder = New LayoutBinder
             hs = CType(stream.Deserialize(ms), Hashtable)
 
             If TypeOf (Dest) Is Form Then
@@ -343,5 +344,19 @@ Partial Public Class FormDesigner
         _ToolbarService.ButtonEnabled("Save") = Me.IsDirty
     End Sub
 #End Region
+    ''' <summary>
+    ''' Lets a layout file name only the types SaveControl writes into it: the Hashtable of
+    ''' property values, strings, and value types such as Point, Size and the layout enums.
+    ''' </summary>
+    Private Class LayoutBinder
+        Inherits System.Runtime.Serialization.SerializationBinder
+        Public Overrides Function BindToType(ByVal assemblyName As String, ByVal typeName As String) As Type
+            Dim objType As Type = Type.GetType(typeName & ", " & assemblyName)
+            If objType Is Nothing OrElse Not (objType.IsValueType OrElse objType Is GetType(String) OrElse objType Is GetType(Hashtable)) Then
+                Throw New System.Runtime.Serialization.SerializationException(typeName)
+            End If
+            Return objType
+        End Function
+    End Class
 End Class
 End Namespace
