@@ -264,7 +264,16 @@ Public Class Scenarios
         Assert.Contains("CategoryName", ReportedErrors.Single())
         Assert.Equal(0L, CLng(Scalar("SELECT COUNT(*) FROM Categories WHERE CategoryName = @p0", "A name far too long for it")))
         Assert.True(f.IsDirty)
-        ' Closing the changed record asks whether to save it; No leaves the database as it was.
+        ' Closing the changed record asks whether to save it; Yes fails the same way and keeps the
+        ' form open with the change.
+        ReportedErrors.Clear()
+        AnswerNextMessageBox(DialogResult.Yes)
+        frm.Close()
+        Pump()
+        Assert.Contains("CategoryName", ReportedErrors.Single())
+        Assert.False(f.IsDisposed)
+        Assert.Equal("A name far too long for it", CType(Member(f, "txtCategoryName"), Control).Text)
+        ' No leaves the database as it was.
         AnswerNextMessageBox(DialogResult.No)
         frm.Close()
         Pump()

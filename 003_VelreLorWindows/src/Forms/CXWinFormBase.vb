@@ -1209,7 +1209,11 @@ Partial Public Class CXWinFormBase
         If IsDirty Then
             Select Case MsgBox(CType(mobjApp, IResourceReader).LoadResString("ID_msg_RecordChanged"), MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Question, mobjApp.GetLayout.ApplicationTitle)
                 Case MsgBoxResult.Yes
-                    AcceptChanges()
+                    ' A save that fails keeps the form open with the edits.
+                    If Not AcceptChanges() Then
+                        e.Cancel = True
+                        Exit Sub
+                    End If
                 Case MsgBoxResult.No
                     CancelChanges()
                 Case MsgBoxResult.Cancel
