@@ -557,6 +557,8 @@ Partial Public Class frmMain
 			mobjAppSettings = WindowsAppSettings.GetSettings(Application.UserAppDataPath.Replace("\" & Application.ProductVersion, "") & AppConfigFile)
 		Catch ex As Exception
 			MsgBox(ex.Message)
+			' An unreadable file is reported, and the defaults of a first run apply.
+			mobjAppSettings = New WindowsAppSettings
 		End Try
 		Initializeapp(Me)
 		With mobjAppSettings

@@ -613,6 +613,8 @@ Public Class frmMain
             mobjAppSettings = WindowsAppSettings.GetSettings(Application.UserAppDataPath.Replace("\" & Application.ProductVersion, "") & AppConfigFile)
         Catch ex As Exception
             MsgBox(ex.Message)
+            ' An unreadable file is reported, and the defaults of a first run apply.
+            mobjAppSettings = New WindowsAppSettings
         End Try
 
         '**** Global Application Initialization ****

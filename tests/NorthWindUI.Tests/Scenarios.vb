@@ -689,6 +689,14 @@ Public Class Scenarios
             CallPrivate(frm, "MenuClicked", "mnuViewStatusBar", "")
             Assert.True(frm.StatusbarVisibility)
             frm.Close()
+            Pump()
+            ' A settings file that cannot be read is reported, and the window opens as on a first run.
+            IO.File.WriteAllText(settings, "not settings")
+            AnswerNextMessageBox(DialogResult.OK)
+            frm = StartMain()
+            Assert.True(frm.Visible)
+            Assert.True(frm.StatusbarVisibility)
+            frm.Close()
         Finally
             If saved Is Nothing Then IO.File.Delete(settings) Else IO.File.WriteAllText(settings, saved)
         End Try
