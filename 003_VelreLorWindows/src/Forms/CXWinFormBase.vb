@@ -531,18 +531,20 @@ Partial Public Class CXWinFormBase
             ' in the collection.
             exp = New ValidationException("The following rules are broken:" & vbCrLf & Me.Current.GetBrokenRulesString)
             RaiseEvent OnError(Me, New FormExceptionEventArgs(exp, Me.GetType, "AcceptChanges"))
-            ' Set up the BO events on the current record
+            ' Set up the BO events again, once each: on every record, or in single view on the
+            ' current record only, whether or not the save had already bound them
             For Each objBO In mobjDataSource
-                AddHandler objBO.CustomObjectError, AddressOf BusinessObjectCustomError
-                AddHandler DirectCast(objBO, CSLA.Core.BindableBase).IsDirtyChanged, AddressOf BusinessObjectDirtyChanged
+                UnBindObjectToForm(objBO)
+                If Me.RecordViewType = RecordViewTypeConstants.rvAllRecords OrElse objBO Is Me.Current Then BindObjectToForm(objBO)
             Next
 
         Catch ex As Exception
             RaiseEvent OnError(Me, New FormExceptionEventArgs(ex, Me.GetType, "AcceptChanges"))
-            ' Set up the BO events on the current record
+            ' Set up the BO events again, once each: on every record, or in single view on the
+            ' current record only, whether or not the save had already bound them
             For Each objBO In mobjDataSource
-                AddHandler objBO.CustomObjectError, AddressOf BusinessObjectCustomError
-                AddHandler DirectCast(objBO, CSLA.Core.BindableBase).IsDirtyChanged, AddressOf BusinessObjectDirtyChanged
+                UnBindObjectToForm(objBO)
+                If Me.RecordViewType = RecordViewTypeConstants.rvAllRecords OrElse objBO Is Me.Current Then BindObjectToForm(objBO)
             Next
         End Try
     End Function
