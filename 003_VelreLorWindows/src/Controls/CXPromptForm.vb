@@ -146,6 +146,7 @@ Public Class CXPromptForm
                 End If
                 mblnLoading = False
             Catch
+                mblnLoading = False
                 mstrCaption = Me.Text
             End Try
         Else
