@@ -138,30 +138,28 @@ Imports CSLA.Core
 				' kept; it is only flagged through PropertyHasInvalidLookupValue.
 				mstrColor = Value
 				Dim blnLookupFound As Boolean
-				' Without a LookupObject the lookup is skipped and blnLookupFound stays False, so
-				' the colour is flagged invalid whatever its value.
-				If Not LookupObject Is Nothing Then
-					Dim DV As DataView
-					Dim i As Integer
-					' Passes PropertySet as the call type so the lookup routine knows the
-					' request comes from this setter.
-					DV = GetColorLookupList(CXLookupCallTypeConstants.PropertySet)
-					If Not DV Is Nothing Then
-						' DataView.Find searches the sort key, so the view is sorted on its
-						' first column, which must hold the colour values; with a list of Blue
-						' and Red, assigning Red makes Find return that row's index and clears
-						' the flag, while Green returns -1 and leaves the property flagged.
-						DV.Sort = DV.Table.Columns(0).ColumnName
-						i = DV.Find(mstrColor)
-						If i <> -1 Then
-							blnLookupFound = True
-							PropertyHasInvalidLookupValue("Color", False)
-						End If
-						' Clears the sort afterwards so the view is not left sorted for other
-						' users of the lookup list.
-						DV.Sort = String.Empty
-						DV = Nothing
+				' GetColorLookupList falls back to a new Lookup when no LookupObject is set, so the
+				' colour is checked either way.
+				Dim DV As DataView
+				Dim i As Integer
+				' Passes PropertySet as the call type so the lookup routine knows the
+				' request comes from this setter.
+				DV = GetColorLookupList(CXLookupCallTypeConstants.PropertySet)
+				If Not DV Is Nothing Then
+					' DataView.Find searches the sort key, so the view is sorted on its
+					' first column, which must hold the colour values; with a list of Blue
+					' and Red, assigning Red makes Find return that row's index and clears
+					' the flag, while Green returns -1 and leaves the property flagged.
+					DV.Sort = DV.Table.Columns(0).ColumnName
+					i = DV.Find(mstrColor)
+					If i <> -1 Then
+						blnLookupFound = True
+						PropertyHasInvalidLookupValue("Color", False)
 					End If
+					' Clears the sort afterwards so the view is not left sorted for other
+					' users of the lookup list.
+					DV.Sort = String.Empty
+					DV = Nothing
 				End If
 				If Not blnLookupFound Then
 					PropertyHasInvalidLookupValue("Color", True)
@@ -417,8 +415,7 @@ Public Overridable Property Qty() As Int32
 
 		Dim objLookup As LookupBase
 		' Uses the LookupObject when one is set and otherwise a new Lookup, so the list can be
-		' fetched without a LookupObject, although the Color setter only validates when one is
-		' present.
+		' fetched without a LookupObject.
 		If LookupObject Is Nothing Then
 			objLookup = New Lookup
 		Else

@@ -115,32 +115,29 @@ namespace NorthWind.BusinessObject
 						mstrColor = value;
 						
 							bool blnAssigned = false; 
-							// Without an attached LookupObject no search is made, so every newly
-							// set color ends up flagged as an invalid lookup value.
-							if (LookupObject != null)
+							// GetColorLookupList falls back to a new Lookup when no LookupObject is
+							// attached, so a newly set color is searched either way.
+							DataView vw;
+							vw = GetColorLookupList(CXLookupCallTypeConstants.FindByID);
+							int intIndex;
+							intIndex = 0;
+							if (vw != null)
 							{
-								DataView vw;
-								vw = GetColorLookupList(CXLookupCallTypeConstants.FindByID);
-								int intIndex;
-								intIndex = 0;
-								if (vw != null)
+								// DataView.Find needs a sort key, so the view is sorted on its
+								// first column, which the search treats as the color value.
+								vw.Sort = vw.Table.Columns[0].ColumnName;
+								// Example: setting Red when the first column holds Red finds a
+								// row and clears the flag; a value missing from the list
+								// returns -1 and leaves blnAssigned false.
+								intIndex = vw.Find(mstrColor);
+								if (intIndex != -1)
 								{
-									// DataView.Find needs a sort key, so the view is sorted on its
-									// first column, which the search treats as the color value.
-									vw.Sort = vw.Table.Columns[0].ColumnName;
-									// Example: setting Red when the first column holds Red finds a
-									// row and clears the flag; a value missing from the list
-									// returns -1 and leaves blnAssigned false.
-									intIndex = vw.Find(mstrColor);
-									if (intIndex != -1)
-									{
-										blnAssigned = true;
-										PropertyHasInvalidLookupValue("Color", false);
-									}
-									// Removes the sort again so the view has no sort order once
-									// the search is done.
-									vw.Sort = string.Empty;
+									blnAssigned = true;
+									PropertyHasInvalidLookupValue("Color", false);
 								}
+								// Removes the sort again so the view has no sort order once
+								// the search is done.
+								vw.Sort = string.Empty;
 							}
 							if (! blnAssigned)
 							{
@@ -404,7 +401,7 @@ namespace NorthWind.BusinessObject
         
 		/// <summary>
 		/// Uses the attached LookupObject when present, else a new Lookup, and asks for the list
-		/// named GetColorList for Color; the Color setter calls this only when LookupObject is set.
+		/// named GetColorList for Color.
 		/// </summary>
 		public virtual DataView GetColorLookupList(CXLookupCallTypeConstants callType)
 		{
